@@ -1,0 +1,6 @@
+Imports FontAwesome.Sharp
+
+Partial Class fConsultaOperacoes
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class fConsultaOperacoes
+    Inherits System.Windows.Forms.Form
+
+End Class
