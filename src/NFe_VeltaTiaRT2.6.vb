@@ -1,4 +1,5 @@
 Partial Public Class NFe_VeltaTiaRT2
+#If False Then ' NFeICMS stands twice: the copy in NFe_VeltaTiaRT2.5.vb is built
         Partial Public Class NFeICMS
         ''' <summary>
         ''' Codes are strings, so leading zeros keep their digits. Unset codes are Nothing, not
@@ -65,6 +66,7 @@ Partial Public Class NFe_VeltaTiaRT2
         Public Property adRemICMSRet As Decimal
         Public Property vICMSMonoRet As Decimal
     End Class
+#End If
     ''' <summary>
     ''' Like the other groups, every member here is a plain auto-property with no checks, rounding
     ''' or validation.
