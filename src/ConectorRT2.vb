@@ -15,7 +15,7 @@ Public Class ConectorRT2
         If vConector.varDestinoWS = "ACBr3" Then vURL_WSDL = "http://ws3.dfe-gateway.example:81/DFe/Enviar"
         If vConector.varDestinoWS = "ACBr4" Then vURL_WSDL = "http://ws4.dfe-gateway.example:81/DFe/Enviar"
 
-        vWS.URLWSDL = vURL_WSDL
+        vWS.URLWSDL = vConector.URL_Gateway(vURL_WSDL)
 
         vWS.AddJSon("UserKey", "YOUR_USER_KEY")
         vWS.AddJSon("CPFCNPJ", vConector.Doc_CPFCNPJINI)
@@ -26,7 +26,7 @@ Public Class ConectorRT2
         Dim retorno As String = vWS.SendRequestPOST("application/json", HTTP_Timeout)
 
         If Not IsNothing(retorno) Then
-            If retorno.ToString.Contains("200") Then
+            If Lorletia.cJSon.GetJSonValueStr(retorno, "status") = "200" Then
 
                 Dim res01 As String = Lorletia.cJSon.GetJSonValue(retorno, "fields")
 

@@ -128,7 +128,7 @@ Partial Public Class NFe_VeltaTiaRT2
                             produtoAtual.IBSCBS = New NFeIBSCBS()
                             Produtos.Add(produtoAtual)
                         End If
-                    ElseIf secaoAtual.StartsWith("IBSCBS", StringComparison.OrdinalIgnoreCase) Then
+                    ElseIf secaoAtual.StartsWith("IBSCBS", StringComparison.OrdinalIgnoreCase) AndAlso Not secaoAtual.StartsWith("IBSCBSTot", StringComparison.OrdinalIgnoreCase) Then
                         If produtoAtual Is Nothing Then
                             produtoAtual = New NFeProduto()
                             produtoAtual.ICMS = New NFeICMS()
@@ -562,7 +562,7 @@ Partial Public Class NFe_VeltaTiaRT2
                                 produtoAtual.ICMS.CST = valor
                             Case "modbc"
                                 produtoAtual.ICMS.modBC = valor
-                            Case "predbc"
+                            Case "predbc", "percentualreducao"
                                 ' The flag is set as soon as the key appears, even with an empty
                                 ' or unparsable value. It records that pRedBC was present in the
                                 ' file, not that pRedBC holds a value read from it.
@@ -637,12 +637,35 @@ Partial Public Class NFe_VeltaTiaRT2
                                 If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vICMSDeson) Then
                                     produtoAtual.ICMS.vICMSDeson = vICMSDeson
                                 End If
-                            ' The picmsop key fills pDif.
-                            Case "picmsop"
+                            Case "pdif", "picmsop"
                                 Dim pDif As Decimal
                                 If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, pDif) Then
                                     produtoAtual.ICMS.pDif = pDif
                                 End If
+                            Case "vicmsop"
+                                Dim vICMSOp As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vICMSOp) Then produtoAtual.ICMS.vICMSOp = vICMSOp
+                            Case "predbcst"
+                                Dim pRedBCST As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, pRedBCST) Then produtoAtual.ICMS.pRedBCST = pRedBCST
+                            Case "pbcop"
+                                Dim pBCOp As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, pBCOp) Then produtoAtual.ICMS.pBCOp = pBCOp
+                            Case "vbcstdest"
+                                Dim vBCSTDest As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vBCSTDest) Then produtoAtual.ICMS.vBCSTDest = vBCSTDest
+                            Case "vicmsstdest"
+                                Dim vICMSSTDest As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vICMSSTDest) Then produtoAtual.ICMS.vICMSSTDest = vICMSSTDest
+                            Case "vbcfcpstret"
+                                Dim vBCFCPSTRet As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vBCFCPSTRet) Then produtoAtual.ICMS.vBCFCPSTRet = vBCFCPSTRet
+                            Case "pfcpstret"
+                                Dim pFCPSTRet As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, pFCPSTRet) Then produtoAtual.ICMS.pFCPSTRet = pFCPSTRet
+                            Case "vfcpstret"
+                                Dim vFCPSTRet As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vFCPSTRet) Then produtoAtual.ICMS.vFCPSTRet = vFCPSTRet
                             Case "vicmsdif"
                                 Dim vICMSDif As Decimal
                                 If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vICMSDif) Then
@@ -683,7 +706,7 @@ Partial Public Class NFe_VeltaTiaRT2
                                 If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vFCPST) Then
                                     produtoAtual.ICMS.vFCPST = vFCPST
                                 End If
-                            Case "preditbecfet"
+                            Case "predbcefet"
                                 Dim pRedBCEfet As Decimal
                                 If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, pRedBCEfet) Then
                                     produtoAtual.ICMS.pRedBCEfet = pRedBCEfet
@@ -783,17 +806,17 @@ Partial Public Class NFe_VeltaTiaRT2
                             ' collide with the ICMS keys of the same name.
                             Case "cst_ipi", "cst"
                                 produtoAtual.IPI.CST_IPI = valor
-                            Case "vbc_ipi", "vbc"
+                            Case "vbc_ipi", "vbc", "valorbase"
                                 Dim vBC_IPI As Decimal
                                 If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vBC_IPI) Then
                                     produtoAtual.IPI.vBC_IPI = vBC_IPI
                                 End If
-                            Case "pipi"
+                            Case "pipi", "aliquota"
                                 Dim pIPI As Decimal
                                 If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, pIPI) Then
                                     produtoAtual.IPI.pIPI = pIPI
                                 End If
-                            Case "vipi"
+                            Case "vipi", "valor"
                                 Dim vIPI As Decimal
                                 If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vIPI) Then
                                     produtoAtual.IPI.vIPI = vIPI
@@ -890,7 +913,7 @@ Partial Public Class NFe_VeltaTiaRT2
                                 End If
                         End Select
 
-                    Case secaoAtual.StartsWith("IBSCBS", StringComparison.OrdinalIgnoreCase)
+                    Case secaoAtual.StartsWith("IBSCBS", StringComparison.OrdinalIgnoreCase) AndAlso Not secaoAtual.StartsWith("IBSCBSTot", StringComparison.OrdinalIgnoreCase)
                         If ibsAtual Is Nothing Then
                             ibsAtual = New NFeIBSCBS()
                             ibsAtual.gIBSUF = New NFeIBSUF()
@@ -934,6 +957,7 @@ Partial Public Class NFe_VeltaTiaRT2
                                 End If
                         End Select
 
+#If False Then
                     Case secaoAtual.StartsWith("gibsu f".Replace(" ", ""), StringComparison.OrdinalIgnoreCase)
 
                     Case secaoAtual.StartsWith("gibsu f".Trim(), StringComparison.OrdinalIgnoreCase)
@@ -949,8 +973,9 @@ Partial Public Class NFe_VeltaTiaRT2
                     Case secaoAtual.StartsWith("gibsu", StringComparison.OrdinalIgnoreCase)
                     Case secaoAtual.StartsWith("gibsum", StringComparison.OrdinalIgnoreCase)
                     Case secaoAtual.StartsWith("gibsum", StringComparison.OrdinalIgnoreCase)
+#End If
 
-                    Case secaoAtual.StartsWith("gibsmun", StringComparison.OrdinalIgnoreCase)
+                    Case secaoAtual.StartsWith("gibsmun", StringComparison.OrdinalIgnoreCase) AndAlso Not secaoAtual.EndsWith("Tot", StringComparison.OrdinalIgnoreCase)
                         If ibsAtual Is Nothing Then Continue For
                         Select Case chave.ToLowerInvariant()
                             Case "pibsmun"
@@ -969,10 +994,14 @@ Partial Public Class NFe_VeltaTiaRT2
                     Or secaoAtual.StartsWith("gibusuf", StringComparison.OrdinalIgnoreCase) _
                     Or secaoAtual.StartsWith("gibsu f".Trim(), StringComparison.OrdinalIgnoreCase)
 
-                        If ibsAtual Is Nothing Then Continue For
+                        If ibsAtual Is Nothing OrElse secaoAtual.EndsWith("Tot", StringComparison.OrdinalIgnoreCase) Then Continue For
                         Select Case chave.ToLowerInvariant()
                             Case "pib suf".Replace(" ", "")
-
+                                Dim pIBSUF As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, pIBSUF) Then ibsAtual.gIBSUF.pIBSUF = pIBSUF
+                            Case "vibsuf"
+                                Dim vIBSUF As Decimal
+                                If Decimal.TryParse(valor, System.Globalization.NumberStyles.Any, cultura, vIBSUF) Then ibsAtual.gIBSUF.vIBSUF = vIBSUF
                         End Select
 
                     Case secaoAtual.StartsWith("gred", StringComparison.OrdinalIgnoreCase)
@@ -1049,7 +1078,7 @@ Partial Public Class NFe_VeltaTiaRT2
 
                     Case secaoAtual.StartsWith("gibscribedpres", StringComparison.OrdinalIgnoreCase) _
                     Or secaoAtual.StartsWith("gibscribredpres", StringComparison.OrdinalIgnoreCase) _
-                    Or secaoAtual.StartsWith("gibscribedpres", StringComparison.OrdinalIgnoreCase)
+                    Or secaoAtual.StartsWith("gibscredpres", StringComparison.OrdinalIgnoreCase)
                         If ibsAtual Is Nothing Then Continue For
                         Select Case chave.ToLowerInvariant()
                             Case "pcredpres"
@@ -1386,11 +1415,9 @@ Partial Public Class NFe_VeltaTiaRT2
                             Case "tpag"
                                 _pag.tPag = valor
                             Case "vpag"
-                                ' These two amounts use Convert.ToDecimal, which follows the
-                                ' thread's current culture rather than the pt-BR culture used
-                                ' elsewhere. An empty or non-numeric value throws and ends the
-                                ' whole read with False.
-                                _pag.vPag = Convert.ToDecimal(valor)
+                                ' An empty or non-numeric value throws and ends the whole read
+                                ' with False.
+                                _pag.vPag = Convert.ToDecimal(valor, cultura)
                             Case "indpag"
                                 _pag.indPag = valor
                             Case "xpag"
@@ -1404,7 +1431,7 @@ Partial Public Class NFe_VeltaTiaRT2
                             Case "caut"
                                 _pag.cAut = valor
                             Case "vtroco"
-                                _pag.vTroco = Convert.ToDecimal(valor)
+                                _pag.vTroco = Convert.ToDecimal(valor, cultura)
                         End Select
 
                     ' Only infAdFisco and infCpl are read. A value containing "=" is kept whole

@@ -544,7 +544,7 @@ Partial Public Class NFe_VeltaTiaRT2
                         Dim strSeq = "Duplicata" & Format(i1 + 1, "000")
                         strbConteudo.AppendLine("[" & strSeq & "]")
                         fnEcreveIf("nDup", iteDUP.nDup)
-                        fnEcreveIf("dVenc", CStr(iteDUP.dVenc.Value))
+                        If iteDUP.dVenc.HasValue Then fnEcreveIf("dVenc", iteDUP.dVenc.Value.ToString("dd/MM/yyyy", cultBR))
                         If iteDUP.vDup <> 0 Then fnEcreveDecIf("vDup", iteDUP.vDup.ToString("0.00", cultBR))
                         strbConteudo.AppendLine
                     Next

@@ -35,9 +35,9 @@ Partial Public Class NFe_VeltaTiaRT2
             End With
         Next
         nfe.TotalizaIBCCBS()
-        ' The whole path is lowercased before ".ini" is replaced, e.g. "C:\PNXML\Enviar3.ini"
-        ' becomes "c:\pnxml\enviar3-IBSCBS.ini". The input file is left unchanged.
-        nfe.GravaArqINI(varPathArqINI.ToLower().Replace(".ini", "-IBSCBS.ini"))
+        ' The extension ".ini" is replaced, e.g. "C:\PNXML\Enviar3.ini" becomes
+        ' "C:\PNXML\Enviar3-IBSCBS.ini". The input file is left unchanged.
+        nfe.GravaArqINI(System.IO.Path.ChangeExtension(varPathArqINI, Nothing) & "-IBSCBS.ini")
     End Sub
 
     ''' <summary>
@@ -168,11 +168,11 @@ Partial Public Class NFe_VeltaTiaRT2
             ' Write order matters: IncluiIBSCBSArqINI reads this file back from disk and writes
             ' IBS/CBS to a separate "-IBSCBS" file, so varArquivoINI itself keeps no IBS/CBS
             ' values.
-            nfe.GravaArqINI(varArquivoINI)
+            If Not nfe.GravaArqINI(varArquivoINI) Then Return False
             nfe.IncluiIBSCBSArqINI(varArquivoINI, True, "")
+            Return True
         End If
-        ' True is returned even when Gera_DFe_XML fails and no INI is written.
-        Return True
+        Return False
     End Function
 
     Public Sub ConverteEnvia(varArquivoXML As String, varNumeroNF As String)

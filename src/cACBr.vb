@@ -11,9 +11,9 @@ Public Class cACBr
     Private varPathGeral As String = Funcoes.App_Path()
     ''' <summary>
     ''' Root of the monitor's exchange folders. Commands go in through Ent, answers come back in
-    ''' Sai, and stored documents sit under Arqs.
+    ''' Sai, and stored documents sit under Arqs. Setting ACBr-Pasta, "D:\ACBrMonitorPLUS" by default.
     ''' </summary>
-    Private varPathACBR As String = "D:\ACBrMonitorPLUS"
+    Private varPathACBR As String = mBDSimplicia.Config_VeltaTia2("ACBr-Pasta", "D:\ACBrMonitorPLUS", False, False)
     ''' <summary>
     ''' Filled by Trata_Arquivo and never cleared in this class, so rows from repeated listings
     ''' accumulate until the caller clears the table.
@@ -359,9 +359,9 @@ Public Class cACBr
     ''' connection failure or no answer; -4 event data failed validation.
     ''' </summary>
     Public Function ManifestaDFe(varCNPJDestinatario As String, varChave As String, varEvento As String, varSequencia As String) As Boolean
-        ' Local clock time without seconds, followed by a fixed -02:00 offset whatever the
-        ' machine's time zone. Example: 14:05 local gives "...T14:05-02:00".
-        Dim vText As String = Format(Date.Now(), "yyyy-MM-ddTHH:mm") & "-02:00"
+        ' Local clock time without seconds, followed by the Brasilia offset -03:00 whatever the
+        ' machine's time zone. Example: 14:05 local gives "...T14:05-03:00".
+        Dim vText As String = Format(Date.Now(), "yyyy-MM-ddTHH:mm") & "-03:00"
 
 
         ' The declaration never reaches the monitor, because XDocument.ToString, used below,
@@ -1164,7 +1164,7 @@ Public Class cACBr
 
             'Seleciono o nó cNF
             Dim varNode As XmlNode = cXML.XML_SelectNode(.ChildNodes(0), "cNF", 1)
-            Dim varArquivo As String = varXMLOrigem.ToLower.Replace(".xml", ".ini")
+            Dim varArquivo As String = Path.ChangeExtension(varXMLOrigem, ".ini")
 
             cFile.Apaga_Arquivo(varArquivo)
             Dim varLogEfetivo As StreamWriter = File.AppendText(varArquivo)
@@ -1608,7 +1608,7 @@ Public Class cACBr
             'Grava arquivo INI
             Return NFe_GerarIniNFe(varArqXML, varArqXML.ToLower.Replace(".xml", ".ini"))
         Else
-            Return NFe_GerarIniNFe(varArqXML, True)
+            Return NFe_GerarIniNFe(varArqXML, "")
         End If
     End Function
 

@@ -6,12 +6,12 @@ Public Class cBDEstoque
     Public Shared Processando As Boolean = False
     Public Shared Sub Produtos_MovEstoque(ByRef vcADOCom As cBancoDados, varIDReferencia As String, varDataMovimento As Date, varCodigoLoja As String, varCodigoProduto As String, varQuantidade As Double, varTipoES As String, varCodigoHistorico As String, varComplemento As String, varCusto As Double)
         '------------------------------------------------------------------
-        Dim vCmd As String = "SELECT TipoItem, EstQuantidade_" & varCodigoLoja & " as Estoque FROM Produtos Where CodigoProduto = '" & varCodigoProduto & "'"
+        Dim vCmd As String = "SELECT TipoItem, EstQuantidade_" & varCodigoLoja & " as Estoque FROM produtos Where CodigoProduto = '" & varCodigoProduto & "'"
         Dim RsLct As DataTable = vcADOCom.FillTable(vCmd)
         Dim varEstoque As Double = 0
         If RsLct.Rows.Count > 0 Then
             If RsLct.Rows(0)("TipoItem").ToString = "05" Then
-                Dim SQLSub As String = "SELECT * FROM subProdutos Where CodigoProduto = '" & varCodigoProduto & "'"
+                Dim SQLSub As String = "SELECT * FROM subprodutos Where CodigoProduto = '" & varCodigoProduto & "'"
                 Dim RsSub As DataTable = vcADOCom.FillTable(SQLSub)
                 Dim varCdtComponente As String, varQtdComponente As Double
                 For i = 0 To RsSub.Rows.Count - 1
@@ -42,7 +42,7 @@ Public Class cBDEstoque
                     varEstoque = varQuantidade
                 End If
                 If varTipoES <> "A" Then
-                    Dim vcCmd As String = "Update Produtos set EstQuantidade_" & varCodigoLoja & " = '" & Replace(Format(varEstoque, "0.000"), ",", ".") & "' Where CodigoProduto = '" & varCodigoProduto & "' "
+                    Dim vcCmd As String = "Update produtos set EstQuantidade_" & varCodigoLoja & " = '" & Replace(Format(varEstoque, "0.000"), ",", ".") & "' Where CodigoProduto = '" & varCodigoProduto & "' "
                     vcADOCom.Comando_SQL(vcCmd, False)
                 End If
             End If
@@ -110,7 +110,6 @@ Public Class cBDEstoque
                 If RSmvt.Rows(j)("TipoES").ToString = "C" Then
                     varSaldoEstoque = RSmvt.Rows(j)("Quantidade").ToString * 1.0
                     If RSmvt.Rows(j)("Calc_SaldoEstoque").ToString * 1.0 <> varSaldoEstoque Then
-                        varSaldoEstoque = RSmvt.Rows(j)("Calc_SaldoEstoque").ToString * 1.0
                         strMsg = "Dif. em Mov-C encontrado em : " & RSMaster.Rows(i)("CodigoProduto").ToString
                         strMsg = strMsg & " : (err) " & RSmvt.Rows(j)("Calc_SaldoEstoque").ToString
                         strMsg = strMsg & " ---> (corr) " & varSaldoEstoque
@@ -224,14 +223,14 @@ Public Class cBDEstoque
                     varMesAnoAnt = Format(CDate(RsEst.Rows(j)("DataMovimento").ToString), "MM/yyyy")
                 End If
                 If RsEst.Rows(j)("CodigoHistorico").ToString = "Compra" Then
-                    Dim varPrecoC As Double = RsEst.Rows(j)("CustoFiscal").ToString
                     Dim varQuantidadeC As Double = RsEst.Rows(j)("Quantidade").ToString
+                    Dim varPrecoC As Double = RsEst.Rows(j)("CustoFiscal").ToString * varQuantidadeC
                     varCustoMedio = Format(((varSaldoEstoque * varCustoMedio) + varPrecoC) / (varQuantidadeC + varSaldoEstoque), "0.000")
                 End If
                 varSaldoEstoque = RsEst.Rows(j)("Calc_SaldoEstoque").ToString
                 '-----------------------------------------------
             Next
-            Do Until Format(varDataInventario.AddMonths(1), "MM/yyyy") = Format(Date.Now, "MM/yyyy")
+            Do Until Format(varDataInventario.AddMonths(1), "yyyyMM") >= Format(Date.Now, "yyyyMM")
                 varDataInventario = cFuncoes.Data_MesFim(varDataInventario.AddMonths(1))
                 Call Grava_Inventario_Item(varDataInventario, varCodigoLoja, varCodigoProduto, varUnidade, varSaldoEstoque, varCustoMedio, vcADOCom)
             Loop
@@ -278,14 +277,14 @@ Public Class cBDEstoque
                     varMesAnoAnt = Format(CDate(RsEst.Rows(j)("DataMovimento").ToString), "MM/yyyy")
                 End If
                 If RsEst.Rows(j)("CodigoHistorico").ToString = "Compra" Then
-                    Dim varPrecoC As Double = RsEst.Rows(j)("CustoFiscal").ToString
                     Dim varQuantidadeC As Double = RsEst.Rows(j)("Quantidade").ToString
+                    Dim varPrecoC As Double = RsEst.Rows(j)("CustoFiscal").ToString * varQuantidadeC
                     varCustoMedio = Format(((varSaldoEstoque * varCustoMedio) + varPrecoC) / (varQuantidadeC + varSaldoEstoque), "0.000")
                 End If
                 varSaldoEstoque = RsEst.Rows(j)("Calc_SaldoEstoque").ToString
                 '-----------------------------------------------
             Next
-            Do Until Format(varDataInventario.AddMonths(1), "MM/yyyy") = Format(Date.Now, "MM/yyyy")
+            Do Until Format(varDataInventario.AddMonths(1), "yyyyMM") >= Format(Date.Now, "yyyyMM")
                 varDataInventario = cFuncoes.Data_MesFim(varDataInventario.AddMonths(1))
                 Call Grava_Inventario_Item(varDataInventario, varCodigoLoja, varCodigoProduto, varUnidade, varSaldoEstoque, varCustoMedio, vcADOCom)
             Loop

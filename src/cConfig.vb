@@ -47,7 +47,8 @@ Public Class cConfig
             vcRow("Valor") = varValorDefault
             ' The date is stored as eight-digit yyyyMMdd text.
             vcRow("DataUsuIND") = Format(Date.Now, "yyyyMMdd")
-            Return vcBancoDados.UpdateRow(Nothing)
+            ConfigSet = vcBancoDados.UpdateRow(Nothing)
+            ConfigRefresh()
         Else
             Return False
         End If

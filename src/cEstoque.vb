@@ -30,7 +30,7 @@ Public Class cEstoque
         '   TipoES:             Tipo de Movimento , onde: Tipo de Entrada => E , Tipo de Saída => S , Tipo de Acerto => A
         '----------------------------------------------------------------------------
         'Verifica se é SubProduto
-        Dim vlSQL As String = "SELECT TipoItem, EstQuantidade_" & varCodigoLoja & " as Estoque FROM Produtos Where CodigoProduto = '" & TextoSQL(varCodigoProduto) & "'"
+        Dim vlSQL As String = "SELECT TipoItem, EstQuantidade_" & varCodigoLoja & " as Estoque FROM produtos Where CodigoProduto = '" & TextoSQL(varCodigoProduto) & "'"
         Dim vlDt As DataTable
         Dim vlEstoque As Double = 0
         vlDt = vcADOCom.FillTable(vlSQL, 30)
@@ -41,7 +41,7 @@ Public Class cEstoque
                 '----------------------------------------------------------------------------
                 Dim vlProdCod As String, vlProdQtd As Double
                 Dim vlCont As Integer
-                vlSQL = "SELECT * FROM subProdutos Where CodigoProduto = '" & TextoSQL(varCodigoProduto) & "'"
+                vlSQL = "SELECT * FROM subprodutos Where CodigoProduto = '" & TextoSQL(varCodigoProduto) & "'"
                 Dim vlDtSub As DataTable
                 vlDtSub = vcADOCom.FillTable(vlSQL, 30)
                 For vlCont = 0 To vlDtSub.Rows.Count - 1
@@ -81,7 +81,7 @@ Public Class cEstoque
                     ' Formatted to 3 decimals with the comma swapped for a dot, so a comma-decimal
                     ' culture still produces a MySQL numeric literal. Example: 7,5 becomes
                     ' "7.500".
-                    vlSQL = "Update Produtos set EstQuantidade_" & varCodigoLoja & " = '" & Replace(Format(vlEstoque, "0.000"), ",", ".") & "' Where CodigoProduto = '" & TextoSQL(varCodigoProduto) & "' "
+                    vlSQL = "Update produtos set EstQuantidade_" & varCodigoLoja & " = '" & Replace(Format(vlEstoque, "0.000"), ",", ".") & "' Where CodigoProduto = '" & TextoSQL(varCodigoProduto) & "' "
                     vcADOCom.Comando_SQL(vlSQL, False)
                 End If
             End If
@@ -227,16 +227,15 @@ Public Class cEstoque
                     End If
                 End If
 
-                ' A count row first sets the running balance to its quantity, but when the row's
-                ' stored Calc_SaldoEstoque differs, the stored value wins. The running balance and
-                ' the row both end up with that stored value. Example: count 5, stored 7, so the
-                ' replay continues from 7 and the difference is logged.
+                ' A count row sets the running balance to its quantity; when the row's stored
+                ' Calc_SaldoEstoque differs, the stored value is corrected to the count. Example:
+                ' count 5, stored 7, so the row gets 5, the replay continues from 5 and the
+                ' difference is logged.
                 If varRowMov("TipoES").ToString = "C" Then
                     ' Quando é Contagem, Altera o Saldo Anterior para Corresponder o correto
                     varQuantidadeEstoque = varRowMov("Quantidade").ToString * 1
 
                     If Not varRowMov("Calc_SaldoEstoque").ToString * 1 = varQuantidadeEstoque Then
-                        varQuantidadeEstoque = varRowMov("Calc_SaldoEstoque").ToString * 1
                         varComplemento = "Dif. em Mov-C encontrado em : " & varRowProd("CodigoProduto").ToString
                         varComplemento += " : (err) " & varRowMov("Calc_SaldoEstoque").ToString
                         varComplemento += " ---> (corr) " & varQuantidadeEstoque
@@ -327,7 +326,7 @@ Public Class cEstoque
             ' A failure to create the ticket is swallowed, and the barcode updates already made
             ' remain.
             Try
-                cTarefas.Grava_Tarefa(vlCartao, "https://tasks.example/Tarefa/WSSalvar")
+                cTarefas.Grava_Tarefa(vlCartao, Config_VeltaTia2("Tarefas.WSSalvar", "https://tasks.example/Tarefa/WSSalvar"))
             Catch ex As Exception
 
             End Try
@@ -476,7 +475,7 @@ Public Class cEstoque
             ' Writes month-ends up to the month before the current one, never the current month. A
             ' product with no movement after its last inventory still gets every month-end from
             ' that inventory date onward.
-            Do While (Format(vlDataINV.AddMonths(1), "MM/yyyy") <> Format(Now(), "MM/yyyy"))
+            Do While (Format(vlDataINV.AddMonths(1), "yyyyMM") < Format(Now(), "yyyyMM"))
                 vlDataINV = cFuncoes.Data_MesFim(vlDataINV.AddMonths(1))
                 Grava_Inventario_Item(vlDataINV, varCodigoLoja, varCodigoProduto, varUnidade, vlSaldoEstoque, vlCustoMedio, vcADOCom)
             Loop
@@ -586,10 +585,8 @@ Public Class cEstoque
                 'Verifica e Calcula Custo Medio
 
                 If vlDtMovEst.Rows(varContM)("CodigoHistorico").ToString = "Compra" Then
-                    ' Here the purchase term is CustoFiscal on its own, not multiplied by the
-                    ' quantity as in Gerar_InventarioPI2.
-                    Dim varCustoAntigo As Double = (vlDtMovEst.Rows(varContM)("CustoFiscal").ToString)
                     Dim varQtdAntiga As Double = vlDtMovEst.Rows(varContM)("Quantidade").ToString
+                    Dim varCustoAntigo As Double = (vlDtMovEst.Rows(varContM)("CustoFiscal").ToString) * varQtdAntiga
                     vlCustoMedio = Format(((vlSaldoEstoque * vlCustoMedio) + varCustoAntigo) / (varQtdAntiga + vlSaldoEstoque), "0.000")
                 End If
 
@@ -597,7 +594,7 @@ Public Class cEstoque
                 vlSaldoEstoque = vlDtMovEst.Rows(varContM)("Calc_SaldoEstoque").ToString
             Next
 
-            Do While (Format(vlDataINV.AddMonths(1), "MM/yyyy") <> Format(Now(), "MM/yyyy"))
+            Do While (Format(vlDataINV.AddMonths(1), "yyyyMM") < Format(Now(), "yyyyMM"))
                 vlDataINV = cFuncoes.Data_MesFim(vlDataINV.AddMonths(1))
                 Grava_Inventario_Item(vlDataINV, varCodigoLoja, varCodigoProduto, varUnidade, vlSaldoEstoque, vlCustoMedio, vcADOCom)
             Loop
@@ -790,13 +787,13 @@ Public Class cEstoque
     End Sub
 
     ''' <summary>
-    ''' Returns False without work when vcsADOCom is Nothing, although the work itself uses a new
+    ''' Returns False without work when vgADOComLoc is Nothing; the work itself uses a new
     ''' cBancoDados built from vgADOComLoc on a thread pool thread. An exception from the task
     ''' propagates from Await and leaves Processando True.
     ''' </summary>
     Public Shared Async Function Calcula_EstoqueComprometidoASync() As Task(Of Boolean)
 
-        If IsNothing(cEstoque.vcsADOCom) Then Return False
+        If IsNothing(vgADOComLoc) Then Return False
 
         Processando = True
 

@@ -6,7 +6,7 @@ Imports OfficeOpenXml.Style
 ''' Wraps one EPPlus package with a single worksheet. Cells are written and styled by row and column
 ''' number, and the highest row written is tracked for GetLastRow.
 ''' </summary>
-Public Class cExcelFree
+Public Class cExcel
     Private vgExcelApp As ExcelPackage
     Private vgExcelBook As ExcelWorkbook
     Private vgExcelSheet As ExcelWorksheet
@@ -21,7 +21,11 @@ Public Class cExcelFree
 
         Dim fi As New FileInfo(varArquivo)
         vgExcelApp = New ExcelPackage(fi)
-        vgExcelSheet = vgExcelApp.Workbook.Worksheets.Add("Planilha1")
+        If vgExcelApp.Workbook.Worksheets.Count > 0 Then
+            vgExcelSheet = vgExcelApp.Workbook.Worksheets(1)
+        Else
+            vgExcelSheet = vgExcelApp.Workbook.Worksheets.Add("Planilha1")
+        End If
 
     End Sub
 
@@ -33,12 +37,76 @@ Public Class cExcelFree
         End Try
     End Sub
 
+    ''' <summary>Saves the workbook as the given file ("" = the workbook's own file).</summary>
+    Public Sub Save(varArquivo As String)
+        If varArquivo = "" Then
+            Save()
+            Exit Sub
+        End If
+        Try
+            cFile.MKDirSub(varArquivo, False)
+            vgExcelApp.SaveAs(New FileInfo(varArquivo))
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Public Sub Close()
+        vgExcelApp.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Makes an .xlsx beside a ";" separated CSV (same name), with one sheet holding its lines;
+    ''' numbers and dates written the Brazilian way become numbers and dates.
+    ''' </summary>
+    Public Shared Sub CSV2XLSX(varArquivoCSV As String)
+        Dim vFile As New FileInfo(varArquivoCSV)
+        Dim vArqXLSX As New FileInfo(vFile.FullName.Replace(vFile.Extension, ".xlsx"))
+        If vArqXLSX.Exists Then vArqXLSX.Delete()
+        Using vPacote As New ExcelPackage(vArqXLSX)
+            Dim vSheet As ExcelWorksheet = vPacote.Workbook.Worksheets.Add("Planilha1")
+            Dim vFormato As New ExcelTextFormat
+            vFormato.Delimiter = ";"c
+            vFormato.Culture = New Globalization.CultureInfo("pt-BR")
+            vFormato.Encoding = System.Text.Encoding.UTF8
+            Dim vTexto As String = File.ReadAllText(varArquivoCSV, System.Text.Encoding.UTF8)
+            If vTexto.Trim <> "" Then vSheet.Cells("A1").LoadFromText(vTexto, vFormato)
+            vPacote.Save()
+        End Using
+    End Sub
+
+    Public Sub CellSetFormula(varRow As Integer, varCol As Integer, varFormula As String)
+        vgExcelSheet.Cells(varRow, varCol).Formula = varFormula.TrimStart("="c)
+    End Sub
+
+    ''' <summary>Inserts a row before varRow, taking the layout of the row above it.</summary>
+    Public Sub InsertRow(varRow As Integer)
+        If varRow > 1 Then
+            vgExcelSheet.InsertRow(varRow, 1, varRow - 1)
+        Else
+            vgExcelSheet.InsertRow(varRow, 1)
+        End If
+    End Sub
+
+    Public Sub RemoveRow(varRow As Integer)
+        vgExcelSheet.DeleteRow(varRow)
+    End Sub
+
+    Public Sub InsertCol(varCol As Integer)
+        vgExcelSheet.InsertColumn(varCol, 1)
+    End Sub
+
+    ''' <summary>Merges a range such as "K3:L3".</summary>
+    Public Sub MergeCells(varRange As String)
+        vgExcelSheet.Cells(varRange).Merge = True
+    End Sub
+
 
     ''' <summary>
     ''' The default of -1 lies outside the CellFormat values (0 to 3) and means the value is stored
     ''' as plain text with no conversion.
     ''' </summary>
-    Public Sub CellSetValue(varRow As Integer, varCol As Integer, varValue As String, Optional ByVal varProperties As cExcelFree.CellProperties.CellFormat = -1)
+    Public Sub CellSetValue(varRow As Integer, varCol As Integer, varValue As String, Optional ByVal varProperties As cExcel.CellProperties.CellFormat = -1)
 
         ' Records the highest row written so far, so GetLastRow can answer without scanning the
         ' sheet.
@@ -110,7 +178,7 @@ Public Class cExcelFree
 
     End Function
 
-    Public Sub CellSetProperty(varRow As Integer, varCol As Integer, varProperties As cExcelFree.CellProperties)
+    Public Sub CellSetProperty(varRow As Integer, varCol As Integer, varProperties As cExcel.CellProperties)
 
         ' Each field is applied only when it has a value, so one CellProperties object can change
         ' just some attributes of a cell.
@@ -191,7 +259,7 @@ Public Class cExcelFree
 
     End Sub
 
-    Public Sub CellSetProperty(varRange As String, varProperties As cExcelFree.CellProperties)
+    Public Sub CellSetProperty(varRange As String, varProperties As cExcel.CellProperties)
 
         If Not IsNothing(varProperties.Format) Then
 
@@ -262,7 +330,7 @@ Public Class cExcelFree
 
     End Sub
 
-    Public Sub ColSetProperty(varCol As Integer, varProperties As cExcelFree.CellProperties)
+    Public Sub ColSetProperty(varCol As Integer, varProperties As cExcel.CellProperties)
 
         Dim rowOld As Integer = GetLastRow(varCol)
         Dim varRange As String = Chr(varCol + 64) & "1:" & Chr(varCol + 64) & rowOld.ToString
@@ -332,9 +400,9 @@ Public Class cExcelFree
                 Dim varForData As String = vGridview.Columns(k).DefaultCellStyle.Format
 
                 If varForData = "d" Then
-                    CellSetValue(i + rowXls, colXls, varDado, cExcelFree.CellProperties.CellFormat.Data)
+                    CellSetValue(i + rowXls, colXls, varDado, cExcel.CellProperties.CellFormat.Data)
                 ElseIf varForData = "N2" Then
-                    CellSetValue(i + rowXls, colXls, varDado, cExcelFree.CellProperties.CellFormat.Moeda)
+                    CellSetValue(i + rowXls, colXls, varDado, cExcel.CellProperties.CellFormat.Moeda)
                 Else
                     CellSetValue(i + rowXls, colXls, varDado)
                 End If
@@ -350,7 +418,7 @@ Public Class cExcelFree
                 Continue For
             End If
 
-            Dim varProperties As New cExcelFree.CellProperties
+            Dim varProperties As New cExcel.CellProperties
             ' The grid width is divided by 6. For example, a 120-pixel column gets a width of 20.
             varProperties.Width = vGridview.Columns(k).Width / 6
 
@@ -383,7 +451,7 @@ Public Class cExcelFree
             ColSetProperty(colXls2, varProperties)
             CellSetValue(varRowIni, colXls2, vGridview.Columns(k).HeaderText)
 
-            varProperties = New cExcelFree.CellProperties
+            varProperties = New cExcel.CellProperties
             varProperties.FontBold = True
             varProperties.BackColor = Color.FromArgb(189, 215, 238)
             CellSetProperty(varRowIni, colXls2, varProperties)

@@ -5,10 +5,10 @@ Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 
 Public Class cPIXSicoob
-    Private Shared ReadOnly _ApiURL As String = "https://api.sicoob.com.br/pix"
-    Private Shared ReadOnly _ClientId As String = "SEU_CLIENT_ID"
-    Private Shared ReadOnly _PFXPath As String = "CAMINHO_PARA_SEU_CERTIFICADO.pfx"
-    Private Shared ReadOnly _CertPassword As String = "SENHA_DO_CERTIFICADO"
+    Private Shared ReadOnly _ApiURL As String = Config_VeltaTia2("PIX.Sicoob.URL", "https://api.sicoob.com.br/pix")
+    Private Shared ReadOnly _ClientId As String = Config_VeltaTia2("PIX.Sicoob.ClientId", "SEU_CLIENT_ID")
+    Private Shared ReadOnly _PFXPath As String = Config_VeltaTia2("PIX.Sicoob.PFX", "CAMINHO_PARA_SEU_CERTIFICADO.pfx")
+    Private Shared ReadOnly _CertPassword As String = Config_VeltaTia2("PIX.Sicoob.SenhaPFX", "SENHA_DO_CERTIFICADO")
     Private Shared _ApiToken As String = Nothing
     Private Shared _TokenExpiration As DateTime
 

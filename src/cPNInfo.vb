@@ -5,7 +5,7 @@ Public Class cPNInfo
         Dim varResponseBody As String
         Dim objResponseBody As cJSon
         Dim varFields As String
-        objWS.URLWSDL = "http://info.servidor.example/PNInfo/MySqlIP"
+        objWS.URLWSDL = Config_VeltaTia2("PNInfo.URL", "http://info.servidor.example/PNInfo/MySqlIP")
         objWS.AddJSon("usuariokey", varUserKey)
         objWS.ConteudoBody = objWS.GetJSonStr
         varResponseBody = objWS.SendRequestPOST("application/json", 10000)

@@ -12,10 +12,10 @@ Public Class cPNSync2
         If cFormat.Rigth(varDir, 1) <> "/" Then varDir &= "/"
         cFile.Apaga_Arquivo(varDir & "PNSync2.exe")
         cFile.Apaga_Arquivo(varDir & "PNSync2.exe.config")
-        varUrlPNSync = "https://www.servidor.example/Downs/Programas/PNSync2/"
+        varUrlPNSync = Config_VeltaTia2("PNSync2.URL", "https://www.servidor.example/Downs/Programas/PNSync2/")
         objDown = New cDown
-        objDown.Web_Down(varUrlPNSync & "PNSync2.exe", varDir & "\PNSync2.exe", Nothing)
-        objDown.Web_Down(varUrlPNSync & "PNSync2.exe.config", varDir & "\PNSync2.exe.config", Nothing)
+        objDown.Web_Down(varUrlPNSync & "PNSync2.exe", varDir & "PNSync2.exe", Nothing)
+        objDown.Web_Down(varUrlPNSync & "PNSync2.exe.config", varDir & "PNSync2.exe.config", Nothing)
         cProcessos.Executa("PNSync2.exe", "")
         Return False
     End Function

@@ -52,6 +52,16 @@ Partial Public Class cSPED
             cUnidades.Add(varUnidade)
         End If
     End Sub
+    Private Sub AddE210(varC100 As cC100)
+        If varC100.ValorST = 0 Then Exit Sub
+        For Each vE210 As cE210 In cE210sped
+            If vE210.SiglaUF = varC100._UFEmitente Then
+                vE210.SaldoST = cFormat.Moeda(vE210.SaldoST + varC100.ValorST, "", -1)
+                Exit Sub
+            End If
+        Next
+        cE210sped.Add(New cE210 With {.SiglaUF = varC100._UFEmitente, .SaldoST = varC100.ValorST})
+    End Sub
     Private Function GetUnidade_Descricao(varCodigo As String) As String
         For i As Integer = 0 To cUnidades.Count - 1
             If cUnidades(i).Codigo = varCodigo Then

@@ -51,7 +51,7 @@ Partial Public Class cSPED
         varCNPJ = Format_CPFCNPJ(varCNPJ, False)
         Dim varTable As DataTable = vcADOCom.FillTable("spd_prodforn", "EmpresaCNPJ = '" & varCNPJ & "'")
         For i = 0 To varTable.Rows.Count - 1
-            Dim vRow As DataRow = varTable(i)
+            Dim vRow As DataRow = varTable.Rows(i)
             Dim vProdForn As New cProdForn
             vProdForn.CNPJ = vRow("FornecedorCNPJ")
             vProdForn.CodigoProdutoFornecedor = vRow("FornecedorCodigoProduto")

@@ -43,7 +43,7 @@ Partial Public Class cSPED
         varArq.Close()
     End Sub
 
-    Public Sub Gera_InventarioXLSXxxxxx(ByVal varArquivo As String)
+    Public Sub Gera_InventarioXLSX(ByVal varArquivo As String, Optional varArquivoMod As String = "", Optional varIncluirZerados As Integer = 1)
         If File.Exists(varArquivo) = False Then
             Exit Sub
         End If

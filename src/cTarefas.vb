@@ -93,7 +93,7 @@ Public Class cTarefas
         ' Grava_Atividade skips any activity whose ParentNode is "Add", meaning a card saved
         ' without an Id.
         vRow.ParentNode = varCartao.Id
-        vRow.Id = varCartao.UsuarioEdit
+        vRow.Id = ""
         vRow.UsuarioEdit = varCartao.UsuarioEdit
         vListAtividades.Add(vRow)
     End Sub
@@ -183,14 +183,12 @@ Public Class cTarefas
                     AtividadeAdd(vTarefa, "Cartao-Venc", "Alterou vencimento : " & cFormat.Data(vRow("PrevisaoTermino").ToString) & " -> " & vTarefa.PrevisaoTermino)
                 End If
                 vRow("PrevisaoTermino") = vTarefa.PrevisaoTermino
-            Else
-                vRow("PrevisaoTermino") = DBNull.Value
             End If
             If vRow("FilesKey").ToString = "" Then
                 ' The key is the 12-character DataInclusao format followed by GeraBigKeyString(25,
                 ' True). A key already set on the caller is kept, and a stored key is never
                 ' replaced.
-                If vTarefa.FilesKey = "" Then vTarefa.FilesKey = Format(CDate(vRow("DataInclusao").ToString), "yyyyMMddHHMM") & cFuncoes.GeraBigKeyString(25, True)
+                If vTarefa.FilesKey = "" Then vTarefa.FilesKey = Format(CDate(vRow("DataInclusao").ToString), "yyyyMMddHHmm") & cFuncoes.GeraBigKeyString(25, True)
                 vRow("FilesKey") = vTarefa.FilesKey
             End If
             ' The renumbering below tells this card apart from its neighbours by FilesKey, not by
@@ -311,7 +309,7 @@ Public Class cTarefas
         ' The always-true base lets every filter start with " and ".
         Dim vSQL As String = " ID <> '' "
         If Not IsNothing(vTarefa.Id) AndAlso vTarefa.Id <> "" Then vSQL = vSQL & " and ID = '" & SQLTexto(vTarefa.Id) & "' "
-        If Not IsNothing(vTarefa.Id_Referencia) AndAlso vTarefa.Id_Referencia <> "" Then vSQL = vSQL & " and Id_Externa = '" & SQLTexto(vTarefa.Id_Referencia) & "' "
+        If Not IsNothing(vTarefa.Id_Referencia) AndAlso vTarefa.Id_Referencia <> "" Then vSQL = vSQL & " and Id_Referencia = '" & SQLTexto(vTarefa.Id_Referencia) & "' "
         ' Fase and Titulo filter whenever they are not Nothing, so "" matches only empty columns.
         If Not IsNothing(vTarefa.Fase) Then vSQL = vSQL & " and Fase = '" & SQLTexto(vTarefa.Fase) & "' "
         If Not IsNothing(vTarefa.Titulo) Then vSQL = vSQL & " and Titulo = '" & SQLTexto(vTarefa.Titulo) & "' "

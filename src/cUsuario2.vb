@@ -11,6 +11,23 @@ Public Class cUsuario2
     Public vcLogado As Boolean = False
 
 
+    ' O usuário logado (vgUsuario) é lido pelas telas como .Id, .Codigo e .Nome
+    Public ReadOnly Property Id As String
+        Get
+            Return vcId
+        End Get
+    End Property
+    Public ReadOnly Property Codigo As String
+        Get
+            Return vcCodigo
+        End Get
+    End Property
+    Public ReadOnly Property Nome As String
+        Get
+            Return vcNome
+        End Get
+    End Property
+
     Public vcBancoDestino As String = ""
     Private vcBancoDados As cBancoDados, vcPermissoes As DataTable
     Private _vcEmpresaDestino As String = ""
@@ -111,7 +128,7 @@ Public Class cUsuario2
 
         varNomeTela = varNomeTela.Replace("'", "")
 
-        If vcPermissoes Is Nothing OrElse vcPermissoes.Rows.Count = 0 Then Return False
+        If vcPermissoes Is Nothing OrElse vcPermissoes.Columns.Count = 0 Then Return False
 
         Dim vFiltro As DataRow() = vcPermissoes.Select("Funcao = '" & varCodigoFuncao.Replace("'", "''") & "'")
         If vFiltro.Length > 0 Then Return CBool(vFiltro(0)("TipoAcesso").ToString)
@@ -149,6 +166,8 @@ Public Class cUsuario2
             varRowAcesso("Funcao") = varCodigoFuncao
             varRowAcesso("TipoAcesso") = varValorPadrao
             vcBancoDados.UpdateRow(Nothing)
+            AcessosRefresh()
+            Return CBool(varValorPadrao)
         End If
         Return False
     End Function
@@ -197,6 +216,7 @@ Public Class cUsuario2
             varRowAcesso("Funcao") = varCodigoFuncao
             varRowAcesso("TipoAcesso") = varValorPadrao
             vcBancoDados.UpdateRow(Nothing)
+            Return CBool(varValorPadrao)
         End If
         Return False
 

@@ -65,6 +65,25 @@ Public Class fBodyVendas
     End Sub
 
     Public Sub Atualiza_Geral()
+        Atualiza_Condicional()
+        Atualiza_ReceberVencidas()
+        ' The goals compare the day's sales: the conditional filter left on vConsVendas is undone first.
+        cCombobox.SetIndex(vConsVendas.cboTipo, "VEN")
+        vConsVendas.txtVendedor.Text = ""
+        vConsVendas.dtODataInicio.Value = Date.Today
+        vConsVendas.dtODataFinal.Value = Date.Today
+        vConsVendas.dtODataInicio.Checked = True
+        vConsVendas.dtODataFinal.Checked = True
+        Preenche_grdVendaMetas()
+        Label9.Visible = True
+        grdVendDiario.Visible = True
+        btnVender.Visible = True
+        Label5.Visible = True
+        Label1.Visible = True
+        Panel1.Visible = True
+        Label7.Visible = True
+        Label2.Visible = True
+        Panel2.Visible = True
     End Sub
 
     Private Sub btnAtualizar_Click(sender As Object, e As EventArgs) Handles btnAtualizar.Click

@@ -87,7 +87,7 @@ Partial Public Class fComprasAdd2
         varSQL = ""
         varSQL = varSQL & "Select * from clientes "
         varSQL = varSQL & varWhere
-        Dim mRow As DataRow = FindRow(varSQL)
+        Dim mRow As DataRow = vlADOCom.FindRow(varSQL)
 
         lblFornecedor.Text = mRow.Item("Nome").ToString
 
@@ -104,7 +104,8 @@ Partial Public Class fComprasAdd2
         Limpa_Tela()
     End Sub
     Private Sub lblChaveXml_Click(sender As Object, e As EventArgs) Handles lblChaveXml.Click
-        ' Only the digits of the access key are copied.
+        ' Only the digits of the access key are copied (none before an XML is read).
+        If Somente_Numero(lblChaveXml.Text, "") = "" Then Exit Sub
         Clipboard.SetText(Somente_Numero(lblChaveXml.Text, ""))
         ShowAlert("Chave copiada.", PNAlertType.Info, "")
     End Sub
@@ -144,7 +145,7 @@ Partial Public Class fComprasAdd2
         varSQL = "Select * from caixa_planocontas "
         varSQL = varSQL & varJoin
         varSQL = varSQL & varWhere
-        Dim mRow As DataRow = FindRow(varSQL)
+        Dim mRow As DataRow = vlADOCom.FindRow(varSQL)
         txtPlanoContas.Text = mRow.Item("Codigo").ToString
         lblPlanoContas.Text = mRow.Item("Descricao").ToString
     End Sub
@@ -160,7 +161,7 @@ Partial Public Class fComprasAdd2
         varSQL = "Select * from centrocusto "
         varSQL = varSQL & varJoin
         varSQL = varSQL & varWhere
-        Dim mRow As DataRow = FindRow(varSQL)
+        Dim mRow As DataRow = vlADOCom.FindRow(varSQL)
         txtCentroCusto.Text = mRow.Item("Codigo").ToString
         lblCentroCusto.Text = mRow.Item("Descricao").ToString
     End Sub
@@ -192,7 +193,7 @@ Partial Public Class fComprasAdd2
     Private Sub btnLPagar_Click(sender As Object, e As EventArgs) Handles btnLPagar.Click
         cForms.openChildForm(fContasPagar)
     End Sub
-    Private Sub Numericos_LostFocus(sender As Object, e As EventArgs)
+    Private Sub Numericos_LostFocus(sender As Object, e As EventArgs) Handles txtFrete.LostFocus2, txtDespesas.LostFocus2, txtDespesasST.LostFocus2
         Select Case sender.name
             ' Only the three cost fields trigger a recalculation when they lose focus.
             Case "txtFrete", "txtDespesas", "txtDespesasST"
@@ -247,7 +248,7 @@ Partial Public Class fComprasAdd2
             If grdProdutos.Rows(i).Cells("colbDescricao").FormattedValue = "" Then
                 Continue For
             End If
-            Calcula_SugestaoAnt(i)
+            mFPrecoVenda.Calcula_Sugestao(grdProdutos, i)
         Next
     End Sub
     Private Sub CalculaExtrasNF()
@@ -311,11 +312,11 @@ Partial Public Class fComprasAdd2
                 Continue For
             End If
             If grdProdutos.Rows(i).Cells("coltCST_ICMSXml").Style.ForeColor = Color.DarkGreen Then
-                ' This is the per-unit share for the line. Example: subtotal 200,00 × 0.05 /
-                ' quantity 10 = 1,00, so the unit cost becomes unit value + 1,00.
-                grdProdutos.Rows(i).Cells("coltpDespesaCC").Value = Moeda((grdProdutos.Rows(i).Cells("colbSubtotal").FormattedValue * varPUnitarioST) / grdProdutos.Rows(i).Cells("colbQtdTotal").FormattedValue, "", -1)
-                grdProdutos.Rows(i).Cells("coltCustoUnitario").Value = Moeda((grdProdutos.Rows(i).Cells("coltValorUnitario").FormattedValue * 1) + (grdProdutos.Rows(i).Cells("coltpDespesaCC").FormattedValue * 1), "", -1)
-                grdProdutos.Rows(i).Cells("coltpDespesaCC").Style.ForeColor = Color.DarkGreen
+                ' This is the line's share (Calcula_Sugestao divides it by the quantity). Example:
+                ' subtotal 200,00 × 0.05 = 10,00; over quantity 10 the unit cost becomes unit value + 1,00.
+                grdProdutos.Rows(i).Cells("colteDespesaST").Value = Moeda(grdProdutos.Rows(i).Cells("colbSubtotal").FormattedValue * varPUnitarioST, "", -1)
+                grdProdutos.Rows(i).Cells("colfCustoFinal").Value = Moeda((grdProdutos.Rows(i).Cells("colbValorUnitario").FormattedValue * 1) + (grdProdutos.Rows(i).Cells("colteDespesaST").FormattedValue / grdProdutos.Rows(i).Cells("colbQtdTotal").FormattedValue), "", -1)
+                grdProdutos.Rows(i).Cells("colteDespesaST").Style.ForeColor = Color.DarkGreen
             End If
         Next
         If txtDespesasST.Text = "0,00" Then txtDespesasST.Text = ""

@@ -143,7 +143,7 @@ Partial Public Class fConsultaProdutos
     End Function
     Private Function Config_Where() As String
         Dim sql As String
-        sql = "Where produtos.Id <> '' and Produtos.Ativo = '" & chkAtivo.Checked * (-1) & "' " & vWhere
+        sql = "Where produtos.Id <> '' and produtos.Ativo = '" & chkAtivo.Checked * (-1) & "' " & vWhere
         If txtDescricao.Text <> "" Then
             If cCombobox.GetValue(cboTipoFind) = "C" Then
                 Dim palavras = txtDescricao.Text.Split(" ")

@@ -1376,6 +1376,7 @@ Partial Class fConsultaProdutos
         '
         'cEstTotal
         '
+        Me.cEstTotal.DataPropertyName = "estoquetotal"
         DataGridViewCellStyle11.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
         Me.cEstTotal.DefaultCellStyle = DataGridViewCellStyle11
         Me.cEstTotal.HeaderText = "Estoque"

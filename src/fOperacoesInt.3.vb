@@ -76,7 +76,7 @@ Partial Public Class fOperacoesInt
                 End If
 ProcuraCB:
                 ' The recursive call passes the row explicitly so no extra row is inserted.
-                varCodigo = cBDEstoque.Produto_FindCB(vlADOCom, varCodigo)
+                varCodigo = cEstoque.Produto_FindCB(vlADOCom, varCodigo)
                 If varCodigo <> "" Then
                     Procura_Produto(varCodigo, varItemAtual)
                     Exit Sub

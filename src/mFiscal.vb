@@ -70,7 +70,7 @@ Module mFiscal
                         v.Descricao = Format(Now, "MM/yyyy") & "- Contigências encontradas : " & vQtdContAtu & "/" & vQtdContAtuReenvio & "  (PI2) Atu : " & Now
                         v.Fase = "kanban-andamento"
                     End If
-                    cTarefas.Grava_TarefaAsync(v, "https://tarefas.example/Tarefa/WSSalvar")
+                    cTarefas.Grava_TarefaAsync(v, Config_VeltaTia2("Tarefas.WSSalvar", "https://tarefas.example/Tarefa/WSSalvar"))
                 End If
             End If
         End If
@@ -90,7 +90,8 @@ Module mFiscal
         pNFe.NFeIDE.OperacaoPresencial = "1"
         're-transmite para SEFAZ - Com a tag OperacaoPresencial = "1.Presencial" na converssao de DFE para XML da o erro "347-NFCe - Codigo do municipio do fato gerador é diferente do Municipio do Emitente"
         Dim vInconsistencia As String = ""
-        If Not pNFe.Verifica_Dados(vInconsistencia, Nothing) Then Return False
+        ' A failed check still counts as an attempt, so an invalid invoice stops being resent after 10.
+        If Not pNFe.Verifica_Dados(vInconsistencia, Nothing) Then pNFe.Grava_AtualizacaoSefaz(vlADOCom) : Return False
         ' The folder must exist before the XML is written into it.
         Call cFile.MKDirSub("C:\PNXML", False)
         Dim docXMLSEFAZ As New XDocument
@@ -123,6 +124,21 @@ Module mFiscal
             vProcessandoContigencias = False
         End Try
     End Sub
+    Private vTimerFiscal As System.Windows.Forms.Timer
+    ''' <summary>
+    ''' Started by the main window: runs the contingency resend (and the RT2 homologation send) now and
+    ''' every varMinutos, showing the pending contingency count in varLabel.
+    ''' </summary>
+    Public Sub Inicia_ProcessosFiscais(varLabel As Control, Optional varMinutos As Integer = 5)
+        Dim vRotina As Action = Sub()
+                                    Processa_ContigenciasAsync(0, Sub(q) varLabel.Text = If(q > 0, "Contingências NFC-e: " & q, ""))
+                                    Processa_RT2HomologacaoAsync()
+                                End Sub
+        vTimerFiscal = New System.Windows.Forms.Timer With {.Interval = varMinutos * 60000}
+        AddHandler vTimerFiscal.Tick, Sub() vRotina()
+        vTimerFiscal.Start()
+        vRotina()
+    End Sub
     Public Async Sub Processa_RT2HomologacaoAsync()
         Await Task.Run(Sub() Processa_RT2Homologacao())
     End Sub
@@ -143,9 +159,9 @@ Module mFiscal
                         {
                         .vcEmpresaDados = vgEmpresaDados
                         }
-                    ' Only the first row is sent. With no rows, rw(0) throws and the Catch below
+                    ' Only the first row is sent. With no rows, rw.Rows(0) throws and the Catch below
                     ' ends the run without a log.
-                    pNFe = pNFe.DFe_LeBancoDados(vgADOComLoc, rw(0).Item("Id").ToString, "", "", "", True)
+                    pNFe = pNFe.DFe_LeBancoDados(vgADOComLoc, rw.Rows(0).Item("Id").ToString, "", "", "", True)
                     pNFe.vcEmpresaDados = vgEmpresaDados
                     pNFe.NFeEmitente = vgEmpresaDados
                     Dim vChave As String = Config_VeltaTia2("NFe-ChaveAcesso", "", False, False)
@@ -165,9 +181,9 @@ Module mFiscal
         'Envia DFeRT
         '-----------------------------------------------------------------------------------------------------
         Dim vENVINFINI As New NFe_VeltaTiaRT2(Nothing)
-        vENVINFINI.ConverteDFe2INI(varNFCe, "C:\PNXML\DFeRT.INI")
+        If Not vENVINFINI.ConverteDFe2INI(varNFCe, "C:\PNXML\DFeRT.INI") Then Return False
         varNFCe.Conector.Doc_CPFCNPJINI = varNFCe.NFeEmitente.CNPJ
-        varNFCe.Conector.Doc_ArquivoINI = cFile.ReadAll("C:\PNXML\dfert-IBSCBS.ini", Nothing)
+        varNFCe.Conector.Doc_ArquivoINI = cFile.ReadAll("C:\PNXML\DFeRT-IBSCBS.ini", Nothing)
         varNFCe.Conector.Envia_DFeRT2(Nothing)
         varNFCe.Grava_AtualizacaoSefazRT2(vgADOComLoc)
         Return True

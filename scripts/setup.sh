@@ -1,0 +1,30 @@
+#!/bin/bash
+# Installs what is missing (Mono, Xvfb, MariaDB, fonts, imagemagick), starts MariaDB, creates the DB user
+# lorletia/lorletia and the database lorletia with its schema (src/sql/schema.sql) if it is new.
+set -e
+cd "$(dirname "$0")/.."
+SUDO=""; [ "$(id -u)" -ne 0 ] && SUDO=sudo
+need=""
+command -v mono >/dev/null || need="$need mono-devel"
+command -v xvfb-run >/dev/null || need="$need xvfb"
+command -v mysqld_safe >/dev/null || need="$need mariadb-server"
+[ -d /usr/share/fonts/truetype/dejavu ] || need="$need fonts-dejavu-core"
+command -v import >/dev/null || need="$need imagemagick"
+if [ -n "$need" ]; then
+  $SUDO apt-get update && DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y $need
+fi
+command -v dotnet >/dev/null || { echo "The .NET SDK (dotnet) is needed to build: https://learn.microsoft.com/dotnet/core/install/linux-debian"; exit 1; }
+
+if ! mysqladmin ping -h127.0.0.1 --silent 2>/dev/null && ! $SUDO mysqladmin ping --silent 2>/dev/null; then
+  [ -d /var/lib/mysql/mysql ] || $SUDO mariadb-install-db --user=mysql --datadir=/var/lib/mysql >/dev/null
+  $SUDO mkdir -p /run/mysqld && $SUDO chown mysql:mysql /run/mysqld
+  ($SUDO mysqld_safe --bind-address=127.0.0.1 >/dev/null 2>&1 &)
+  for i in $(seq 60); do $SUDO mysqladmin ping --silent 2>/dev/null && break; sleep 1; done
+fi
+$SUDO mysql -uroot -e "CREATE USER IF NOT EXISTS 'lorletia'@'localhost' IDENTIFIED BY 'lorletia';
+  CREATE USER IF NOT EXISTS 'lorletia'@'127.0.0.1' IDENTIFIED BY 'lorletia';
+  GRANT ALL PRIVILEGES ON *.* TO 'lorletia'@'localhost'; GRANT ALL PRIVILEGES ON *.* TO 'lorletia'@'127.0.0.1';"
+if ! mysql -ulorletia -plorletia -h127.0.0.1 -e "use lorletia" 2>/dev/null; then
+  mysql -ulorletia -plorletia -h127.0.0.1 -e "CREATE DATABASE lorletia CHARACTER SET utf8mb4"
+  mysql -ulorletia -plorletia -h127.0.0.1 lorletia < src/sql/schema.sql
+fi

@@ -1,0 +1,12 @@
+#!/bin/bash
+# The start command: installs what is missing, starts MariaDB and the stand-ins, builds and starts Lorletia
+# (sign in with admin / admin). Without a display it runs under Xvfb.
+set -e
+cd "$(dirname "$0")/.."
+# The program builds paths as App_Path() & "\Pasta\arquivo": Mono maps the backslashes (and letter case) only with MONO_IOMAP (H5).
+export MONO_IOMAP=all
+scripts/setup.sh
+scripts/stubs.sh
+dotnet build src/Lorletia.vbproj -nologo -v q
+cd src/bin/Debug/net48
+if [ -n "$DISPLAY" ]; then exec mono Lorletia.exe; else exec xvfb-run -a -s "-screen 0 1366x768x24" mono Lorletia.exe; fi

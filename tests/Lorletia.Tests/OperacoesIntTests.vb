@@ -1,0 +1,418 @@
+Imports System.Reflection
+
+''' <summary>Issue 4: ponto de venda fOperacoesInt (venda, orçamento, pedido, condicional, pré-venda).</summary>
+<Collection("DB")>
+Public Class OperacoesIntTests
+    Private ReadOnly fx As DBFixture
+    Private Shared vPreparado As Boolean = False
+
+    Public Sub New(fx As DBFixture)
+        Me.fx = fx
+        If vPreparado Then Exit Sub
+        vPreparado = True
+        Environment.SetEnvironmentVariable("LORLETIA_IMPRESSORAS", IO.Path.Combine(IO.Path.GetTempPath(), "h5-impressoras"))
+        fx.Exec("Insert into produtos_ncm (codigo, Descricao) values ('84713012', 'Computadores portateis')")
+        fx.Exec("Insert into produtos (CodigoProduto, Descricao, UReferencia, CodigoBarras, Unidade, TipoItem, NCM_SH, Ativo, PrecoVenda, EstQuantidade_000001, estoquetotal, CSOSN) values " &
+                "('500001', 'Caneta azul', 'REF-CAN', '7895000000011', 'UN', '00', '84713012', '1', 10, 100, 100, '0102'), " &
+                "('500002', 'Queijo kg', '', '2500002', 'KG', '00', '84713012', '1', 10, 100, 100, '0102'), " &
+                "('500003', 'Kit escolar', '', '', 'UN', '05', '84713012', '1', 25, 0, 0, '0102'), " &
+                "('500004', 'Caderno', '', '', 'UN', '00', '84713012', '1', 20, 100, 100, '0102')")
+        fx.Exec("Insert into subprodutos (CodigoProduto, CodigoComponente, Quantidade) values ('500003', '500001', 2), ('500003', '500004', 1)")
+        fx.Exec("Insert into produtos_codbar (CodigoBarras, CodigoProduto) values ('7895000000999', '500004')")
+        fx.Exec("Insert into clientes (Codigo, Nome, CPF, Ativo, Telefone, Endereco, Numero, Bairro) values ('000501', 'Maria Souza', '529.982.247-25', '1', '5199990000', 'Rua A', '10', 'Centro')")
+        fx.Exec("Insert into usuarios (Codigo, Nome, Ativo, Vendedor) values ('051', 'Joao Vendedor', '1', '1')")
+    End Sub
+
+    Private Function Valor(varSQL As String) As Object
+        Return fx.Db.FillTable(varSQL).Rows(0)(0)
+    End Function
+
+    Private Function Estoque(varCodigo As String) As Decimal
+        Return CDec(Valor("Select EstQuantidade_000001 from produtos where CodigoProduto = '" & varCodigo & "'"))
+    End Function
+
+    Private Function Tela() As fOperacoesInt
+        Dim f As New fOperacoesInt
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Function Chama(f As Object, varMetodo As String, ParamArray varArgs() As Object) As Object
+        Return f.GetType.GetMethod(varMetodo, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, varArgs)
+    End Function
+
+    ''' <summary>Digita um texto numa célula da grade como o usuário (dispara CellEndEdit).</summary>
+    Private Sub Digita(f As fOperacoesInt, varLinha As Integer, varColuna As String, varTexto As String)
+        f.grdProdutos.CurrentCell = f.grdProdutos.Rows(varLinha).Cells(varColuna)
+        f.grdProdutos.BeginEdit(True)
+        f.grdProdutos.EditingControl.Text = varTexto
+        f.grdProdutos.EndEdit()
+    End Sub
+
+    ''' <summary>Lança um produto na primeira linha livre pelo código.</summary>
+    Private Sub Lanca(f As fOperacoesInt, varCodigo As String, Optional varQtd As String = "")
+        Dim vLinha As Integer = f.grdProdutos.Rows.Add()
+        If varQtd <> "" Then f.grdProdutos.Rows(vLinha).Cells("colbQuantidade").Value = varQtd
+        Digita(f, vLinha, "colbCodigoProduto", varCodigo)
+    End Sub
+
+    Private Function Celula(f As fOperacoesInt, varLinha As Integer, varColuna As String) As String
+        Return f.grdProdutos.Rows(varLinha).Cells(varColuna).FormattedValue.ToString
+    End Function
+
+    ''' <summary>Roda varAcao respondendo as janelas modais que ela abrir (botão Sim/Yes/OK); devolve o texto delas.</summary>
+    Private Function ComAviso(varAcao As Action, Optional varAntes As Action(Of Form) = Nothing) As String
+        Dim vTexto As String = ""
+        Dim vTimer As New Timer With {.Interval = 150}
+        AddHandler vTimer.Tick, Sub()
+                                    For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToList
+                                        If Not vForm.Modal Then Continue For
+                                        ' The message box keeps its text in a field of its own.
+                                        vTexto &= String.Join(" ", vForm.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) c.GetValue(vForm))) & " | "
+                                        If varAntes IsNot Nothing Then varAntes(vForm)
+                                        Dim vBotao = vForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes" Or b.Text.Replace("&", "") = "Sim" Or b.Text = "Autorizar")
+                                        If vBotao IsNot Nothing Then vBotao.PerformClick() Else vForm.Close()
+                                    Next
+                                End Sub
+        vTimer.Start()
+        varAcao()
+        vTimer.Stop()
+        vTimer.Dispose()
+        Return vTexto
+    End Function
+
+    ''' <summary>Pagamento já lançado para o total da tela (sem abrir fPagamentos).</summary>
+    Private Sub Paga(f As fOperacoesInt, varCodigo As String, varDescricao As String)
+        Lorletia.My.MyProject.Forms.fPagamentos.Limpa_Pagamentos()
+        Lorletia.My.MyProject.Forms.fPagamentos.varTotal = CDbl(f.lblTotalLiquido.Text)
+        Lorletia.My.MyProject.Forms.fPagamentos.Adiciona_Pagamento(varCodigo, varDescricao, f.lblTotalLiquido.Text, "")
+    End Sub
+
+    Private Function Grava(f As fOperacoesInt) As Boolean
+        Dim vOk As Boolean
+        ComAviso(Sub() vOk = Chama(f, "Grava_Registro"))
+        Return vOk
+    End Function
+
+    <Fact>
+    Public Sub AbreTelaComGradeEModoPreVenda()
+        Using f = Tela()
+            Assert.Equal("Pré-Venda", f.LblOperacao.Text)
+            Assert.Equal(29, f.grdProdutos.Columns.Count)
+            Assert.Equal("CodigoProduto", f.grdProdutos.Columns("colbCodigoProduto").DataPropertyName)
+            Assert.Equal({"Bobina", "A4"}, f.cboImpressora.Items.Cast(Of String).ToArray)
+            f.btnAOrcamento.PerformClick()
+            Assert.Equal("Orçamento", f.btnGravar.Text)
+            Assert.True(f.cboImpressora.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProdutoPorCodigoBarrasBalancaReferenciaEKit()
+        Using f = Tela()
+            Lanca(f, "500001")
+            Assert.Equal("Caneta azul", Celula(f, 0, "colbDescricao"))
+            Lanca(f, "7895000000999")
+            Assert.Equal("Caderno", Celula(f, 1, "colbDescricao"))
+            Lanca(f, "2500002015005")
+            Assert.Equal("Queijo kg", Celula(f, 2, "colbDescricao"))
+            Assert.Equal("1,500", Celula(f, 2, "colbQuantidade"))
+            Lanca(f, "REF-CAN")
+            Assert.Equal("500001", Celula(f, 3, "colbCodigoProduto"))
+            Lanca(f, "500003")
+            Assert.Equal("Caneta azul", Celula(f, 4, "colbDescricao"))
+            Assert.Equal("2", Celula(f, 4, "colbQuantidade"))
+            Assert.Equal("Caderno", Celula(f, 5, "colbDescricao"))
+            ' 10 + 20 + 15 + 10 + kit (2 x 10 + 20)
+            Assert.Equal("95,00", f.lblTotalLiquido.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CodigoVazioOuDesconhecidoNaoLancaProduto()
+        Using f = Tela()
+            Lanca(f, "500001")
+            Dim vAviso As String = ComAviso(Sub() Lanca(f, "999999"))
+            Assert.Contains("Produto não encontrado", vAviso)
+            Digita(f, 0, "colbCodigoProduto", "")
+            Assert.DoesNotContain(f.grdProdutos.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("colbDescricao").FormattedValue <> "")
+            Assert.Equal("0,00", f.lblTotalLiquido.Text)
+            Assert.False(Grava(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QuantidadePrecoDescontoESubtotal()
+        Using f = Tela()
+            Lanca(f, "500001")
+            Digita(f, 0, "colbQuantidade", "3")
+            Assert.Equal("30,00", Celula(f, 0, "colbSubtotal"))
+            Digita(f, 0, "colbDesconto", "10")
+            Assert.Equal("27,00", Celula(f, 0, "colbSubtotal"))
+            Digita(f, 0, "colbSubtotal", "24,00")
+            Assert.Equal("20,0", Celula(f, 0, "colbDesconto"))
+            Digita(f, 0, "colbValorUnitario", "12")
+            Assert.Equal("28,80", f.lblTotalLiquido.Text)
+            Assert.Equal("7,20", f.txtDescontoRS.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExcluiItemComConfirmacao()
+        Using f = Tela()
+            Lanca(f, "500001")
+            Lanca(f, "500004")
+            f.grdProdutos.CurrentCell = f.grdProdutos.Rows(0).Cells("colbDescricao")
+            ComAviso(Sub() f.btnExcluirProduto.PerformClick())
+            Assert.Equal("Caderno", Celula(f, 0, "colbDescricao"))
+            Assert.Equal("20,00", f.lblTotalLiquido.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VendedorEClienteEscolhidosClienteDesconhecidoRecusado()
+        Using f = Tela()
+            f.txtVendedor.Text = "51"
+            Chama(f, "Procura_Vendedor")
+            Assert.Equal("Joao Vendedor", f.lblVendedor.Text)
+            Lanca(f, "500001")
+            Assert.Equal("051", Celula(f, 0, "colbCodVendedor"))
+            f.txtCodigoCliente.Text = "501"
+            f.Procura_Cliente()
+            Assert.Equal("Maria Souza", f.lblCliente.Text)
+            Assert.Equal("529.982.247-25", f.txtCPF.Text)
+            f.txtCodigoCliente.Text = "777777"
+            Assert.Contains("Cliente não encontrado", ComAviso(Sub() f.Procura_Cliente()))
+            Assert.Equal("", f.lblCliente.Text)
+            Assert.Equal("", f.txtCodigoCliente.Text)
+            ' Condicional sem cliente não é gravado.
+            f.btnACondicional.PerformClick()
+            Lanca(f, "500001")
+            Assert.Contains("Informe o cliente", ComAviso(Sub() Chama(f, "Grava_Registro")))
+            Assert.Equal("", f.lblIdOp.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GravaCadaTipoDeOperacao()
+        Dim vEstoque As Decimal = Estoque("500004")
+        For Each vTipo In {New String() {"btnAVender", "VEN"}, New String() {"btnAOrcamento", "ORC"}, New String() {"btnACondicional", "CON"},
+                           New String() {"btnAPedido", "PED"}, New String() {"btnAPreVenda", "PRE"}}
+            Using f = Tela()
+                CType(f.Controls.Find(vTipo(0), True)(0), Button).PerformClick()
+                f.txtCodigoCliente.Text = "000501"
+                f.Procura_Cliente()
+                Lanca(f, "500004", "2")
+                If vTipo(1) = "VEN" Then Paga(f, "01", "Dinheiro")
+                Assert.True(Grava(f), vTipo(1))
+                Assert.True(f.LblGravado.Visible)
+                Assert.False(f.btnGravar.Enabled)
+                Dim vId As String = f.lblIdOp.Text
+                Assert.Equal(vTipo(1), Valor("Select CodigoTipoOp from opinternac where Id = " & vId))
+                Assert.Equal(40D, CDec(Valor("Select TotalLiquido from opinternac where Id = " & vId)))
+                Assert.Equal(2D, CDec(Valor("Select Quantidade from opinternai where Id_Referencia = 'OPC-" & vId & "'")))
+                If vTipo(1) = "VEN" Then
+                    Assert.Equal(40D, CDec(Valor("Select Valor from pagamentos where Id_Referencia = 'OPC-" & vId & "'")))
+                    Assert.Equal(40D, CDec(Valor("Select Valor from caixa_demonstrativo where Id_Referencia = 'OPC-" & vId & "'")))
+                End If
+            End Using
+        Next
+        ' Venda e condicional tiram do estoque; os demais não.
+        Assert.Equal(vEstoque - 4, Estoque("500004"))
+    End Sub
+
+    Private Function GravaOperacao(varBotao As String, varCodigo As String, varQtd As String, Optional varPagamento As String = "") As String
+        Using f = Tela()
+            CType(f.Controls.Find(varBotao, True)(0), Button).PerformClick()
+            f.txtCodigoCliente.Text = "000501"
+            f.Procura_Cliente()
+            Lanca(f, varCodigo, varQtd)
+            If varPagamento <> "" Then Paga(f, varPagamento, "Pagamento")
+            Assert.True(Grava(f))
+            Return f.lblIdOp.Text
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub CarregaOperacaoGravadaEOrcamentoVencido()
+        Dim vId As String = GravaOperacao("btnAOrcamento", "500001", "4")
+        fx.Exec("Update opinternac set DataOperacao = '2020-01-01' where Id = " & vId)
+        Using f = Tela()
+            f.lblIdOp.Text = vId
+            f.Procura_Operacao()
+            Assert.Equal("Orçamento", f.LblOperacao.Text)
+            Assert.Equal("Maria Souza", f.lblCliente.Text)
+            Assert.Equal("Caneta azul", Celula(f, 0, "colbDescricao"))
+            Assert.Equal("40,00", f.lblTotalLiquido.Text)
+            Assert.True(f.grdProdutos.Columns("colbCodigoProduto").ReadOnly)
+            Assert.True(f.btnAtualizar.Visible)
+            Assert.True(f.LblVencido.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FaturaCondicionalComDevolucao()
+        Dim vEstoque As Decimal = Estoque("500001")
+        Dim vId As String = GravaOperacao("btnACondicional", "500001", "5")
+        Assert.Equal(vEstoque - 5, Estoque("500001"))
+        Using f = Tela()
+            f.lblIdOp.Text = vId
+            f.Procura_Operacao()
+            Assert.True(f.btnFaturar.Visible)
+            Digita(f, 0, "colDigRetorno", "2")
+            Assert.Equal("3", Celula(f, 0, "colbRetorno"))
+            ComAviso(Sub() f.btnFaturar.PerformClick())
+            Assert.Equal("Venda", f.LblOperacao.Text)
+            Assert.Equal(vId, f.lblIDCondicional.Text)
+            Assert.Equal("3", Celula(f, 0, "colbQuantidade"))
+            Assert.Equal("30,00", f.lblTotalLiquido.Text)
+            Paga(f, "01", "Dinheiro")
+            ComAviso(Sub() f.btnGravar.PerformClick())
+            Assert.NotEqual(vId, f.lblIdOp.Text)
+        End Using
+        Assert.Equal("0", Valor("Select Situacao from opinternac where Id = " & vId))
+        Assert.Equal(2D, CDec(Valor("Select RetornoGravado from opinternai where Id_Referencia = 'OPC-" & vId & "'")))
+        ' Saem 5, voltam 5 com o estorno do condicional e saem 3 com a venda.
+        Assert.Equal(vEstoque - 3, Estoque("500001"))
+    End Sub
+
+    <Fact>
+    Public Sub EntregaPedidoViraVenda()
+        Dim vEstoque As Decimal = Estoque("500004")
+        Dim vId As String = GravaOperacao("btnAPedido", "500004", "1")
+        Assert.Equal(vEstoque, Estoque("500004"))
+        Using f = Tela()
+            f.lblIdOp.Text = vId
+            f.Procura_Operacao()
+            Assert.True(f.btnEntregar.Visible)
+            Paga(f, "17", "PIX")
+            ComAviso(Sub() f.btnEntregar.PerformClick())
+            Assert.Equal("Venda", f.LblOperacao.Text)
+        End Using
+        Assert.Equal("VEN", Valor("Select CodigoTipoOp from opinternac where Id = " & vId))
+        Assert.Equal(vEstoque - 1, Estoque("500004"))
+        Assert.Equal("17", Valor("Select TipoPagamento from pagamentos where Id_Referencia = 'OPC-" & vId & "'"))
+    End Sub
+
+    <Fact>
+    Public Sub EstornaVendaDevolveEstoqueERemoveReceber()
+        Dim vEstoque As Decimal = Estoque("500001")
+        Dim vId As String = GravaOperacao("btnAVender", "500001", "2", "05")
+        Assert.Equal(20D, CDec(Valor("Select ValorParcela from contas_rp where Id_Referencia = 'OPC-" & vId & "'")))
+        Using f = Tela()
+            f.lblIdOp.Text = vId
+            f.Procura_Operacao()
+            ComAviso(Sub() f.btnEstorno.PerformClick())
+            Assert.Equal("Pré-Venda", f.LblOperacao.Text)
+            Assert.Equal("", f.lblIdOp.Text)
+        End Using
+        Assert.Equal("0", Valor("Select Situacao from opinternac where Id = " & vId))
+        Assert.Equal(0L, CLng(Valor("Select count(*) from contas_rp where Id_Referencia = 'OPC-" & vId & "'")))
+        Assert.Equal(vEstoque, Estoque("500001"))
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeOrcamentoEmPDFEPreVendaNaImpressora()
+        Config_VeltaTia2("ImpressoraPadrao-48", "Bobina01", True, True)
+        Dim vPasta As String = IO.Path.Combine(VeltaTia.Veltatia_PDF_Form.Pasta_Impressoras(), "Bobina01")
+        If IO.Directory.Exists(vPasta) Then IO.Directory.Delete(vPasta, True)
+        Using f = Tela()
+            f.btnAOrcamento.PerformClick()
+            f.cboImpressora.SelectedItem = "A4"
+            Lanca(f, "500001", "2")
+            ComAviso(Sub() f.btnImprimir.PerformClick())
+            Assert.Equal("Impressão finalizada.", f.lblStatus.Text)
+            Dim vPDF As String = IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "PDF"), "PDF3-Orcamento-A4-*.pdf").OrderBy(Function(a) IO.File.GetLastWriteTime(a)).Last
+            Assert.StartsWith("%PDF", IO.File.ReadAllText(vPDF).Substring(0, 4))
+            Assert.Contains("Caneta azul", IO.File.ReadAllText(IO.Path.ChangeExtension(vPDF, ".html")))
+
+            f.btnAPreVenda.PerformClick()
+            Lanca(f, "500004")
+            ComAviso(Sub() f.btnImprimir.PerformClick())
+        End Using
+        Assert.Single(IO.Directory.GetFiles(vPasta, "*PDF3-PreVenda-48*.pdf"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportaGradeParaExcel()
+        Using f = Tela()
+            Lanca(f, "500001")
+            Dim vAntes As Integer = If(IO.Directory.Exists(IO.Path.Combine(App_Path(), "XLSX")), IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "XLSX")).Length, 0)
+            ' Opening the sheet afterwards needs a viewer (xdg-open); the sheet is made before.
+            ComAviso(Sub() f.btnAExcel.PerformClick())
+            Assert.Equal(vAntes + 1, IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "XLSX"), "OI-*.xlsx").Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DescontoAcimaDoMaximoPedeAutorizacao()
+        Using f = Tela()
+            Lanca(f, "500001")
+            Digita(f, 0, "colbDesconto", "15")
+            Assert.Contains("Desconto acima do máximo", ComAviso(Sub() Chama(f, "Grava_Registro")))
+            Assert.Equal("", f.lblIdOp.Text)
+            ComAviso(Sub() f.chkDesconto.Checked = True,
+                     Sub(m)
+                         If TypeOf m Is fUsuarioLogon Then
+                             CType(m, fUsuarioLogon).txtUsuario.Text = "admin"
+                             CType(m, fUsuarioLogon).txtSenha.Text = "admin"
+                         End If
+                     End Sub)
+            Assert.True(f.chkDesconto.Checked)
+            Assert.Equal("Desconto autorizado", f.chkDesconto.Text)
+            Assert.True(Grava(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContasDoClienteSegundaTelaECheckOut()
+        Dim vId As String = GravaOperacao("btnAVender", "500004", "1", "05")
+        Using f = Tela()
+            f.txtCodigoCliente.Text = "000501"
+            f.Procura_Cliente()
+            f.btnContas.PerformClick()
+            Assert.Equal("Maria Souza", Lorletia.My.MyProject.Forms.fContasReceber.lblCliente.Text)
+            Assert.Contains(Lorletia.My.MyProject.Forms.fContasReceber.grdContas.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("Documento").FormattedValue = "OPC-" & vId)
+
+            f.btnFlutuar.PerformClick()
+            Dim vSegunda As fOperacoesInt = f.GetType.GetField("varNovaTela", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+            Assert.Equal("02", vSegunda.lblTela.Text)
+            Assert.False(vSegunda.btnFlutuar.Visible)
+
+            Lanca(f, "500001")
+            f.btnMax.PerformClick()
+            Assert.Equal("1", Config_VeltaTia2("Venda-CheckOut", "0", True))
+            Assert.True(f.pnlSubtotal.Visible)
+            Assert.Equal("10,00", f.lblTotalCheckOut.Text)
+            Config_VeltaTia2("Venda-CheckOut", "0", True, True)
+            vSegunda.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BotaoNFCeGravaVendaEDFe()
+        Using f = Tela()
+            f.btnAVender.PerformClick()
+            Assert.Equal("NFC-e", f.btnImprimir.Text)
+            Lanca(f, "500004")
+            f.txtObservacao.Text = "TESTE"
+            Paga(f, "01", "Dinheiro")
+            Dim vAviso As String = ComAviso(Sub() f.btnImprimir.PerformClick())
+            Assert.Contains("Modo TESTE", vAviso)
+        End Using
+        Dim vId As String = Valor("Select Max(Id) from opinternac where CodigoTipoOp = 'VEN'").ToString
+        Assert.Equal(1L, CLng(Valor("Select count(*) from dfec where Id_Referencia = 'OPC-" & vId & "'")))
+    End Sub
+
+    <Fact>
+    Public Sub TEFAdministrativoImprimeComprovante()
+        Config_VeltaTia2("ImpressoraPadrao-48", "BobinaTEF", True, True)
+        Dim vPasta As String = IO.Path.Combine(VeltaTia.Veltatia_PDF_Form.Pasta_Impressoras(), "BobinaTEF")
+        If IO.Directory.Exists(vPasta) Then IO.Directory.Delete(vPasta, True)
+        Using f = Tela()
+            ComAviso(Sub() f.btnTEFAdmin.PerformClick())
+        End Using
+        Assert.Single(IO.Directory.GetFiles(vPasta, "*.pdf"))
+    End Sub
+
+End Class
