@@ -191,7 +191,7 @@ Partial Public Class NFe_VeltaTiaRT2
                 produto.ICMS.vICMSEfet = CDec(cFormat.Moeda(CStr(produto.vProd * 17 / 100), "", -1))
             End If
         Next
-        ' This fixed path feeds IncluiIBSCBSArqINI, whose output is c:\pnxml\enviar3-IBSCBS.ini.
+        ' This fixed path feeds IncluiIBSCBSArqINI, whose output is C:\PNXML\Enviar3-IBSCBS.ini.
         nfe.GravaArqINI("C:\PNXML\Enviar3.ini")
         nfe.IncluiIBSCBSArqINI("C:\PNXML\Enviar3.ini", True, "")
     End Sub

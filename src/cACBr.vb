@@ -1144,8 +1144,8 @@ Public Class cACBr
     ''' commas, and item money values also pass through cFormat.Moeda. Emission time goes under
     ''' dhEmi and purpose under finNFe. Emitter keys use the XML names (xNome, xLgr, nro, cMun).
     ''' cBenef is added. Fatura and duplicatas are read under cobr, nDup comes from the XML when
-    ''' present, and infCpl is always written under its own name. The INI path, required fields and
-    ''' failure handling follow the same rules.
+    ''' present, and infCpl is always written under its own name. The INI keeps the source's path,
+    ''' case included, with .ini; required fields and failure handling follow the same rules.
     ''' </summary>
     Public Function ConverteXMLMig2INIACBr(varXMLOrigem As String) As String
         Dim Mylinha As String = File.ReadAllText(varXMLOrigem)

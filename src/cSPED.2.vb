@@ -79,6 +79,8 @@ Partial Public Class cSPED
 
                     vEmitente.InscricaoEstadual = x.NFeEmitente.InscricaoEstadual
                     vEmitente.RazaoSocial = x.NFeEmitente.Nome
+                    ' On own-issued notes the participant is the recipient, not the company itself.
+                    cC100.CodigoParticipante = cFormat.Somente_Numero(x.NFeDestinatario.CPF, "")
 
                 Else
                     cC100.Emitente = "1"
@@ -106,6 +108,16 @@ Partial Public Class cSPED
                 cParticipante.Logradouro = x.NFeEmitente.End_Rua
                 cParticipante.Numero = cFormat.Somente_Numero(x.NFeEmitente.End_Numero, "")
                 cParticipante.Bairro = x.NFeEmitente.End_Bairro
+                If cC100.Emitente = "0" Then
+                    cParticipante.CodigoParticipante = cC100.CodigoParticipante
+                    cParticipante.Nome = x.NFeDestinatario.Nome
+                    cParticipante.CNPJ = cC100.CodigoParticipante
+                    cParticipante.InscricaoEstadual = cFormat.Somente_Numero(x.NFeDestinatario.InscricaoEstadual, "")
+                    cParticipante.CodigoMunicipio = x.NFeDestinatario.CodigoMunicipio
+                    cParticipante.Logradouro = x.NFeDestinatario.Logradouro
+                    cParticipante.Numero = cFormat.Somente_Numero(x.NFeDestinatario.Numero, "")
+                    cParticipante.Bairro = x.NFeDestinatario.Bairro
+                End If
 
                 ' The participant is flagged for use on third-party notes, or on own model 55
                 ' notes with TipoES "1".
@@ -293,12 +305,12 @@ Partial Public Class cSPED
                     Else
                         ' Unmatched products go to a sibling log, semicolons removed from the
                         ' description so fields stay split. Example: "sped.txt" logs to
-                        ' "SPED-(ProdForn).TXT", since the path is uppercased first.
+                        ' "sped-(ProdForn).TXT", since the extension is matched in any case.
                         If cC170._CodigoInterno = "" Then
 
                             If cC170._CodigoInterno = "" Then
                                 Dim varArquivo = varArquivoSPED
-                                varArquivo = varArquivo.ToUpper.Replace(".TXT", "-(ProdForn).TXT")
+                                varArquivo = Replace(varArquivo, ".TXT", "-(ProdForn).TXT", Compare:=CompareMethod.Text)
                                 Dim TextoLog = "Relacionamento não encontrado ; " & cC170._Id & " ; " & cC100.CodigoParticipante & " ; " & x.NFeEmitente.Nome & " ; " & cC170.CodigoProdutoFornecedor & " ; " & cC170._Descricao.Replace(";", "")
                                 cAvisosErros.Add(TextoLog)
                                 cFile.GravaTXT(varArquivo, TextoLog, False, False)

@@ -232,7 +232,7 @@ Partial Public Class cSPED
                 ' The lookup runs against cProdutos, so an H010 line has to come after the 0200
                 ' line it refers to.
                 Dim vProdPos As Integer = GetProdutoIndex(vCampos(2), "", "", "")
-                If Not IsNothing(vProdPos) Then
+                If vProdPos >= 0 Then
                     cProdutos(vProdPos).Estoque = vCampos(4)
                     cProdutos(vProdPos).Custo = vCampos(5)
                 Else
@@ -319,7 +319,7 @@ Partial Public Class cSPED
                 Dim vRow As DataRow = vcADOCom.FindRow("spd_inventarios", "+")
                 vRow("Situacao") = "P"
                 vRow("EmpresaCNPJ") = vEmitente.CNPJ
-                vRow("DataInventario") = "31/12/2021"
+                vRow("DataInventario") = vDataReferencia
                 vRow("CodigoProduto") = vProduto.CodigoInterno
                 vRow("CodigoBarras") = vProduto.CodigoBarras
                 vRow("CST") = vProduto.CST
@@ -336,7 +336,7 @@ Partial Public Class cSPED
                     .vTipoES = "I"
                     .vEmpresaOrigem = vEmitente.CNPJ
                     .vEmpresaDestino = ""
-                    .vDataMovimento = "31/12/2021"
+                    .vDataMovimento = vDataReferencia
                     .vCFOP = ""
                     .vCodProd = vProduto.CodigoInterno
                     .vChaveDFe = ""
@@ -445,7 +445,7 @@ Partial Public Class cSPED
 
                 ' Coloca o preço no Produto do SPED, se já existe
                 Dim vProd As Integer = GetProdutoIndex(vProduto.CodigoInterno, "", "", "")
-                If vProd > 0 Then
+                If vProd >= 0 Then
                     cProdutos(vProd).PrecoVenda = vProduto.PrecoVenda
                 End If
 

@@ -156,7 +156,7 @@ Partial Public Class cSPED
 
 								tRowNovo("Situacao") = "P"
 
-								tRowNovo("TipoOperacao") = vTipoDFe
+								tRowNovo("TipoOperacao") = If(vTipoOperacao <> "", vTipoOperacao, vTipoDFe)
 								tRowNovo("TipoEF") = varEntradaSaida
 
 								tRowNovo("DataMovimento") = varDataCompetencia

@@ -121,9 +121,9 @@ Partial Public Class cSPED
 
 
         Dim vCont As Integer = 0
-        ' Counts the body pages at 50 products each. For example, 120 products gives 69, then 19,
-        ' then -31, so vLinhaNoPDF = 3.
-        vCont = cProdutos.Count - 1
+        ' Counts the body pages at 50 products each. For example, 120 products gives 70, then 20,
+        ' then -30, so vLinhaNoPDF = 3; 51 products give 2 pages.
+        vCont = cProdutos.Count
         vCont -= vLinhasPorFolha
 
         Do While vCont > 0
@@ -412,13 +412,13 @@ principal:
         Loop
 
         Dim vVersaoLVC As String = "013"
-        ' Years not listed here get "013".
+        ' Years before 2020 get "013"; from 2025 on the version follows the year (2026 gives "020").
         If vDataReferencia.Year = 2020 Then vVersaoLVC = "014"
         If vDataReferencia.Year = 2021 Then vVersaoLVC = "015"
         If vDataReferencia.Year = 2022 Then vVersaoLVC = "016"
         If vDataReferencia.Year = 2023 Then vVersaoLVC = "017"
         If vDataReferencia.Year = 2024 Then vVersaoLVC = "018"
-        If vDataReferencia.Year = 2025 Then vVersaoLVC = "019"
+        If vDataReferencia.Year >= 2025 Then vVersaoLVC = Format(vDataReferencia.Year - 2006, "000")
 
         varArqTXT.WriteLine("|0000|" & vVersaoLVC & "|0|" & vDataIni & "|" & vDataFin & "|" & cFormat.ASCII_Puro(vEmitente.RazaoSocial) & "|" & cFormat.Somente_Numero(vEmitente.CNPJ, "") & "||RS|" & cFormat.Somente_Numero(vEmitente.InscricaoEstadual, "") & "|" & vEmitente.CodigoMunicipio & "|||A|1|")
         varArqTXT.WriteLine("|0001|0|")
@@ -584,7 +584,7 @@ principal:
 
         ' E116 is written only when there is ICMS to pay, and it adds one line to the E990 count.
         If varAux1 > 0 Then
-            varLinha = "|E116|000|" & varAux1 & "|" & varE116 & "|0285|||||032015|"
+            varLinha = "|E116|000|" & varAux1 & "|" & varE116 & "|0285|||||" & Format(vDataReferencia, "MMyyyy") & "|"
             varArqTXT.Write(varLinha & vbNewLine)
             varT0999 += 1
             varAux4 += 1

@@ -308,8 +308,10 @@ Partial Public Class cSPED
         varLinha = "|9900|0001|1|"
         varArqTXT.Write(varLinha + vbCrLf)
 
-        varLinha = "|9900|0005|1|"
-        varArqTXT.Write(varLinha + vbCrLf)
+        If vcTipoSPED = TipoSPED.PVA Then
+            varLinha = "|9900|0005|1|"
+            varArqTXT.Write(varLinha + vbCrLf)
+        End If
 
         varLinha = "|9900|0100|1|"
         varArqTXT.Write(varLinha + vbCrLf)
@@ -340,8 +342,10 @@ Partial Public Class cSPED
         varArqTXT.Write(varLinha + vbCrLf)
         varLinha = "|9900|1001|1|"
         varArqTXT.Write(varLinha + vbCrLf)
-        varLinha = "|9900|1010|1|"
-        varArqTXT.Write(varLinha + vbCrLf)
+        If vcTipoSPED = TipoSPED.PVA Then
+            varLinha = "|9900|1010|1|"
+            varArqTXT.Write(varLinha + vbCrLf)
+        End If
         If vcTipoSPED = TipoSPED.PC Then
             If vGerarC180C185 = True Then
                 varLinha = "|9900|1250|1|"
@@ -361,15 +365,17 @@ Partial Public Class cSPED
         varArqTXT.Write(varLinha + vbCrLf)
         varLinha = "|9900|9999|1|"
         varArqTXT.Write(varLinha + vbCrLf)
-        varLinha = "|9900|B001|" & "1" & "|"
-        varArqTXT.Write(varLinha + vbCrLf)
-        varLinha = "|9900|B990|" & "1" & "|"
-        varArqTXT.Write(varLinha + vbCrLf)
+        If vcTipoSPED = TipoSPED.PVA Then
+            varLinha = "|9900|B001|" & "1" & "|"
+            varArqTXT.Write(varLinha + vbCrLf)
+            varLinha = "|9900|B990|" & "1" & "|"
+            varArqTXT.Write(varLinha + vbCrLf)
+        End If
         varLinha = "|9900|C001|1|"
         varArqTXT.Write(varLinha + vbCrLf)
 
         If vcTipoSPED = TipoSPED.PC Then
-            ' C010 and C175 reuse the C100 count.
+            ' C010 reuses the C100 count.
             varLinha = "|9900|C010|" & varTC100 & "|"
             varArqTXT.Write(varLinha + vbCrLf)
         End If
@@ -382,7 +388,7 @@ Partial Public Class cSPED
 
 
         If vcTipoSPED = TipoSPED.PC Then
-            varLinha = "|9900|C175|" & varTC100 & "|"
+            varLinha = "|9900|C175|" & varTC175 & "|"
             varArqTXT.Write(varLinha + vbCrLf)
         End If
 
@@ -405,6 +411,8 @@ Partial Public Class cSPED
         varLinha = "|9900|D990|" & "1" & "|"
         varArqTXT.Write(varLinha + vbCrLf)
 
+        ' Blocks E, G, H and K are written only in the PVA file.
+        If vcTipoSPED = TipoSPED.PVA Then
         varLinha = "|9900|E001|1|"
         varArqTXT.Write(varLinha + vbCrLf)
         varLinha = "|9900|E100|" & "1" & "|"
@@ -437,6 +445,7 @@ Partial Public Class cSPED
 
         varLinha = "|9900|E990|" & "1" & "|"
         varArqTXT.Write(varLinha + vbCrLf)
+        End If
 
 
         If vcTipoSPED = TipoSPED.PC Then
@@ -447,6 +456,7 @@ Partial Public Class cSPED
             varArqTXT.Write(varLinha + vbCrLf)
         End If
 
+        If vcTipoSPED = TipoSPED.PVA Then
         varLinha = "|9900|G001|" & "1" & "|"
         varArqTXT.Write(varLinha + vbCrLf)
         varLinha = "|9900|G990|" & "1" & "|"
@@ -462,6 +472,7 @@ Partial Public Class cSPED
         varArqTXT.Write(varLinha + vbCrLf)
         varLinha = "|9900|H990|" & "1" & "|"
         varArqTXT.Write(varLinha + vbCrLf)
+        End If
 
         If vcTipoSPED = TipoSPED.PC Then
             varLinha = "|9900|I001|" & "1" & "|"
@@ -470,10 +481,12 @@ Partial Public Class cSPED
             varArqTXT.Write(varLinha + vbCrLf)
         End If
 
+        If vcTipoSPED = TipoSPED.PVA Then
         varLinha = "|9900|K001|" & "1" & "|"
         varArqTXT.Write(varLinha + vbCrLf)
         varLinha = "|9900|K990|" & "1" & "|"
         varArqTXT.Write(varLinha + vbCrLf)
+        End If
 
         If vcTipoSPED = TipoSPED.PC Then
             varLinha = "|9900|M001|1|"
@@ -507,15 +520,15 @@ Partial Public Class cSPED
             varLinha = "|9900|M990|1|"
             varArqTXT.Write(varLinha + vbCrLf)
 
-            ' PC adds a flat 20 to varTotGeral, whichever M lines were actually written above.
-            varTotGeral += 20
+            ' PC writes 17 9900 lines of its own (0110, 0140, 0500, C010, C175, F, I and M) in place
+            ' of the 17 PVA-only ones (0005, 1010, B, E, G, H and K), so varTotGeral stays as it is.
         End If
 
         varLinha = "|9900|9900|" & varTotGeral & "|"
         varArqTXT.Write(varLinha + vbCrLf)
 
-        ' For PVA, 9990 is varTotGeral plus 9001, 9990 and 9999. For example, 37 gives 40.
-        If vcTipoSPED = TipoSPED.PVA Then varTotGeral += 3
+        ' 9990 is varTotGeral plus 9001, 9990 and 9999. For example, 37 gives 40.
+        varTotGeral += 3
         varLinha = "|9990|" & varTotGeral & "|"
         varArqTXT.Write(varLinha + vbCrLf)
 
@@ -533,9 +546,8 @@ Partial Public Class cSPED
     ''' </summary>
     Public Sub Exporta_Chaves(vArquivo As String, varTipo As String)
         Dim nArquivo As StreamWriter
-        ' Replace is case-sensitive. A path ending in ".txt" is left unchanged, and
-        ' File.CreateText then overwrites that same file.
-        vArquivo = vArquivo.Replace(".TXT", "-LOG.TXT")
+        ' The extension is matched in any case, so "sped.txt" gives "sped-LOG.TXT".
+        vArquivo = Replace(vArquivo, ".TXT", "-LOG.TXT", Compare:=CompareMethod.Text)
         nArquivo = File.CreateText(vArquivo)
 
         If varTipo = "List" Then
@@ -569,8 +581,8 @@ Partial Public Class cSPED
         If varMsgSemAvisos = False And cAvisosErros.Count = 0 Then Exit Sub
         cFile.MKDirSub(vArquivo, False)
         Dim nArquivo As StreamWriter
-        ' The whole path is upper-cased first, so ".txt" is matched as well as ".TXT".
-        vArquivo = vArquivo.ToUpper.Replace(".TXT", "-(LOG).TXT")
+        ' The extension is matched in any case, so ".txt" is matched as well as ".TXT".
+        vArquivo = Replace(vArquivo, ".TXT", "-(LOG).TXT", Compare:=CompareMethod.Text)
         nArquivo = File.CreateText(vArquivo)
         If cAvisosErros.Count = 0 Then nArquivo.Write("Sem erros ou avisos." + vbCrLf)
 

@@ -4,9 +4,8 @@ Partial Public Class cSPED
 
     Public Sub Exporta_C100(ByVal vArquivo As String)
         cFile.MKDirSub(vArquivo, False)
-        ' The path is upper-cased first so ".txt" in any case gets the suffix. The whole path ends
-        ' up in upper case.
-        vArquivo = vArquivo.ToUpper.Replace(".TXT", "-(c100).TXT")
+        ' The extension is matched in any case, so ".txt" in any case gets the suffix.
+        vArquivo = Replace(vArquivo, ".TXT", "-(c100).TXT", Compare:=CompareMethod.Text)
 
         Dim varArq As StreamWriter = File.CreateText(vArquivo)
         ' An empty list still produces a file, with a single placeholder line.

@@ -216,8 +216,8 @@ Partial Public Class cSPED
     End Function
     Public Function Seleciona_XMLs(vPath As String) As Boolean
         If Directory.Exists(vPath) = False Then Return False
-        ' Runs only while cChavesList is empty. Otherwise nothing is moved and False is returned.
-        If Me.cChavesList.Count > 0 Then Return False
+        ' Runs only when cChavesList has keys to match. With an empty list nothing is moved and False is returned.
+        If Me.cChavesList.Count = 0 Then Return False
         Dim varD As New System.IO.DirectoryInfo(vPath)
         Dim varFiles() As System.IO.FileInfo
         varFiles = varD.GetFiles("*.xml")
@@ -250,7 +250,7 @@ Partial Public Class cSPED
                             Exit For
                         End If
                     Next
-                    Rename(vFile.FullName, vPath & "\Negativos\" & vFile.Name)
+                    If File.Exists(vFile.FullName) Then Rename(vFile.FullName, vPath & "\Negativos\" & vFile.Name)
                 End If
             Else
                 Rename(vFile.FullName, vPath & "\Negativos\" & vFile.Name)

@@ -3,6 +3,12 @@ Imports MySql.Data.MySqlClient
 Partial Public Class fConsultaProdutos
     Inherits System.Windows.Forms.Form
 
+    ' Aberta dentro da janela principal (cForms.openChildForm: TopLevel False) a tela não recebe Activated;
+    ' o mesmo trabalho (conexão, carga da tela) corre quando ela aparece.
+    Private Sub fMe_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+        If Me.Visible And Not Me.TopLevel Then fMe_Activated(sender, e)
+    End Sub
+
     ''' <summary>
     ''' Depois da pesquisa: Disponível = estoque total - reservas; com Produtos.ConsultaZeradosCinza as
     ''' linhas sem estoque ficam em cinza (kits e serviços não têm estoque próprio).
@@ -15,6 +21,7 @@ Partial Public Class fConsultaProdutos
             vRow.Cells("cEstDisponivel").Value = Numero(vRow.Cells("cEstTotal").Value) - Numero(vRow.Cells("cEstComprometido").Value)
             Dim vTipo As String = vRow.Cells("colTipoItem").FormattedValue
             If varEstoqueZeroCinza And vEstoque <= 0 And vTipo <> "05" And vTipo <> "09" Then
+                vRow.DefaultCellStyle = vRow.DefaultCellStyle.Clone ' cada linha com o seu estilo (o Mono partilha o do modelo)
                 vRow.DefaultCellStyle.ForeColor = Color.Gray
                 vRow.DefaultCellStyle.BackColor = Color.Gainsboro
             End If

@@ -339,7 +339,7 @@ ProcuraCB:
         ' The discount is derived as gross minus net. Example: 200.00 gross and 190.00 net give
         ' 10.00, which is 5%.
         txtDescontoRS.Text = Moeda(lblSubTotal.Text - lblTotalLiquido.Text)
-        txtDscntPrcnt.Text = Moeda(txtDescontoRS.Text / lblSubTotal.Text * 100)
+        If lblSubTotal.Text * 1 <> 0 Then txtDscntPrcnt.Text = Moeda(txtDescontoRS.Text / lblSubTotal.Text * 100) Else txtDscntPrcnt.Text = Moeda(0)
         ' The promotional and wholesale styling is painted after the read-only color so it is not
         ' overwritten.
         PaintReadOnly(grdProdutos, Color.Black)

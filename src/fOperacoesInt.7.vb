@@ -358,6 +358,17 @@ Partial Public Class fOperacoesInt
         Calcula_Total()
     End Sub
 
+    Private Sub grdProdutos_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles grdProdutos.CellEnter
+        ' Products are typed in a real row: entering the grid's new row adds one and moves to it
+        ' (Mono ends the edit of the new row before the typed code reaches its cell).
+        If e.RowIndex < 0 OrElse Not grdProdutos.Rows(e.RowIndex).IsNewRow Then Exit Sub
+        Dim vColuna As Integer = e.ColumnIndex
+        BeginInvoke(Sub()
+                        If IsNothing(grdProdutos.CurrentRow) OrElse Not grdProdutos.CurrentRow.IsNewRow Then Exit Sub
+                        grdProdutos.CurrentCell = grdProdutos.Rows(grdProdutos.Rows.Add()).Cells(vColuna)
+                    End Sub)
+    End Sub
+
     ''' <summary>Looks a non-numeric code up as the product's reference (UReferencia).</summary>
     Private Function Procura_ProdReferencia(varReferencia As String, varRowProd As Integer) As Boolean
         Dim vTabela As DataTable = vlADOCom.FillTable("Select CodigoProduto from produtos Where UReferencia = @Ref And Ativo = '1'", {New MySqlParameter("@Ref", varReferencia)})
@@ -522,6 +533,8 @@ Partial Public Class fOperacoesInt
         LblGravado.Visible = True
         Habilita_Controles()
         ShowAlert(LblOperacao.Text & " gravado(a)", PNAlertType.Success, "Nº " & vId)
+        ' A sale gives the pickup receipt (not while a conditional is being billed).
+        If varComprovanteRetirada And LblOperacao.Text = "Venda" Then Imprime_ComprovanteRetirada()
         Return True
     End Function
 

@@ -185,7 +185,7 @@ Partial Public Class fOperacoesInt
         Poe(cboTele, "cboTele", "", pnlBody, 620, 68, 80, 26)
         Poe(chkPresencial, "chkPresencial", "Presencial", pnlBody, 710, 70, 130, 22)
         chkPresencial.Checked = True
-        Poe(Label2, "Label2", "Impressão", pnlBody, 8, 100, 60, 22)
+        Poe(Label2, "Label2", "", pnlBody, 8, 100, 60, 22)
         Poe(cboImpressora, "cboImpressora", "", pnlBody, 70, 98, 144, 26)
         cboImpressora.DropDownStyle = ComboBoxStyle.DropDownList
         cboImpressora.Items.AddRange(New Object() {"Bobina", "A4"})
@@ -245,10 +245,10 @@ Partial Public Class fOperacoesInt
         pnlPagamento.Anchor = AnchorStyles.Bottom Or AnchorStyles.Left
         Poe(Label8, "Label8", "Pagamento", pnlPagamento, 0, 4, 80, 20)
         Poe(lblFormaPgto, "lblFormaPgto", "", pnlPagamento, 80, 4, 220, 20)
-        Poe(pnlItens, "pnlItens", "", pnlBody, 310, 462, 120, 26)
+        Poe(pnlItens, "pnlItens", "", pnlBody, 310, 462, 95, 26)
         pnlItens.Anchor = AnchorStyles.Bottom Or AnchorStyles.Left
         Poe(Label14, "Label14", "Itens", pnlItens, 0, 4, 40, 20)
-        Poe(lblTotItens, "lblTotItens", "0", pnlItens, 40, 4, 80, 20)
+        Poe(lblTotItens, "lblTotItens", "0", pnlItens, 40, 4, 55, 20)
         Poe(Label6, "Label6", "Subtotal", pnlBody, 440, 466, 60, 20)
         Poe(lblSubTotal, "lblSubTotal", "0,00", pnlBody, 500, 466, 90, 20)
         Poe(Label5, "Label5", "Desc. R$", pnlBody, 590, 466, 60, 20)

@@ -188,3 +188,7 @@ ALTER TABLE opinternai ADD COLUMN IF NOT EXISTS ValorUnitarioOriginal decimal(15
 ALTER TABLE caixa_demonstrativo ADD COLUMN IF NOT EXISTS Caixa varchar(10);
 ALTER TABLE clientes ADD COLUMN IF NOT EXISTS ClienteEspecial char(1) DEFAULT '0', ADD COLUMN IF NOT EXISTS CreditoSuspenso char(1) DEFAULT '0';
 -- === end H5 ===
+
+-- === fCaixaOrcamento: the budget (one value per plan-of-accounts code and month) ===
+CREATE TABLE IF NOT EXISTS caixa_orcamento (Id int AUTO_INCREMENT PRIMARY KEY, PlanoContas varchar(20), Mes date, Valor decimal(15,2));
+-- === end fCaixaOrcamento ===

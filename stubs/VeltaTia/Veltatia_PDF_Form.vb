@@ -21,7 +21,7 @@ Namespace Global.VeltaTia
             Next
             Dim vPasta As String = IO.Path.Combine(Pasta_Impressoras(), vNome)
             IO.Directory.CreateDirectory(vPasta)
-            IO.File.Copy(varArquivo, IO.Path.Combine(vPasta, Date.Now.ToString("yyyyMMdd-HHmmss-fff") & "-" & IO.Path.GetFileName(varArquivo)), True)
+            IO.File.Copy(varArquivo, IO.Path.Combine(vPasta, Date.Now.ToString("yyyyMMdd-HHmmss-fff") & "-" & varArquivo.Substring(varArquivo.LastIndexOfAny({"\"c, "/"c}) + 1)), True)
             Return "Enviado para a impressora " & vNome
         End Function
 

@@ -20,16 +20,17 @@ Public Class ComprasTests
 
     ''' <summary>Dados de cada teste: fornecedor Alfa já cadastrado; Beta não. Produtos com margem 50.</summary>
     Private Sub Prepara()
-        fx.Exec("Delete from compras; Delete from compras_itens; Delete from contas_rp; Delete from spd_prodforn; Delete from produtos_movestoquef;" &
-                "Delete from produtos Where CodigoProduto like '0007%'; Delete from clientes Where Nome like '%ALFA%' Or Nome like '%BETA%';" &
+        fx.Exec("Delete from compras; Delete from compras_itens; Delete from contas_rp Where Id_Referencia like 'CompraNr-%' Or NumeroDocumento like 'T7-%';" &
+                "Delete from spd_prodforn Where FornecedorCNPJ in ('12.345.678/0001-95', '98.765.432/0001-98'); Delete from produtos_movestoquef Where ID_Referencia like 'CompraNr-%';" &
+                "Delete from produtos Where CodigoProduto like '0700%'; Delete from clientes Where CPF in ('12.345.678/0001-95', '98.765.432/0001-98');" &
                 "Delete from produtos_grupos Where codigo = 'G07'; Delete from caixa_planocontas Where Codigo like '2.07%'; Delete from centrocusto Where Codigo = '07'")
-        fx.Exec("Insert into clientes (Codigo, Nome, CPF, Ativo) values ('000701', 'DISTRIBUIDORA ALFA LTDA', '12.345.678/0001-95', '1')")
+        fx.Exec("Insert into clientes (Codigo, Nome, CPF, Ativo) values ('070001', 'DISTRIBUIDORA ALFA LTDA', '12.345.678/0001-95', '1')")
         fx.Exec("Insert into produtos_grupos (codigo, descricao, gmargem) values ('G07', 'Papelaria', 100)")
         fx.Exec("Insert into produtos (CodigoProduto, Descricao, CodigoBarras, TipoItem, grupo, margem, PrecoVenda, MCusto_NotaFiscalGeral, EstQuantidade_000001) values " &
-                "('000701', 'Caneta azul cx', '7891000100103', '00', 'G07', 50, 30, 20, 10), ('000702', 'Lapis preto cx', '', '00', 'G07', 50, 8, 5, 0)," &
-                "('000703', 'Borracha', '', '00', 'G07', 40, 2, 1, 0), ('000704', 'Caderno 96', '7892000000017', '00', 'G07', 50, 12, 7, 0)," &
-                "('000705', 'Mochila', '7892000000024', '00', 'G07', 50, 90, 50, 0)")
-        fx.Exec("Insert into spd_prodforn (EmpresaCNPJ, FornecedorCNPJ, FornecedorCodigoProduto, EmpresaCodigoProduto) values ('11.222.333/0001-81', '12.345.678/0001-95', 'A-200', '000702')")
+                "('070001', 'Caneta azul cx', '7891000100103', '00', 'G07', 50, 30, 20, 10), ('070002', 'Lapis preto cx', '', '00', 'G07', 50, 8, 5, 0)," &
+                "('070003', 'Borracha', '', '00', 'G07', 40, 2, 1, 0), ('070004', 'Caderno 96', '7892000000017', '00', 'G07', 50, 12, 7, 0)," &
+                "('070005', 'Mochila', '7892000000024', '00', 'G07', 50, 90, 50, 0)")
+        fx.Exec("Insert into spd_prodforn (EmpresaCNPJ, FornecedorCNPJ, FornecedorCodigoProduto, EmpresaCodigoProduto) values ('11.222.333/0001-81', '12.345.678/0001-95', 'A-200', '070002')")
         fx.Exec("Insert into caixa_planocontas (Codigo, Descricao, TipoES) values ('2.07.001', 'Compra de mercadorias', 'S'), ('2.07.002', 'Fretes', 'S')")
         fx.Exec("Insert into centrocusto (Codigo, Descricao) values ('07', 'Loja')")
     End Sub
@@ -86,7 +87,7 @@ Public Class ComprasTests
             Assert.Equal("1234", f.txtNotaFiscal.Text)
             Assert.Equal("35261212345678000195550010000012341000045671", f.lblChaveXml.Text)
             Assert.Equal(New Date(2026, 12, 1), f.dtpEmissao.Value.Date)
-            Assert.Equal("000701", f.txtCodigoFornec.Text)
+            Assert.Equal("070001", f.txtCodigoFornec.Text)
             f.tabAbas.SelectedIndex = 0
             Assert.False(f.LblNovo.Visible)
             Assert.Equal(3, f.grdProdutos.RowCount)
@@ -131,14 +132,37 @@ Public Class ComprasTests
         Prepara()
         Using f = Abre()
             f.Importa_XML(Arquivo("nfe_fornecedor_alfa.xml"))
-            Assert.Equal("000701", Celula(f, 0, "colbCodigoProduto"))        ' pelo código de barras
-            Assert.Equal("000702", Celula(f, 1, "colbCodigoProduto"))        ' pelo código do fornecedor (spd_prodforn)
+            Assert.Equal("070001", Celula(f, 0, "colbCodigoProduto"))        ' pelo código de barras
+            Assert.Equal("070002", Celula(f, 1, "colbCodigoProduto"))        ' pelo código do fornecedor (spd_prodforn)
             Assert.Equal("Lapis preto cx", Celula(f, 1, "colbDescricaoProd"))
             Assert.Equal("0", Celula(f, 2, "colProdutoValido"))             ' sem vínculo
-            Digita(f.grdProdutos, 2, "colbCodigoProduto", "703")
-            Assert.Equal("000703", Celula(f, 2, "colbCodigoProduto"))
+            Digita(f.grdProdutos, 2, "colbCodigoProduto", "70003")
+            Assert.Equal("070003", Celula(f, 2, "colbCodigoProduto"))
             Assert.Equal("1", Celula(f, 2, "colProdutoValido"))
             Assert.Equal("10,00", Celula(f, 0, "colbEstoque"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProdutoQueFaltaCadastradoPeloCadastroDaCompra()
+        Prepara()
+        Using f = Abre()
+            f.Importa_XML(Arquivo("nfe_fornecedor_alfa.xml"))
+            f.grdProdutos.CurrentCell = f.grdProdutos.Rows(2).Cells("colbDescricao")
+            Dim vPreenchido As String = ""
+            ComJanela(Sub() Clica(f.btnProdutoAdd),
+                      Sub(vJanela As Form)
+                          Dim p As fProdutosSCf = vJanela
+                          vPreenchido = p.txtDescricao.Text & "|" & p.txtCodigoBarras.Text
+                          p.txtCusto.Text = "1,38"
+                          p.txtPrecoVenda.Text = "2,50"
+                          p.Grava_Registro()
+                          p.Close()
+                      End Sub)
+            Assert.Equal("BORRACHA BRANCA|7891000300305", vPreenchido)
+            Dim vCodigo As String = Celula(f, 2, "colbCodigoProduto")
+            Assert.Equal("1", Celula(f, 2, "colProdutoValido"))
+            Assert.Equal("BORRACHA BRANCA", Valor("Select Descricao from produtos Where CodigoProduto = '" & vCodigo & "'").ToString)
         End Using
     End Sub
 
@@ -194,6 +218,11 @@ Public Class ComprasTests
             Assert.Equal("28,25", Celula(f, 0, "colfCustoFinal"))             ' 25,75 + 25,00 / 10
             f.chkExtras.Checked = False
             Assert.Equal("0,00", Celula(f, 0, "coleFrete"))
+            ' Diferencial de alíquota (fornecedor de SP): (18 − 12)% × (240,00 + IPI 12,50); a linha com ST fica fora.
+            f.chkDifEstatual.Checked = True
+            Assert.Equal("15,15", Celula(f, 0, "coltDifICMS"))
+            Assert.Equal("", Celula(f, 2, "coltDifICMS"))
+            Assert.Equal("27,27", Celula(f, 0, "colfCustoFinal"))             ' 25,75 + 15,15 / 10
         End Using
     End Sub
 
@@ -202,22 +231,22 @@ Public Class ComprasTests
         Prepara()
         Using f = Abre()
             f.Importa_XML(Arquivo("nfe_fornecedor_alfa.xml"))
-            Digita(f.grdProdutos, 2, "colbCodigoProduto", "000703")
+            Digita(f.grdProdutos, 2, "colbCodigoProduto", "070003")
             Digita(f.grdProdutos, 0, "colfPrecoGravar", "39,90")
             f.txtPlanoContas.Text = "2.07.001"
             f.txtCentroCusto.Text = "07"
             Assert.True(f.Grava_Registro())
             Dim vId As Long = f.varIdCompra
             Assert.Equal(3L, CLng(Valor("Select count(*) from compras_itens Where IdCompra = " & vId)))
-            Assert.Equal(10D, CDec(Valor("Select Quantidade from produtos_movestoquef Where CodigoProduto = '000701' And ID_Referencia = 'CompraNr-" & vId & "'")))
-            Assert.Equal(20D, CDec(Valor("Select EstQuantidade_000001 from produtos Where CodigoProduto = '000701'")))
-            Assert.Equal(25.75D, CDec(Valor("Select UCusto_NotaFiscalGeral from produtos Where CodigoProduto = '000701'")))
-            Assert.Equal(22.875D, CDec(Valor("Select MCusto_NotaFiscalGeral from produtos Where CodigoProduto = '000701'")))   ' (10×20 + 10×25,75) / 20
-            Assert.Equal(39.9D, CDec(Valor("Select PrecoVenda from produtos Where CodigoProduto = '000701'")))
-            Assert.Equal(3L, CLng(Valor("Select count(*) from contas_rp Where TipoRP = 'P' And PlanoContas = '2.07.001' And CentroCusto = '07' And CodigoParticipante = '000701' And Id_Referencia = 'CompraNr-" & vId & "'")))
+            Assert.Equal(10D, CDec(Valor("Select Quantidade from produtos_movestoquef Where CodigoProduto = '070001' And ID_Referencia = 'CompraNr-" & vId & "'")))
+            Assert.Equal(20D, CDec(Valor("Select EstQuantidade_000001 from produtos Where CodigoProduto = '070001'")))
+            Assert.Equal(25.75D, CDec(Valor("Select UCusto_NotaFiscalGeral from produtos Where CodigoProduto = '070001'")))
+            Assert.Equal(22.875D, CDec(Valor("Select MCusto_NotaFiscalGeral from produtos Where CodigoProduto = '070001'")))   ' (10×20 + 10×25,75) / 20
+            Assert.Equal(39.9D, CDec(Valor("Select PrecoVenda from produtos Where CodigoProduto = '070001'")))
+            Assert.Equal(3L, CLng(Valor("Select count(*) from contas_rp Where TipoRP = 'P' And PlanoContas = '2.07.001' And CentroCusto = '07' And CodigoParticipante = '070001' And Id_Referencia = 'CompraNr-" & vId & "'")))
             Assert.Equal(449D, CDec(Valor("Select sum(ValorParcela) from contas_rp Where Id_Referencia = 'CompraNr-" & vId & "'")))
             ' A borracha foi ligada à mão: o vínculo com o código do fornecedor fica gravado.
-            Assert.Equal("000703", Valor("Select EmpresaCodigoProduto from spd_prodforn Where FornecedorCodigoProduto = 'A-300'").ToString)
+            Assert.Equal("070003", Valor("Select EmpresaCodigoProduto from spd_prodforn Where FornecedorCodigoProduto = 'A-300'").ToString)
 
             ' A mesma NF-e não entra duas vezes.
             Dim vAviso As String = ComJanela(Sub() Assert.False(f.Grava_Registro()))
@@ -234,7 +263,7 @@ Public Class ComprasTests
             Dim vCodigo As String = Valor("Select Codigo from clientes Where CPF = '98.765.432/0001-98'").ToString
             Assert.Equal(vCodigo, f.txtCodigoFornec.Text)
             Assert.Equal(474D, CDec(Valor("Select sum(ValorParcela) from contas_rp Where CodigoParticipante = '" & vCodigo & "'")))
-            Assert.Equal(4D, CDec(Valor("Select EstQuantidade_000001 from produtos Where CodigoProduto = '000705'")))
+            Assert.Equal(4D, CDec(Valor("Select EstQuantidade_000001 from produtos Where CodigoProduto = '070005'")))
         End Using
     End Sub
 
@@ -264,9 +293,13 @@ Public Class ComprasTests
             Assert.Equal("Fretes", f.lblPlanoContas.Text)
         End Using
         fx.Exec("Insert into contas_rp (TipoRP, Situacao, CodigoParticipante, NumeroDocumento, Vencimento, ValorParcela) values " &
-                "('P', '00', '000701', 'T-1', CURDATE(), 100.50), ('P', '00', '000701', 'T-2', CURDATE(), 20), ('R', '00', '000701', 'T-3', CURDATE(), 5)")
+                "('P', '00', '070001', 'T7-1', '2031-05-10', 100.50), ('P', '00', '070001', 'T7-2', '2031-05-20', 20), ('R', '00', '070001', 'T7-3', '2031-05-10', 5)," &
+                "('P', '01', '070001', 'T7-4', '2031-05-10', 7)")
         Using c As New fContasPagar
             c.Show()
+            c.dtpInicio.Value = New Date(2031, 5, 1)
+            c.dtpFim.Value = New Date(2031, 5, 31)
+            Clica(c.btnAtualizar)
             Assert.Equal(2, c.grdContas.RowCount)
             Assert.Equal("DISTRIBUIDORA ALFA LTDA", c.grdContas.Rows(0).Cells("colFornecedor").FormattedValue)
             Assert.Equal("Total: 120,50", c.lblTotal.Text)

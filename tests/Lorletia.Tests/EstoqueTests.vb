@@ -104,15 +104,20 @@ Public Class EstoqueTests
         Produto(db, "B11-1")
         Produto(db, "B11-2")
         db.Comando_SQL("UPDATE produtos SET CodigoBarras = 'B11-1' WHERE CodigoProduto IN ('B11-1', 'B11-2')", False)
+        Dim vNome = vgEmpresaDados.NomeFantasia
         vgEmpresaDados.NomeFantasia = "Loja B11"
-        cEstoque.Corrige_CodigoBarras2Interno(db)
+        Try
+            cEstoque.Corrige_CodigoBarras2Interno(db)
+        Finally
+            vgEmpresaDados.NomeFantasia = vNome
+        End Try
         Assert.Equal("CB-B11-1", Valor(db, "SELECT CodigoBarras FROM produtos WHERE CodigoProduto = 'B11-2'").ToString)
         Assert.Equal("B11-1", Valor(db, "SELECT CodigoBarras FROM produtos WHERE CodigoProduto = 'B11-1'").ToString)
         ' the card reached the tasks service (stand-in), found again through its search
-        Dim vFiltro As New cTarefas.Cartao With {.Id = Nothing, .Titulo = "Loja B11 - " & vgEmpresaDados.CNPJ}
+        Dim vFiltro As New cTarefas.Cartao With {.Titulo = "Loja B11 - " & vgEmpresaDados.CNPJ, .Fase = "kanban-andamento"}
         Dim t = cTarefas.Pesquisa_Tarefas(vFiltro, Config_VeltaTia2("Tarefas.WSSalvar", "").Replace("WSSalvar", "WSPesquisar"))
-        Assert.True(t.Rows.Count > 0)
-        Assert.Equal("kanban-andamento", t.Rows(t.Rows.Count - 1)("Fase").ToString)
+        Assert.Equal(1, t.Rows.Count)
+        Assert.Contains("Correção Codigo Barras", t.Rows(0)("Descricao").ToString)
     End Sub
 
     <Fact>

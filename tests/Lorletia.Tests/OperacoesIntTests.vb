@@ -390,6 +390,35 @@ Public Class OperacoesIntTests
     End Sub
 
     <Fact>
+    Public Sub VendaPagaEmCartaoTEFEDinheiroComTroco()
+        Dim vId As String
+        Using f = Tela()
+            f.btnAVender.PerformClick()
+            Lanca(f, "500004", "2")
+            ComAviso(Sub() f.btnGravar.PerformClick(),
+                     Sub(m)
+                         Dim p As fPagamentos = TryCast(m, fPagamentos)
+                         If p Is Nothing Then Exit Sub
+                         p.cboForma.SelectedIndex = 1
+                         p.chkTEF.Checked = True
+                         p.txtValor.Text = "15,00"
+                         p.btnAdicionar.PerformClick()
+                         p.cboForma.SelectedIndex = 0
+                         p.chkTEF.Checked = False
+                         p.txtValor.Text = "50,00"
+                         p.btnAdicionar.PerformClick()
+                         Assert.Equal("25,00", p.lblTroco.Text)
+                         p.btnConfirmar.PerformClick()
+                     End Sub)
+            vId = f.lblIdOp.Text
+            Assert.Contains("Cartão de Crédito 15,00", f.lblFormaPgto.Text)
+            Assert.Equal("01", cTEF.Get_Bandeira(Lorletia.My.MyProject.Forms.fPagamentos.lblTEFBandeira.Text))
+        End Using
+        Assert.Equal(40D, CDec(Valor("Select Sum(Valor) from pagamentos where Id_Referencia = 'OPC-" & vId & "'")))
+        Assert.Equal(25D, CDec(Valor("Select Valor from pagamentos where TipoPagamento = '01' and Id_Referencia = 'OPC-" & vId & "'")))
+    End Sub
+
+    <Fact>
     Public Sub BotaoNFCeGravaVendaEDFe()
         Using f = Tela()
             f.btnAVender.PerformClick()

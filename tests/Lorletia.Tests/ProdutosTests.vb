@@ -287,6 +287,7 @@ Public Class ProdutosTests
             Dim vLinhaSem = f.grdProdutos.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("cCodigo").Value = vSem)
             Assert.Equal(5.0, CDbl(vLinhaCom.Cells("cEstDisponivel").Value))
             Assert.Equal(Color.Gray, vLinhaSem.DefaultCellStyle.ForeColor)
+            Assert.NotEqual(Color.Gray, vLinhaCom.DefaultCellStyle.ForeColor)
 
             f.grdProdutos.CurrentCell = vLinhaCom.Cells("cDescricao")
             f.btnSelecionar.PerformClick()
