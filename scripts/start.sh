@@ -3,8 +3,6 @@
 # (sign in with admin / admin). Without a display it runs under Xvfb.
 set -e
 cd "$(dirname "$0")/.."
-# The program builds paths as App_Path() & "\Pasta\arquivo": Mono maps the backslashes (and letter case) only with MONO_IOMAP (H5).
-export MONO_IOMAP=all
 scripts/setup.sh
 scripts/stubs.sh
 dotnet build src/Lorletia.vbproj -nologo -v q

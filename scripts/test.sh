@@ -3,8 +3,6 @@
 # under Mono + Xvfb. The tests use their own database (LORLETIA_TEST_DB, default lorletia_test).
 set -e
 cd "$(dirname "$0")/.."
-# The program builds paths as App_Path() & "\Pasta\arquivo": Mono maps the backslashes (and letter case) only with MONO_IOMAP (H5).
-export MONO_IOMAP=all
 scripts/setup.sh
 scripts/stubs.sh
 dotnet build tests/Lorletia.Tests/Lorletia.Tests.vbproj -nologo -v q

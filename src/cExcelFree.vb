@@ -69,7 +69,8 @@ Public Class cExcel
             vFormato.Delimiter = ";"c
             vFormato.Culture = New Globalization.CultureInfo("pt-BR")
             vFormato.Encoding = System.Text.Encoding.UTF8
-            Dim vTexto As String = File.ReadAllText(varArquivoCSV, System.Text.Encoding.UTF8)
+            vFormato.EOL = vbLf
+            Dim vTexto As String = File.ReadAllText(varArquivoCSV, System.Text.Encoding.UTF8).Replace(vbCr, "").TrimEnd(vbLf)
             If vTexto.Trim <> "" Then vSheet.Cells("A1").LoadFromText(vTexto, vFormato)
             vPacote.Save()
         End Using

@@ -7,7 +7,9 @@ Public Class cFile
     ''' <summary>True when the file exists.</summary>
     Public Shared Function Exists(ByVal varArquivo As String) As Boolean
         If String.IsNullOrEmpty(varArquivo) Then Return False
-        Return File.Exists(varArquivo)
+        If File.Exists(varArquivo) Then Return True
+        ' On Mono a path built as App_Path() & "\Pasta\arquivo" is also looked up with the system's separator.
+        Return Path.DirectorySeparatorChar <> "\"c AndAlso File.Exists(varArquivo.Replace("\"c, Path.DirectorySeparatorChar))
     End Function
 
     ''' <summary>Deletes the file when it exists.</summary>

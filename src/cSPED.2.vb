@@ -44,9 +44,9 @@ Partial Public Class cSPED
         Dim xmlstring As String = ""
 
         ' A load failure is ignored here; only a 44-digit numeric key from cXML.Confere_DFe lets
-        ' the document be processed.
+        ' the document be processed. The text is read by its plain path (the store path is not a URI).
         Try
-            doc.Load(path_arquivo)
+            doc.LoadXml(File.ReadAllText(path_arquivo))
         Catch ex As Exception
 
         End Try

@@ -53,7 +53,8 @@ Partial Public Class cSPED
         End If
     End Sub
     Private Sub AddE210(varC100 As cC100)
-        If varC100.ValorST = 0 Then Exit Sub
+        ' ST credit of incoming notes, per state of the issuer (written as E200/E210).
+        If varC100.TipoES <> "0" Or varC100.ValorST = 0 Then Exit Sub
         For Each vE210 As cE210 In cE210sped
             If vE210.SiglaUF = varC100._UFEmitente Then
                 vE210.SaldoST = cFormat.Moeda(vE210.SaldoST + varC100.ValorST, "", -1)

@@ -87,6 +87,8 @@ Partial Public Class cSPED
         varCNPJ = Somente_Numero(varCNPJ, "")
         Dim vNFeChave As New NFe_Chave(vChave)
         If Not vNFeChave.ChaveValida Then Return False
+        ' Only the warnings of this key go to spd_avisos below.
+        Dim vAvisosIni As Integer = cAvisosErros.Count
         Dim varPathXML As String = ""
         ' The stored file path is preferred. The folder is searched only when that file does not
         ' exist, for either name form, with the forms separated by "|".
@@ -237,7 +239,7 @@ Partial Public Class cSPED
                         ' or below zero.
                         If cProdutos(varIndex).Estoque >= 0 Then varSaldoAnt = cProdutos(varIndex).Estoque
                         Dim varTotalGeral As Double = varSaldoAnt * cProdutos(varIndex).Custo
-                        varTotalGeral += (varNFeXML.NFeProdutos(k).Quantidade * varMultiplicador *
+                        varTotalGeral += (varNFeXML.NFeProdutos(k).Quantidade *
                                           varNFeXML.NFeProdutos(k).ValorUnitario.Replace(".", ""))
                         ' Weighted average cost. Example: a balance of 10 at 5.00 is worth 50.00,
                         ' and a purchase of 5 at 8.00 adds 40.00, so 90.00 / 15 = 6.00. With zero
@@ -311,7 +313,7 @@ Partial Public Class cSPED
         End If
         'Processando Avisos e Erros
 
-        For k = 0 To cAvisosErros.Count - 1
+        For k = vAvisosIni To cAvisosErros.Count - 1
             Dim varAviso As String = cAvisosErros(k)
             Dim vRowAviso As DataRow = vcADOCom.FindRow("spd_avisos", "+")
             vRowAviso("Id_Referencia") = varProdMov_ID
@@ -460,7 +462,7 @@ Partial Public Class cSPED
             ' The header "dt_Emit;Dt_Ent/Sai" switches every following line to the full listing
             ' layout, with the key in field 20. Before it, lines use the short layout, with the
             ' key in field 0.
-            If campos(0) = "dt_Emit" And campos(1) = "Dt_Ent/Sai" Then vIsEcacFile = True : Continue For
+            If campos(0) = "dt_Emit" AndAlso campos(1) = "Dt_Ent/Sai" Then vIsEcacFile = True : Continue For
             Dim varChave As New NFe_Chave(campos(0))
             Dim vRow As DataRow
             If vIsEcacFile Then

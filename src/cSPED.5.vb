@@ -528,7 +528,7 @@ Partial Public Class cSPED
 		For Each vLine As String In lines
 			Dim substrings() As String = vLine.Split(New Char() {";"c})
 			' Both header columns must match before the e-CAC layout is used.
-			If substrings(0) = "dt_Emit" And substrings(1) = "Dt_Ent/Sai" Then
+			If substrings(0) = "dt_Emit" AndAlso substrings(1) = "Dt_Ent/Sai" Then
 				vIni_Cab = True
 				Continue For
 			End If

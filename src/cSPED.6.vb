@@ -92,8 +92,9 @@ Partial Public Class cSPED
 
     Private Sub Atualiza_C170(vcProdForn As cProdForn)
         For i = 0 To cC170sped.Count - 1
-            ' Every C170 line with this CodigoSpdID is converted on each call.
-            If cC170sped(i)._CodigoSpdID = vcProdForn.CodigoSpdID Then
+            ' Only the C170 lines of this supplier item are converted, not the same product's lines
+            ' from other suppliers or own notes.
+            If cC170sped(i)._CodigoFornecedorComposto = vcProdForn.CodigoFornecedorComposto Then
                 cC170sped(i).Unidade = vcProdForn.UnidadeDestino
                 ' "D" divides and anything else multiplies. With a multiplier of 12, 24 becomes 2
                 ' under "D", and 2 becomes 24 otherwise.
@@ -114,8 +115,8 @@ Partial Public Class cSPED
         Dim vProdutoAtual As Integer = 0
         Dim vTamanhoFonte As Integer = 10
 
-        Dim vCorpoFont As New PdfSharp.Drawing.XFont("", 10)
         Dim vPDF As New Veltatia_PDF
+        Dim vCorpoFont As New PdfSharp.Drawing.XFont("", 10)
         vPDF.PDFLoad(vArquivoMod)
         vPDF.DocTitulo = "www.docsite.example"
 
@@ -479,13 +480,13 @@ principal:
                 varLinha &= Trim(cFormat.ASCII_Puro(cProdutos(i).Descricao.Replace("|", "/"))) & "|"                'DESCR_ITEM
                 varLinha &= "||"                'COD_ANT_ITEM
                 varLinha &= Mid(cProdutos(i).Unidade, 1, 3)                'UNID_INV
-                varLinha &= "|00|"                'TIPO_ITEM
+                varLinha &= "|" & cProdutos(i).TipoItem & "|"                'TIPO_ITEM
                 varLinha &= cFormat.Somente_Numero(cProdutos(i).NCM, "")                'COD_NCM
                 Dim vPC As String
                 Dim vCST As String
                 ' The first two characters of NCM fill the genre field.
                 vPC = cFormat.Left(cProdutos(i).NCM, 2)
-                vCST = "17"
+                vCST = cProdutos(i).AliquotaICMS
                 varLinha &= "||" & vPC & "||" & vCST & "|"
 
                 If vcTipoSPED = TipoSPED.PVA Then

@@ -309,8 +309,8 @@ Partial Public Class cSPED
         varArqTXT.Write(varLinha + vbCrLf)
 
         If vcTipoSPED = TipoSPED.PVA Then
-            varLinha = "|9900|0005|1|"
-            varArqTXT.Write(varLinha + vbCrLf)
+        varLinha = "|9900|0005|1|"
+        varArqTXT.Write(varLinha + vbCrLf)
         End If
 
         varLinha = "|9900|0100|1|"
@@ -343,8 +343,8 @@ Partial Public Class cSPED
         varLinha = "|9900|1001|1|"
         varArqTXT.Write(varLinha + vbCrLf)
         If vcTipoSPED = TipoSPED.PVA Then
-            varLinha = "|9900|1010|1|"
-            varArqTXT.Write(varLinha + vbCrLf)
+        varLinha = "|9900|1010|1|"
+        varArqTXT.Write(varLinha + vbCrLf)
         End If
         If vcTipoSPED = TipoSPED.PC Then
             If vGerarC180C185 = True Then
@@ -366,17 +366,17 @@ Partial Public Class cSPED
         varLinha = "|9900|9999|1|"
         varArqTXT.Write(varLinha + vbCrLf)
         If vcTipoSPED = TipoSPED.PVA Then
-            varLinha = "|9900|B001|" & "1" & "|"
-            varArqTXT.Write(varLinha + vbCrLf)
-            varLinha = "|9900|B990|" & "1" & "|"
-            varArqTXT.Write(varLinha + vbCrLf)
+        varLinha = "|9900|B001|" & "1" & "|"
+        varArqTXT.Write(varLinha + vbCrLf)
+        varLinha = "|9900|B990|" & "1" & "|"
+        varArqTXT.Write(varLinha + vbCrLf)
         End If
         varLinha = "|9900|C001|1|"
         varArqTXT.Write(varLinha + vbCrLf)
 
         If vcTipoSPED = TipoSPED.PC Then
-            ' C010 reuses the C100 count.
-            varLinha = "|9900|C010|" & varTC100 & "|"
+            ' One C010 (the company's establishment) is written per file.
+            varLinha = "|9900|C010|1|"
             varArqTXT.Write(varLinha + vbCrLf)
         End If
 

@@ -42,6 +42,10 @@ Partial Public Class cSPED
         varArq.Close()
     End Sub
 
+    ''' <summary>
+    ''' Inventory sheet from the CSV written by GeraEstoqueCSV (varArquivo). The layout is built here, so
+    ''' varArquivoMod is not read; varIncluirZerados = 0 leaves out the lines with no stock.
+    ''' </summary>
     Public Sub Gera_InventarioXLSX(ByVal varArquivo As String, Optional varArquivoMod As String = "", Optional varIncluirZerados As Integer = 1)
         If File.Exists(varArquivo) = False Then
             Exit Sub
@@ -56,6 +60,13 @@ Partial Public Class cSPED
 
         Dim vExcel As New cExcel(varArqXLSX)
         Dim varProp As cExcel.CellProperties
+
+        If varIncluirZerados = 0 Then
+            For vLin As Integer = vExcel.GetLastRow(1, True, 1) - 1 To 1 Step -1
+                If CDbl(If(vExcel.CellGetValue(vLin, 9), "0")) = 0 Then vExcel.RemoveRow(vLin)
+            Next
+            vExcel.GetLastRow(1, True, 1)
+        End If
 
         varProp = New cExcel.CellProperties
         varProp.Width = 12

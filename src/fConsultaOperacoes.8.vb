@@ -325,20 +325,19 @@ Partial Public Class fConsultaOperacoes
         cGridview.Fill(grdPgtos, vlTable, Nothing)
     End Sub
 
-    Private Sub btnEditar_Click(sender As Object, e As EventArgs) Handles btnEditar.Click
+    ' Editar / Duplicar: the operation in the sale screen; without its id it is recorded as a new one.
+    Friend Sub Abre_Operacao(vDuplicar As Boolean)
         If IdOperacao() = "" Then Exit Sub
         cForms.openChildForm(fOperacoesInt)
         fOperacoesInt.lblIdOp.Text = IdOperacao()
         fOperacoesInt.Procura_Operacao()
+        If vDuplicar Then fOperacoesInt.lblIdOp.Text = ""
     End Sub
-
+    Private Sub btnEditar_Click(sender As Object, e As EventArgs) Handles btnEditar.Click
+        Abre_Operacao(False)
+    End Sub
     Private Sub btnDuplicar_Click(sender As Object, e As EventArgs) Handles btnDuplicar.Click
-        If IdOperacao() = "" Then Exit Sub
-        cForms.openChildForm(fOperacoesInt)
-        fOperacoesInt.lblIdOp.Text = IdOperacao()
-        fOperacoesInt.Procura_Operacao()
-        ' Without an id the sale screen records the loaded items as a new operation.
-        fOperacoesInt.lblIdOp.Text = ""
+        Abre_Operacao(True)
     End Sub
 
     Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
@@ -348,17 +347,18 @@ Partial Public Class fConsultaOperacoes
             Exit Sub
         End If
         If MsgBox("Cancelar a operação " & IdOperacao() & "?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Cancelar") <> MsgBoxResult.Yes Then Exit Sub
-        Cancela_Operacao(IdOperacao())
-        mPNAlert.ShowAlert("Operação cancelada", PNAlertType.Success)
+        If Cancela_Operacao(IdOperacao()) Then mPNAlert.ShowAlert("Operação cancelada", PNAlertType.Success)
         Preenche_grdOperacoes()
     End Sub
 
-    ' Cancels the operation and its open receivables.
-    Friend Sub Cancela_Operacao(vId As String)
-        Abre_Conexao()
-        vlADOCom.Comando_SQL("Update opinternac Set Situacao = '0' Where Id = @Id", False, {New MySqlParameter("@Id", vId)})
-        vlADOCom.Comando_SQL("Delete From contas_rp Where Id_Referencia = @IdRef And Situacao = '00'", False, {New MySqlParameter("@IdRef", "OPC-" & vId)})
-    End Sub
+    ' Cancels through the sale screen's own reversal (stock, payments, open receivables), on a copy never shown.
+    Friend Function Cancela_Operacao(vId As String) As Boolean
+        Dim vlOperacao As New fOperacoesInt
+        vlOperacao.lblIdOp.Text = vId
+        vlOperacao.Procura_Operacao()
+        Cancela_Operacao = vlOperacao.Grava_Estorno()
+        vlOperacao.Dispose()
+    End Function
 
     ' Juntar: the open operations of the same customer and type shown in the list, without a
     ' DF-e, are merged into the selected one.
@@ -398,10 +398,36 @@ Partial Public Class fConsultaOperacoes
 
     Private Sub btnaEmitirNFe_Click(sender As Object, e As EventArgs) Handles btnaEmitirNFe.Click
         If IdOperacao() = "" Then Exit Sub
-        cForms.openChildForm(fOperacoesInt)
-        fOperacoesInt.lblIdOp.Text = IdOperacao()
-        fOperacoesInt.Procura_Operacao()
+        If MsgBox("Emitir NF-e da operação " & IdOperacao() & "?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Emitir NF-e") <> MsgBoxResult.Yes Then Exit Sub
+        Dim varMsg As String = ""
+        If Emite_NFe(IdOperacao(), varMsg) Then
+            mPNAlert.ShowAlert("NF-e autorizada", PNAlertType.Success, varMsg)
+        Else
+            mPNAlert.ShowAlert("NF-e não autorizada", PNAlertType.Warning, varMsg)
+        End If
+        Preenche_grdOperacoes()
     End Sub
+
+    ' The NF-e (model 55) of the operation, from the sale screen's own DF-e data (a copy never shown):
+    ' checked, recorded in dfec under OPC-<id>, sent, and the SEFAZ answer recorded.
+    Friend Function Emite_NFe(vId As String, ByRef varMsg As String) As Boolean
+        Dim vlOperacao As New fOperacoesInt
+        vlOperacao.lblIdOp.Text = vId
+        vlOperacao.Procura_Operacao()
+        Dim varNFe As NFe_VeltaTia = vlOperacao.DFe_PreencheDados()
+        vlOperacao.Dispose()
+        varNFe.NFeIDE.TipoDoc = "55"
+        If Not varNFe.Verifica_Dados(varMsg, Nothing) Then Return False
+        Dim varMargem As Integer = 0
+        If Not varNFe.Grava_DFe(vgADOComLoc, varMargem, "OPC-" & vId, False) Then
+            varMsg = varNFe.vcMensagem
+            Return False
+        End If
+        varNFe.Conector.Envia_DFe(Nothing)
+        varNFe.Grava_AtualizacaoSefaz(vgADOComLoc)
+        varMsg = varNFe.Conector.Retorno_Situacao_Mensagem
+        Return varNFe.Conector.Retorno_Situacao_Codigo = "100"
+    End Function
 
     Private Sub btnAReceber_Click(sender As Object, e As EventArgs) Handles btnAReceber.Click
         If IsNothing(grdOperacoes.CurrentRow) Then Exit Sub

@@ -51,6 +51,7 @@ Partial Public Class fConsultaProdutos
         If bd = False Then
             MsgBox("Problemas ao conectar servidor de dados.", vbInformation, "Aviso")
             Me.Close()
+            Exit Sub
         End If
         If vLoad = False Then Active_Load()
         txtDescricao.SetFocusAll()
@@ -143,6 +144,7 @@ Partial Public Class fConsultaProdutos
     End Function
     Private Function Config_Where() As String
         Dim sql As String
+        btnFiltro.IconColor = Color.FromArgb(30, 158, 172)
         sql = "Where produtos.Id <> '' and produtos.Ativo = '" & chkAtivo.Checked * (-1) & "' " & vWhere
         If txtDescricao.Text <> "" Then
             If cCombobox.GetValue(cboTipoFind) = "C" Then

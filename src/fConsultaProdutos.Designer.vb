@@ -717,7 +717,7 @@ Partial Class fConsultaProdutos
         Me.lblCodigo.Name = "lblCodigo"
         Me.lblCodigo.Size = New System.Drawing.Size(12, 15)
         Me.lblCodigo.TabIndex = 4602
-        Me.lblCodigo.Text = "-"
+        Me.lblCodigo.Text = ""
         Me.lblCodigo.Visible = False
         '
         'tabAbas

@@ -53,7 +53,7 @@ Partial Public Class fConsultaProdutos
     Dim vlADOCom As cBancoDados
     Dim varValorAnteriorCell As String
     Public vWhere As String = ""
-    Dim varMargemGrupo As Boolean = False
+    Dim varMargemGrupo As Boolean = Config_VeltaTia2("CalculoPrecoVenda-MargemGrupo", "0", False, False)
     'Config Privada
     Dim varEstoqueZeroCinza As Boolean = Config_VeltaTia2("Produtos.ConsultaZeradosCinza", CStr(True), False, False)
 

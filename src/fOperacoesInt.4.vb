@@ -173,7 +173,7 @@ Partial Public Class fOperacoesInt
         btnImprimir.Enabled = True
     End Sub
 
-    Private Function DFe_PreencheDados() As NFe_VeltaTia
+    Friend Function DFe_PreencheDados() As NFe_VeltaTia
         Dim varNFCe As New NFe_VeltaTia
         varNFCe.MargemEsquerda = -1 'NFCe
         varNFCe.NFeIDE.NumeroNFe = "+"

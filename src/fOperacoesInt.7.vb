@@ -204,8 +204,8 @@ Partial Public Class fOperacoesInt
         ' Quick registration: the name is asked, the CPF comes from the screen.
         Dim vNome As String = InputBox("Nome do cliente :", "Novo cliente", "")
         If Trim(vNome) = "" Then Exit Sub
-        Dim vRow As DataRow = vlADOCom.FindRow("Select Max(Id) as MaxId from clientes")
-        Dim vCodigo As String = Digito6(Val(vRow("MaxId").ToString) + 1)
+        Dim vRow As DataRow = vlADOCom.FindRow("Select Max(Cast(Codigo as Unsigned)) as MaxCodigo from clientes")
+        Dim vCodigo As String = Digito6(Val(vRow("MaxCodigo").ToString) + 1)
         vRow = vlADOCom.FindRow("clientes", "+")
         vRow("Codigo") = vCodigo
         vRow("Nome") = vNome
@@ -641,7 +641,7 @@ Partial Public Class fOperacoesInt
     End Sub
 
     ''' <summary>Reverses the loaded operation: cancelled (Situacao 0), its payments and open receivables removed, its stock back.</summary>
-    Private Function Grava_Estorno() As Boolean
+    Friend Function Grava_Estorno() As Boolean
         If lblIdOp.Text = "" Or Not LblGravado.Visible Or LblGravado.Text <> "Gravado" Then
             ShowAlert("Nenhuma operação gravada para estornar", PNAlertType.Warning, "")
             Return False

@@ -4,6 +4,7 @@ Public Class fPrincipal
 
     Friend WithEvents pnlTitulo As New Panel With {.Name = "pnlTitulo", .Dock = DockStyle.Top, .Height = 40, .BackColor = Color.FromArgb(45, 62, 80)}
     Friend WithEvents lblTitulo As New Label With {.Name = "lblTitulo", .Dock = DockStyle.Fill, .ForeColor = Color.White, .TextAlign = ContentAlignment.MiddleLeft, .Font = New Font("DejaVu Sans", 12, FontStyle.Bold)}
+    Friend WithEvents lblFiscal As New Label With {.Name = "lblFiscal", .Dock = DockStyle.Right, .Width = 260, .ForeColor = Color.Orange, .TextAlign = ContentAlignment.MiddleRight}
     Friend WithEvents pnlMenuLFixo As New Panel With {.Name = "pnlMenuLFixo", .Dock = DockStyle.Left, .Width = 200, .BackColor = Color.FromArgb(52, 73, 94)}
     Friend WithEvents pnlBody As New Panel With {.Name = "pnlBody", .Dock = DockStyle.Fill, .BackColor = Color.WhiteSmoke}
     Friend WithEvents btnVendas As New Button With {.Name = "btnVendas", .Text = "Vendas"}
@@ -21,6 +22,7 @@ Public Class fPrincipal
         Size = New Size(1280, 720)
         WindowState = FormWindowState.Maximized
         pnlTitulo.Controls.Add(lblTitulo)
+        pnlTitulo.Controls.Add(lblFiscal)
         Dim vlTop As Integer = 10
         For Each vlBtn As Button In New Button() {btnVendas, btnOperacoes, btnConsultaOperacoes, btnConsultaProdutos, btnProdutosCad, btnComprasAdd2, btnCaixaOrcamento, btnVendedorExtCad}
             vlBtn.SetBounds(10, vlTop, 180, 36)
@@ -35,6 +37,7 @@ Public Class fPrincipal
 
     Private Sub fPrincipal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If vgUsuario IsNot Nothing Then lblTitulo.Text = "  Lorletia  -  " & vgUsuario.Codigo & " - " & vgUsuario.Nome
+        mFiscal.Inicia_ProcessosFiscais(lblFiscal)
     End Sub
 
     Private Sub btnMenu_Click(sender As Object, e As EventArgs) Handles btnVendas.Click, btnOperacoes.Click, btnConsultaOperacoes.Click, btnConsultaProdutos.Click,

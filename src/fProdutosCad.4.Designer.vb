@@ -79,7 +79,7 @@ Partial Public Class fProdutosCad
         Me.tTip = New ToolTip(Me.components)
 
         '--- Título
-        Me.pnlTitulo = New Panel With {.Name = "pnlTitulo", .Dock = DockStyle.Top, .Height = 58, .BackColor = Color.FromArgb(30, 158, 172)}
+        Me.pnlTitulo = New Panel With {.Name = "pnlTitulo", .Dock = DockStyle.Top, .Size = New Size(1100, 58), .BackColor = Color.FromArgb(30, 158, 172)}
         Me.picIcon = New FontAwesome.Sharp.IconButton With {.Name = "picIcon", .IconChar = FontAwesome.Sharp.IconChar.Boxes, .IconColor = Color.White, .IconSize = 32, .FlatStyle = FlatStyle.Flat, .Location = New Point(6, 6), .Size = New Size(46, 46)}
         Me.picIcon.FlatAppearance.BorderSize = 0
         Me.lblTitulo = New Label With {.Name = "lblTitulo", .Text = "Cadastro de Produtos", .Font = New Font("Segoe UI", 20.0!), .ForeColor = Color.White, .AutoSize = True, .Location = New Point(56, 10)}
@@ -126,6 +126,7 @@ Partial Public Class fProdutosCad
         Me.chkAtivo = New CheckBox With {.Name = "chkAtivo", .Text = "Ativo", .Checked = True, .AutoSize = True, .Location = New Point(555, 27)}
         Me.pnlBody.Controls.Add(Me.chkAtivo)
         Me.lblID = NovoLbl("lblID", "", pnlBody, 10, 52)
+        Me.lblID.Visible = False
         Me.btnGravar = NovoBtn("btnGravar", "Gravar", pnlBody, 620, 22, 90, FontAwesome.Sharp.IconChar.Check)
         Me.btnDesfazer = NovoBtn("btnDesfazer", "Desfazer", pnlBody, 712, 22, 96, FontAwesome.Sharp.IconChar.Undo)
         Me.btnRelatorio = NovoBtn("btnRelatorio", "Relatório", pnlBody, 810, 22, 96, FontAwesome.Sharp.IconChar.Print)

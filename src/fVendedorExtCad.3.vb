@@ -22,7 +22,6 @@ Partial Public Class fVendedorExtCad
             Exit Sub
         End If
         If Not vLoad Then
-            Carrega_cboUF()
             Limpa_Tela()
             vLoad = True
         End If
@@ -38,6 +37,7 @@ Partial Public Class fVendedorExtCad
         lblID.Text = ""
         chkAtivo.Checked = True
         LblRetornoIncluindo.Text = "-"
+        If cboUF.Items.Count = 0 Then Carrega_cboUF()
         cboUF.SelectedIndex = -1
         cboMunicipio.Items.Clear()
         grdOperacoes.Rows.Clear()

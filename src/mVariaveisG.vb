@@ -51,6 +51,7 @@ Public Module mVariaveisG
         Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("pt-BR")
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.DefaultThreadCurrentCulture
         Application.EnableVisualStyles()
+        VeltaTia.Veltatia_FontResolver.Registra()
         If Not Conecta_BancoDados() Then
             MsgBox("Problemas ao conectar servidor de dados.", MsgBoxStyle.Critical)
             Exit Sub

@@ -119,6 +119,49 @@ Public Class ConsultasTests
         Assert.Equal("0", fx.Db.FillTable("Select Situacao From opinternac Where Id = " & vC).Rows(0)(0))
     End Sub
 
+    <Fact> Public Sub EditarDuplicarReceber_AbremOsFormularios()
+        Dim f = Consulta()
+        f.txtVendedor.Text = "801"
+        f.Preenche_grdOperacoes()
+        f.grdOperacoes.CurrentCell = f.grdOperacoes.Rows(0).Cells("cDataOp")
+        f.Abre_Operacao(False)
+        Dim fOperacoesInt = Lorletia.My.MyProject.Forms.fOperacoesInt
+        Assert.Equal(vOp1, fOperacoesInt.lblIdOp.Text)
+        Assert.Equal("P801", fOperacoesInt.grdProdutos.Rows(0).Cells("colbCodigoProduto").FormattedValue)
+        f.Abre_Operacao(True)
+        Assert.Equal("", fOperacoesInt.lblIdOp.Text)
+        Assert.Equal("P802", fOperacoesInt.grdProdutos.Rows(1).Cells("colbCodigoProduto").FormattedValue)
+        f.Show()
+        f.btnAReceber.PerformClick()
+        Assert.Equal("800001", Lorletia.My.MyProject.Forms.fContasReceber.txtCodigoCliente.Text)
+        f.Close()
+    End Sub
+
+    <Fact> Public Sub EmitirNFe_GravaODFeDaOperacao()
+        Dim vId = NovaOp("VEN", "801", "800002", "2020-04-03 10:00", 20, "1", "('P801', 2, 10, 20)")
+        fx.Exec("Update opinternai Set Descricao = 'Produto Um', CFOP = '5102', CST = '0102', NCM = '61091000', NCMDescricao = 'Camisetas', Unidade = 'UN' Where Id_Referencia = 'OPC-" & vId & "'")
+        Dim f As New fConsultaOperacoes
+        Dim vMsg As String = ""
+        f.Emite_NFe(vId, vMsg)
+        Dim vDFe = fx.Db.FillTable("Select TipoDFe, TotalNotaFiscal From dfec Where Id_Referencia = 'OPC-" & vId & "'")
+        Assert.Equal(1, vDFe.Rows.Count)
+        Assert.Equal("NFe", vDFe.Rows(0)("TipoDFe"))
+        Assert.Equal(20.0, CDbl(vDFe.Rows(0)("TotalNotaFiscal")))
+    End Sub
+
+    <Fact> Public Sub Imprimir_ListaEProdutosEmPDF()
+        Dim f = Consulta()
+        f.Preenche_grdOperacoes()
+        Dim vPDF As String = f.Imprime_Lista(f.grdOperacoes, "PDF3-ConsultaOperacoes.html")
+        Assert.True(IO.File.Exists(vPDF))
+        Dim vHTML As String = IO.File.ReadAllText(IO.Path.ChangeExtension(vPDF, ".html"))
+        Assert.Contains("Cliente Dois", vHTML)
+        Assert.Contains("120,00", vHTML)
+        f.Preenche_grdProdutos()
+        vPDF = f.Imprime_Lista(f.grdProdutos, "PDF3-ConsultaProdutos.html")
+        Assert.Contains("Produto Dois", IO.File.ReadAllText(IO.Path.ChangeExtension(vPDF, ".html")))
+    End Sub
+
     <Fact> Public Sub Vendas_PorGrupoProdutoVendedorMes()
         Dim f = Consulta()
         f.Preenche_grdGrupos()

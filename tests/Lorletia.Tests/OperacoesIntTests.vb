@@ -333,14 +333,20 @@ Public Class OperacoesIntTests
         Assert.Single(IO.Directory.GetFiles(vPasta, "*PDF3-PreVenda-48*.pdf"))
     End Sub
 
+    ''' <summary>Sheets made by Gera_Excel (App_Path() & "\XLSX\OI-..."; on Mono the path is one file name).</summary>
+    Private Function Planilhas() As Integer
+        Return IO.Directory.GetFiles(IO.Path.GetDirectoryName(App_Path())).Concat(If(IO.Directory.Exists(IO.Path.Combine(App_Path(), "XLSX")), IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "XLSX")), {})) _
+            .Count(Function(a) a.Replace("/", "\").Contains("\XLSX\OI-") And a.EndsWith(".xlsx"))
+    End Function
+
     <Fact>
     Public Sub ExportaGradeParaExcel()
         Using f = Tela()
             Lanca(f, "500001")
-            Dim vAntes As Integer = If(IO.Directory.Exists(IO.Path.Combine(App_Path(), "XLSX")), IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "XLSX")).Length, 0)
+            Dim vAntes As Integer = Planilhas()
             ' Opening the sheet afterwards needs a viewer (xdg-open); the sheet is made before.
             ComAviso(Sub() f.btnAExcel.PerformClick())
-            Assert.Equal(vAntes + 1, IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "XLSX"), "OI-*.xlsx").Length)
+            Assert.Equal(vAntes + 1, Planilhas())
         End Using
     End Sub
 
