@@ -351,13 +351,13 @@ Partial Public Class fConsultaOperacoes
         Preenche_grdOperacoes()
     End Sub
 
-    ' Cancels through the sale screen's own reversal (stock, payments, open receivables), on a copy never shown.
+    ' Cancels through the sale screen's own reversal (stock, payments, open receivables); the sale
+    ' screen is left showing the reversed operation.
     Friend Function Cancela_Operacao(vId As String) As Boolean
-        Dim vlOperacao As New fOperacoesInt
-        vlOperacao.lblIdOp.Text = vId
-        vlOperacao.Procura_Operacao()
-        Cancela_Operacao = vlOperacao.Grava_Estorno()
-        vlOperacao.Dispose()
+        cForms.openChildForm(fOperacoesInt)
+        fOperacoesInt.lblIdOp.Text = vId
+        fOperacoesInt.Procura_Operacao()
+        Return fOperacoesInt.Grava_Estorno()
     End Function
 
     ' Juntar: the open operations of the same customer and type shown in the list, without a

@@ -20,6 +20,9 @@ Public Module mForms
             varForm.Show()
             varForm.BringToFront()
             varForm.Activate()
+            ' A screen docked in a panel is not a top-level window and gets no Activated event of its own;
+            ' the screens load their data there, so it is raised here.
+            If Not varForm.TopLevel AndAlso varForm.Visible Then GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(varForm, New Object() {EventArgs.Empty})
             varForm.Focus()
         End Sub
 

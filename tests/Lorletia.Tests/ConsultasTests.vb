@@ -105,9 +105,9 @@ Public Class ConsultasTests
     End Sub
 
     <Fact> Public Sub Cancelar_EJuntar()
-        Dim vA = NovaOp("VEN", "802", "800003", "2020-04-02 10:00", 10, "1", "('P801', 1, 10, 10)")
-        Dim vB = NovaOp("VEN", "802", "800003", "2020-04-02 11:00", 20, "1", "('P802', 2, 10, 20)")
-        Dim vC = NovaOp("VEN", "802", "800003", "2020-04-02 12:00", 5, "1", "('P802', 1, 5, 5)")
+        Dim vA = NovaOp("VEN", "802", "800002", "2020-04-02 10:00", 10, "1", "('P801', 1, 10, 10)")
+        Dim vB = NovaOp("VEN", "802", "800002", "2020-04-02 11:00", 20, "1", "('P802', 2, 10, 20)")
+        Dim vC = NovaOp("VEN", "802", "800002", "2020-04-02 12:00", 5, "1", "('P802', 1, 5, 5)")
         Dim f As New fConsultaOperacoes
         f.Junta_Operacoes(vA, New List(Of String) From {vB})
         Dim vRow = fx.Db.FillTable("Select TotalLiquido, (Select Count(*) From opinternai Where Id_Referencia = 'OPC-" & vA & "') As Itens, " &
@@ -115,7 +115,9 @@ Public Class ConsultasTests
         Assert.Equal(30.0, CDbl(vRow("TotalLiquido")))
         Assert.Equal(2, CInt(vRow("Itens")))
         Assert.Equal("0", vRow("SitB"))
-        f.Cancela_Operacao(vC)
+        Lorletia.My.MyProject.Forms.fPrincipal.Show()
+        Assert.True(f.Cancela_Operacao(vC))
+        Lorletia.My.MyProject.Forms.fPrincipal.Hide()
         Assert.Equal("0", fx.Db.FillTable("Select Situacao From opinternac Where Id = " & vC).Rows(0)(0))
     End Sub
 
@@ -147,6 +149,8 @@ Public Class ConsultasTests
         Assert.Equal(1, vDFe.Rows.Count)
         Assert.Equal("NFe", vDFe.Rows(0)("TipoDFe"))
         Assert.Equal(20.0, CDbl(vDFe.Rows(0)("TotalNotaFiscal")))
+        ' The fiscal tests read the pending DF-e of the day from the same database.
+        fx.Exec("Delete From dfec Where Id_Referencia = 'OPC-" & vId & "'")
     End Sub
 
     <Fact> Public Sub Imprimir_ListaEProdutosEmPDF()
