@@ -228,7 +228,7 @@ Partial Public Class fCaixaOrcamento
     ' ----- Fluxo de Caixa (contas_rp open, by due date, with the running balance) -----
     Private Sub btnFluxo_Click(sender As Object, e As EventArgs) Handles btnFluxo.Click
         Dim vIni As Date = MesIni(dtPrevistoIni.Value), vFim As Date = MesFim(dtPrevistoFim.Value)
-        Dim tbSaldo As DataTable = Consulta("Select Sum(Valor) As Saldo From caixa_demonstrativo")
+        Dim tbSaldo As DataTable = Consulta("Select Sum(If(TipoES = 'S', -Valor, Valor)) As Saldo From caixa_demonstrativo")
         Dim vSaldo As Double = Val(tbSaldo.Rows(0)("Saldo").ToString.Replace(",", "."))
         LblFSaldo.Text = cFormat.Moeda(vSaldo, "0,00", 2)
         Dim tb As DataTable = Consulta("Select contas_rp.Id, TipoRP, Vencimento, clientes.Nome As NomeParticipante, contas_rp.PlanoContas, " &

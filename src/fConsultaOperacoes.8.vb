@@ -479,18 +479,18 @@ Partial Public Class fConsultaOperacoes
     End Sub
 
     ' One row per seller and a totals row last. Itens adicionais: the item lines after the first
-    ' one of each sale.
+    ' one of each sale. vCodVendedor holds the seller's usuarios.Id, which fBodyVendas matches to the goals.
     Public Sub Preenche_grdVendedores()
         Abre_Conexao()
         Dim vlParametros As New List(Of MySqlParameter)
-        Dim vlSQL As String = "Select opinternac.CodigoVendedor, usuarios.Nome As NomeVendedor, Count(opinternac.Id) As QtdVendas, " &
+        Dim vlSQL As String = "Select usuarios.Id As CodigoVendedor, usuarios.Nome As NomeVendedor, Count(opinternac.Id) As QtdVendas, " &
             "Sum(IFNULL(it.QtdItens, 0)) As QtdItens, Sum(Greatest(IFNULL(it.Linhas, 0) - 1, 0)) As QtdItensAd, " &
             "Sum(opinternac.TotalLiquido) As TotalVendas, Sum(IFNULL(it.TotalAd, 0)) As TotalItensAd From opinternac " &
             "Left Join usuarios On usuarios.Codigo = opinternac.CodigoVendedor " &
             "Left Join (Select i.Id_Referencia, Sum(i.Quantidade) As QtdItens, Count(i.Id) As Linhas, " &
             "Sum(Case When i.Id = (Select Min(p.Id) From opinternai p Where p.Id_Referencia = i.Id_Referencia) Then 0 Else i.Subtotal End) As TotalAd " &
             "From opinternai i Group by i.Id_Referencia) it On it.Id_Referencia = CONCAT('OPC-', opinternac.Id) " &
-            Config_Where(vlParametros, False) & "Group by opinternac.CodigoVendedor, usuarios.Nome Order by TotalVendas Desc"
+            Config_Where(vlParametros, False) & "Group by opinternac.CodigoVendedor, usuarios.Id, usuarios.Nome Order by TotalVendas Desc"
         Dim vlTable As DataTable = vlADOCom.FillTable(vlSQL, vlParametros.ToArray)
         If IsNothing(vlTable) Then vlTable = New DataTable
         For Each vlColuna As String In {"CodigoVendedor", "NomeVendedor", "QtdVendas", "QtdItens", "QtdItensAd", "TotalVendas", "TotalItensAd"}
@@ -545,7 +545,9 @@ Partial Public Class fConsultaOperacoes
     Private Function Seleciona_Vendedor() As Boolean
         If IsNothing(grdVendedores.CurrentRow) Then Return False
         If Not IsNumeric(grdVendedores.CurrentRow.Cells("vCodVendedor").FormattedValue) Then Return False
-        txtVendedor.Text = grdVendedores.CurrentRow.Cells("vCodVendedor").FormattedValue
+        Dim vlTable As DataTable = vlADOCom.FillTable("Select Codigo From usuarios Where Id = @Id", {New MySqlParameter("@Id", grdVendedores.CurrentRow.Cells("vCodVendedor").FormattedValue)})
+        If IsNothing(vlTable) OrElse vlTable.Rows.Count = 0 Then Return False
+        txtVendedor.Text = vlTable.Rows(0).Item("Codigo").ToString
         Procura_Vendedor()
         Return True
     End Function

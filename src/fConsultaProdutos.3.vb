@@ -3,12 +3,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class fConsultaProdutos
     Inherits System.Windows.Forms.Form
 
-    ' Aberta dentro da janela principal (cForms.openChildForm: TopLevel False) a tela não recebe Activated;
-    ' o mesmo trabalho (conexão, carga da tela) corre quando ela aparece.
-    Private Sub fMe_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
-        If Me.Visible And Not Me.TopLevel Then fMe_Activated(sender, e)
-    End Sub
-
     ''' <summary>
     ''' Depois da pesquisa: Disponível = estoque total - reservas; com Produtos.ConsultaZeradosCinza as
     ''' linhas sem estoque ficam em cinza (kits e serviços não têm estoque próprio).

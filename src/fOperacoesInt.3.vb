@@ -216,7 +216,7 @@ ProcuraCB:
         Prodtable = vlADOCom.FillTable(varStr)
         If IsNothing(Prodtable) Then Exit Sub
         For I As Integer = 0 To Prodtable.Rows.Count - 1
-            grdProdutos.Rows.Add()
+            If I > 0 Then grdProdutos.Rows.Insert(varRowProd + I, 1)
             grdProdutos.Rows.Item(varRowProd + I).Cells("colbCodigoProduto").Value = Prodtable.Rows(I)("CodigoComponente").ToString
             Procura_Produto(grdProdutos.Rows.Item(varRowProd + I).Cells("colbCodigoProduto").FormattedValue, varRowProd + I)
             grdProdutos.Rows.Item(varRowProd + I).Cells("colbQuantidade").Value = Prodtable.Rows(I)("Quantidade").ToString * varQuant
@@ -279,8 +279,8 @@ ProcuraCB:
     End Sub
     Private Sub Calcula_SubTotalItem(varIndex As Integer)
         Dim varQuant, varVunit, varDescpcnt, varVTot As Double
-        varQuant = grdProdutos.Rows.Item(varIndex).Cells("colbQuantidade").FormattedValue
         If grdProdutos.Rows.Item(varIndex).Cells("colbCodigoProduto").FormattedValue = "" Then Exit Sub
+        varQuant = grdProdutos.Rows.Item(varIndex).Cells("colbQuantidade").FormattedValue
         ' The wholesale price applies only when AtacadoQtd is positive and not above the quantity,
         ' and only if the row is not already wholesale or promotional. Example: threshold 10 with
         ' quantity 12 gives the wholesale price, and going back to 9 restores the original price.

@@ -262,6 +262,8 @@ Partial Public Class fProdutosCad
             r("MCusto_NotaFiscalGeral") = vCusto
             r("UCusto_NotaFiscalGeral") = vCusto
             r("DataAlteracaoPrecoVenda") = Today
+            lblCustoMed.Text = Moeda(vCusto, "0,00")
+            lblCustoUlt.Text = lblCustoMed.Text
         Else
             r(vlADOCom.Config_Get("Estoque.Custo", "M", "*") & "Custo_NotaFiscalGeral") = vCusto
         End If
@@ -842,7 +844,7 @@ Partial Public Class fProdutosCad
             vTexto.Append(Mid(r("CodigoBarras").ToString, 2, 6) & vTipo & vDescricao & vPreco & "000" & vbCrLf)
         Next
         Dim vArquivo As String = System.IO.Path.Combine(vPasta, "CADTXT.TXT")
-        cFile.SaveText(vArquivo, vTexto.ToString, False)
+        System.IO.File.WriteAllText(vArquivo, vTexto.ToString, System.Text.Encoding.ASCII) ' texto puro, sem BOM, como a balança lê
         lblStatusBalancas.Text = tb.Rows.Count & " produto(s) exportado(s) para " & vArquivo
         Return vArquivo
     End Function

@@ -11,9 +11,9 @@ Module mFPrecoVenda
         Dim vLinha = vGridProd.Rows(varRowIndex)
 
         ' Validações de quantidade e quantidade por embalagem
-        If Not IsNumeric(vLinha.Cells("colbQuantidade").FormattedValue) OrElse CDbl(vLinha.Cells("colbQuantidade").FormattedValue) < 1 Then
-            ' Quantity and units per package are forced to at least 1 first, so varQ is never zero
-            ' when later lines divide by it.
+        If Not IsNumeric(vLinha.Cells("colbQuantidade").FormattedValue) OrElse CDbl(vLinha.Cells("colbQuantidade").FormattedValue) <= 0 Then
+            ' A missing or zero quantity becomes 1 (a fraction such as 0,5 kg stays) and units per
+            ' package at least 1, so varQ is never zero when later lines divide by it.
             vLinha.Cells("colbQuantidade").Value = "1"
         End If
         If Not IsNumeric(vLinha.Cells("colbQtdEmb").FormattedValue) OrElse CDbl(vLinha.Cells("colbQtdEmb").FormattedValue) < 1 Then

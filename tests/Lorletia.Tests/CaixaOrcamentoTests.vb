@@ -86,6 +86,10 @@ Public Class CaixaOrcamentoTests
         Chama(f, "grdFluxo_CellEndEdit", f.grdFluxo, New DataGridViewCellEventArgs(f.colFCodPC.Index, vLinhas(0).Index))
         Assert.Equal("Vendas 7", vLinhas(0).Cells("colFPlanContas").Value.ToString)
         Assert.Equal("1", fx.Db.FillTable("Select Count(*) As N From contas_rp Where TipoRP = 'P' And PlanoContas = '7.01' And CodigoParticipante = '870001'").Rows(0)("N").ToString)
+        ' A cash exit (TipoES S, stored as a positive value) lowers the current balance.
+        fx.Exec("Insert into caixa_demonstrativo (DataMovimento, Valor, PlanoContas, TipoES) Values ('2030-01-20 10:00', 40, '8.01', 'S')")
+        Chama(f, "btnFluxo_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(vSaldoIni - 40, CDbl(f.LblFSaldo.Text))
         f.Close()
     End Sub
 

@@ -13,7 +13,7 @@ Public Class ConsultasTests
         Me.fx = fx
         If vDados Then Exit Sub
         vDados = True
-        fx.Exec("Insert into usuarios (Id, Codigo, Nome, Ativo, Vendedor) Values (801, '801', 'Vendedor A', '1', '1'), (802, '802', 'Vendedor B', '1', '1')")
+        fx.Exec("Insert into usuarios (Id, Codigo, Nome, Ativo, Vendedor) Values (811, '801', 'Vendedor A', '1', '1'), (812, '802', 'Vendedor B', '1', '1')")
         fx.Exec("Insert into clientes (Codigo, Nome, CPF, Ativo) Values ('800001', 'Cliente Um', '111.111.111-11', '1'), ('800002', 'Cliente Dois', '222.222.222-22', '1')")
         fx.Exec("Insert into clientes (Codigo, Nome, Ativo, VendedorExterno, Telefone) Values ('800011', 'Externo Um', '1', '1', '1111'), ('800012', 'Externo Dois', '1', '1', '2222')")
         fx.Exec("Insert into produtos_grupos (codigo, descricao) Values ('G80', 'Grupo Oitenta'), ('G81', 'Grupo Oitenta e Um')")
@@ -29,7 +29,7 @@ Public Class ConsultasTests
             "('OPC-" & vOp1 & "', 'R', '00', 'admin', '800001', 'DOC-1', DATE_SUB(CURDATE(), INTERVAL 40 DAY), 25), " &
             "('OPC-" & vOp2 & "', 'R', '00', '802', '800002', 'DOC-2', DATE_SUB(CURDATE(), INTERVAL 40 DAY), 35)")
         fx.Exec("Insert into vendametageral (Data) Values ('" & Format(Now, "yyyy-MM") & "-01')")
-        fx.Exec("Insert into vendametavendedor (Id_Referencia, IdVendedor, MetaDiaria) Select Max(Id), 801, 100 From vendametageral")
+        fx.Exec("Insert into vendametavendedor (Id_Referencia, IdVendedor, MetaDiaria) Select Max(Id), 811, 100 From vendametageral")
     End Sub
 
     ' Items: "('produto', quantidade, valor unitário, subtotal)".
@@ -178,7 +178,7 @@ Public Class ConsultasTests
         f.Preenche_grdVendedores()
         Assert.Equal(3, f.grdVendedores.Rows.Count)
         With f.grdVendedores.Rows(0)
-            Assert.Equal("801", .Cells("vCodVendedor").Value)
+            Assert.Equal("811", .Cells("vCodVendedor").FormattedValue)
             Assert.Equal(35.0, CDbl(.Cells("vTicketMedio").Value))
             Assert.Equal(70 / 120 * 100, CDbl(.Cells("vParticipacao").Value), 6)
             Assert.Equal(1.0, CDbl(.Cells("vQtdItensAd").Value))
