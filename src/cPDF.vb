@@ -27,6 +27,9 @@ Public Class cPDF
 
     Public Sub Imprime_HTML(varPathArquivo As String)
         Dim vArquivo As String = Caminho(varPathArquivo)
+        HTMLMascara = ""
+        ' No template (e.g. the PDF icon outside a quote): no PDF, and PDFOpen finds nothing to open.
+        If Not System.IO.File.Exists(vArquivo) Then Exit Sub
         Dim vHTML As String = System.IO.File.ReadAllText(vArquivo, System.Text.Encoding.UTF8)
         varConfig.Clear()
         For Each vM As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(vHTML, "<!--#(\w+)=(.*?)-->")

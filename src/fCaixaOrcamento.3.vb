@@ -170,8 +170,10 @@ Partial Public Class fCaixaOrcamento
             Dim vCol As DataGridViewColumn = colPJaneiro
             If vMes > vIni Then
                 vCol = CType(colPJaneiro.Clone, DataGridViewColumn)
+                vCol.HeaderCell = New DataGridViewColumnHeaderCell
                 vCol.Name = "colP" & Format(vMes, "yyyyMM")
                 grdPrevisao.Columns.Add(vCol)
+                vCol.DisplayIndex = grdPrevisao.Columns.Count - 1
             End If
             vCol.HeaderText = StrConv(Format(vMes, "MMMM/yy"), VbStrConv.ProperCase)
             vCol.Tag = vMes

@@ -252,6 +252,11 @@ Partial Public Class fConsultaOperacoes
         Return vlWhere
     End Function
 
+    ' The count stands right before the total label beside it: "3 operação(ões) - Total" 320,00.
+    Private Function Texto_Qtd(vlTable As DataTable, vNome As String) As String
+        Return If(IsNothing(vlTable), 0, vlTable.Rows.Count) & " " & vNome & " - Total"
+    End Function
+
     Private Function Total_Coluna(vlTable As DataTable, vColuna As String) As Double
         If IsNothing(vlTable) OrElse vlTable.Rows.Count = 0 Then Return 0
         Dim vlSoma As Object = vlTable.Compute("Sum(" & vColuna & ")", "")
@@ -278,7 +283,7 @@ Partial Public Class fConsultaOperacoes
         cGridview.Fill(grdOperacoes, vlTable, lblCarregando)
         lblCarregando.Visible = False
 
-        If IsNothing(vlTable) Then lblQtdOp.Text = "0" Else lblQtdOp.Text = vlTable.Rows.Count
+        lblQtdOp.Text = Texto_Qtd(vlTable, "operação(ões)")
         lblValorTotalOp.Text = cFormat.Moeda(Total_Coluna(vlTable, "TotalLiquido"), "0,00", -1)
         Pinta_grdOperacoes()
         Seleciona_Operacao()
@@ -286,7 +291,7 @@ Partial Public Class fConsultaOperacoes
 
     Private Sub Pinta_grdOperacoes()
         For I As Integer = 0 To grdOperacoes.Rows.Count - 1
-            If grdOperacoes.Rows(I).Cells("cSituacao").FormattedValue <> "1" Then grdOperacoes.Rows(I).DefaultCellStyle.ForeColor = Color.Firebrick
+            If grdOperacoes.Rows(I).Cells("cSituacao").FormattedValue <> "1" Then grdOperacoes.Rows(I).DefaultCellStyle = New DataGridViewCellStyle(grdOperacoes.Rows(I).DefaultCellStyle) With {.ForeColor = Color.Firebrick}
         Next
     End Sub
 
@@ -348,6 +353,7 @@ Partial Public Class fConsultaOperacoes
         End If
         If MsgBox("Cancelar a operação " & IdOperacao() & "?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Cancelar") <> MsgBoxResult.Yes Then Exit Sub
         If Cancela_Operacao(IdOperacao()) Then mPNAlert.ShowAlert("Operação cancelada", PNAlertType.Success)
+        cForms.openChildForm(Me)
         Preenche_grdOperacoes()
     End Sub
 
@@ -423,6 +429,8 @@ Partial Public Class fConsultaOperacoes
             varMsg = varNFe.vcMensagem
             Return False
         End If
+        cFile.MKDirSub("C:\PNXML", False)
+        If Not varNFe.Gera_DFe_XML("C:\PNXML\DFe.xml", varMsg, New System.Xml.Linq.XDocument, True) Then Return False
         varNFe.Conector.Envia_DFe(Nothing)
         varNFe.Grava_AtualizacaoSefaz(vgADOComLoc)
         varMsg = varNFe.Conector.Retorno_Situacao_Mensagem
@@ -460,7 +468,7 @@ Partial Public Class fConsultaOperacoes
             "Group by produtos.Grupo, produtos_grupos.Descricao Order by TotalVendasG Desc"
         Dim vlTable As DataTable = vlADOCom.FillTable(vlSQL, vlParametros.ToArray)
         cGridview.Fill(grdGrupos, vlTable, Nothing)
-        If IsNothing(vlTable) Then lblQtdGrupos.Text = "0" Else lblQtdGrupos.Text = vlTable.Rows.Count
+        lblQtdGrupos.Text = Texto_Qtd(vlTable, "grupo(s)")
         lblValorTotalG.Text = cFormat.Moeda(Total_Coluna(vlTable, "TotalVendasG"), "0,00", -1)
         lblTotCustoGrupo.Text = cFormat.Moeda(Total_Coluna(vlTable, "TotCusto"), "0,00", -1)
     End Sub
@@ -474,7 +482,7 @@ Partial Public Class fConsultaOperacoes
             "Group by opinternai.CodigoProduto, produtos.Descricao, produtos.EstoqueTotal Order by TotalVendasP Desc, produtos.Descricao"
         Dim vlTable As DataTable = vlADOCom.FillTable(vlSQL, vlParametros.ToArray)
         cGridview.Fill(grdProdutos, vlTable, Nothing)
-        If IsNothing(vlTable) Then lblQtdProdutos.Text = "0" Else lblQtdProdutos.Text = vlTable.Rows.Count
+        lblQtdProdutos.Text = Texto_Qtd(vlTable, "produto(s)")
         lblValorTotalP.Text = cFormat.Moeda(Total_Coluna(vlTable, "TotalVendasP"), "0,00", -1)
     End Sub
 
@@ -516,8 +524,8 @@ Partial Public Class fConsultaOperacoes
                 If vlTotal <> 0 Then .Cells("vParticipacao").Value = vlValor / vlTotal * 100 Else .Cells("vParticipacao").Value = 0
             End With
         Next
-        grdVendedores.Rows(grdVendedores.Rows.Count - 1).DefaultCellStyle.Font = New Font(grdVendedores.Font, FontStyle.Bold)
-        lblQtdVendedor.Text = vlQtdVend
+        grdVendedores.Rows(grdVendedores.Rows.Count - 1).DefaultCellStyle = New DataGridViewCellStyle(grdVendedores.Rows(grdVendedores.Rows.Count - 1).DefaultCellStyle) With {.Font = New Font(grdVendedores.Font, FontStyle.Bold)}
+        lblQtdVendedor.Text = vlQtdVend & " vendedor(es) - Total"
         lblValorTotalV.Text = cFormat.Moeda(vlTotal, "0,00", -1)
     End Sub
 
@@ -530,7 +538,7 @@ Partial Public Class fConsultaOperacoes
         vlParametros.Add(New MySqlParameter("@ProdutoMes", Trim(Split(lblMProduto.Text, " - ")(0))))
         Dim vlTable As DataTable = vlADOCom.FillTable(vlSQL, vlParametros.ToArray)
         cGridview.Fill(grdProdMes, vlTable, Nothing)
-        If IsNothing(vlTable) Then lblQtdMes.Text = "0" Else lblQtdMes.Text = vlTable.Rows.Count
+        lblQtdMes.Text = Texto_Qtd(vlTable, "mês(es)")
         lblValorTotalM.Text = cFormat.Moeda(Total_Coluna(vlTable, "TotalVendasPM"), "0,00", -1)
     End Sub
 

@@ -3,6 +3,12 @@ Imports MySql.Data.MySqlClient
 Partial Public Class fConsultaProdutos
     Inherits System.Windows.Forms.Form
 
+    ' Escolher e fechar terminam a pesquisa modal com Hide (a instância fica para quem lê lblCodigo). O Mono só
+    ' devolve as janelas que o diálogo desabilitou quando ele fecha: o resultado do diálogo o fecha de fato.
+    Private Sub fMe_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+        If Not Me.Visible AndAlso Me.Modal Then Me.DialogResult = DialogResult.OK
+    End Sub
+
     ''' <summary>
     ''' Depois da pesquisa: Disponível = estoque total - reservas; com Produtos.ConsultaZeradosCinza as
     ''' linhas sem estoque ficam em cinza (kits e serviços não têm estoque próprio).
@@ -89,6 +95,7 @@ Partial Public Class fConsultaProdutos
         For Each vRow As DataGridViewRow In grdProdutos.Rows
             Dim vNovo As String = vRow.Cells("cGravar").FormattedValue
             If vNovo = "" OrElse Not IsNumeric(vNovo) Then Continue For
+            If Math.Round(Numero(vNovo), 2) = Numero(vRow.Cells("cPrecoVenda").Value) Then Continue For ' preço igual: nada a alterar
             If cEstoque.Produto_Precos(vlADOCom, vRow.Cells("cCodigo").FormattedValue, Math.Round(Numero(vNovo), 2), lblTitulo.Text) Then vQtd += 1
         Next
         Return vQtd

@@ -26,7 +26,7 @@ Public Class fContasPagar
         pnlTitulo = New Panel With {.Name = "pnlTitulo", .Dock = DockStyle.Top, .Height = 44, .BackColor = Color.White}
         lblTitulo = New Label With {.Name = "lblTitulo", .Text = "Contas a Pagar", .Location = New Point(10, 0), .Size = New Size(400, 44),
             .TextAlign = ContentAlignment.MiddleLeft, .Font = New Font("DejaVu Sans", 14.0!)}
-        btnFechar = New Button With {.Name = "btnFechar", .Text = "X", .Anchor = AnchorStyles.Top Or AnchorStyles.Right, .Location = New Point(740, 6), .Size = New Size(40, 32)}
+        btnFechar = New Button With {.Name = "btnFechar", .Text = "X", .Dock = DockStyle.Right, .Width = 44}
         pnlTitulo.Controls.AddRange(New Control() {lblTitulo, btnFechar})
         pnlFiltro = New Panel With {.Name = "pnlFiltro", .Dock = DockStyle.Top, .Height = 44}
         dtpInicio = New DateTimePicker With {.Name = "dtpInicio", .Format = DateTimePickerFormat.Short, .Location = New Point(10, 10), .Size = New Size(120, 27)}

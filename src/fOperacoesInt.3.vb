@@ -68,7 +68,7 @@ Partial Public Class fOperacoesInt
                         varQBalanca = Mid(varCodigo, 8, 5)
                         varQuant = Mid(varCodigo, 8, 5) * 1 / 1000 + 0.0001
                         varCodigo = Mid(varCodigo, 1, 7)
-                        varStr = "Where CodigoBarras = '" & varCodigo & "' "
+                        varStr = "Where CodigoBarras = '" & varCodigo & "' and produtos.ativo = '1' "
                     Catch ex As Exception
                         GoTo ProcuraCB
                     End Try

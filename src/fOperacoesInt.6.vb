@@ -186,6 +186,7 @@ Partial Class fOperacoesInt
     Private Sub Gera_Excel(vGridview As DataGridView)
 
         Dim vArq As String = App_Path() & "\XLSX\OI-" & GeraBigKey() & "-" & GeraBigKeyString(6, False) & ".xlsx"
+        vArq = vArq.Replace("\"c, IO.Path.DirectorySeparatorChar)
         ' The folder must exist before the workbook is created at that path.
         cFile.MKDirSub(vArq, False)
         Dim vXL As New cExcel(vArq)
@@ -202,8 +203,12 @@ Partial Class fOperacoesInt
         lblTEF.Visible = False
         mPNAlert.ShowAlert("Planilha gerada, abrindo...", mPNAlert.PNAlertType.Success, "")
 
-        Process.Start(vArq)
-        Process.Start(App_Path() & "\XLSX\")
+        Try
+            Process.Start(vArq)
+            Process.Start(App_Path() & "\XLSX\")
+        Catch ex As Exception
+            ' Without a program to open them the spreadsheet is still made: not an export error.
+        End Try
 
     End Sub
 

@@ -47,8 +47,6 @@ Partial Public Class fOperacoesInt
             e.Handled = True
         End If
         ' Function keys named by the tooltips.
-        If e.KeyCode = Keys.F2 And btnGravar.Enabled And btnGravar.Visible Then btnGravar_Click(btnGravar, e)
-        If e.KeyCode = Keys.F3 And btnFindProdutos.Enabled Then btnAProdutos_Click(btnFindProdutos, e)
         If e.KeyCode = Keys.F6 And btnImprimir.Enabled And btnImprimir.Text = "NFC-e" Then btnImprimir_Click(btnImprimir, e)
         If e.KeyCode = Keys.F8 And btnImprimir.Enabled And btnImprimir.Text = "Imprimir" Then btnImprimir_Click(btnImprimir, e)
     End Sub
@@ -520,6 +518,7 @@ Partial Public Class fOperacoesInt
             vArow("Id_Referencia") = vIdRef
             vArow("Item") = i + 1
             vlADOCom.UpdateRow(Nothing)
+            vRow.Cells("colbId").Value = vlADOCom.GetRowID()
             If LblOperacao.Text = "Venda" Or LblOperacao.Text = "Condicional" Then
                 cEstoque.Produtos_MovEstoque(vlADOCom, vIdRef, Date.Now, vgEmpresaCodigo, vRow.Cells("colbCodigoProduto").FormattedValue, vRow.Cells("colbQuantidade").FormattedValue * 1, "S", LblOperacao.Text, "", 0)
             End If

@@ -133,6 +133,7 @@ Partial Public Class fOperacoesInt
         Poe(btnACondicional, "btnACondicional", "Condicional", pnlMenuL, 4, 114, 150, 36)
         Poe(btnAPreVenda, "btnAPreVenda", "Pré-Venda", pnlMenuL, 4, 152, 150, 36)
         Poe(btnAPedido, "btnAPedido", "Pedido", pnlMenuL, 4, 190, 150, 36)
+        For Each vBtn As PN_BtnFA In {btnAVender, btnAOrcamento, btnACondicional, btnAPreVenda, btnAPedido} : vBtn.PN_IsCheck = True : Next
         Poe(btnAConsOpInterna, "btnAConsOpInterna", "Abrir operação", pnlMenuL, 4, 266, 150, 36)
         Poe(btnAProdutos, "btnAProdutos", "Produtos", pnlMenuL, 4, 304, 150, 36)
         Poe(btnAExcel, "btnAExcel", "Excel", pnlMenuL, 4, 342, 150, 36)
@@ -303,9 +304,7 @@ Partial Public Class fOperacoesInt
         lblTotalCheckOut.TextAlign = ContentAlignment.MiddleRight
         Poe(Panel1, "Panel1", "", pnlBody, 0, 0, 0, 0)
 
-        tTip.SetToolTip(btnGravar, "{F2}")
         tTip.SetToolTip(btnImprimir, "{F8}")
-        tTip.SetToolTip(btnFindProdutos, "{F3}")
         tTip.SetToolTip(btnExcluirProduto, "{Del}")
 
         Me.Name = "fOperacoesInt"

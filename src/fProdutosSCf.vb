@@ -12,7 +12,7 @@ Public Class fProdutosSCf
         MyBase.New()
         LblAutoCadastro = New Label With {.Name = "LblAutoCadastro", .Text = "Cadastro automático (compra)", .AutoSize = True, .ForeColor = Color.DarkOrange, .Visible = False}
         pnlTitulo.Controls.Add(LblAutoCadastro)
-        LblAutoCadastro.Location = New Point(300, 12)
+        LblAutoCadastro.Location = New Point(500, 22)
         LblAutoCadastro.BringToFront()
     End Sub
 End Class

@@ -34,6 +34,10 @@ Public Module mForms
                 If varForm.Parent IsNot Nothing Then varForm.Parent.Controls.Remove(varForm)
                 varForm.Dock = DockStyle.None
                 varForm.TopLevel = True
+                ' Mono shows a form when it is made TopLevel (ShowDialog needs it hidden) and keeps its docked
+                ' window handle, which no longer has a parent on screen: a new top-level handle is made.
+                varForm.Visible = False
+                If varForm.IsHandleCreated Then GetType(Control).GetMethod("RecreateHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(varForm, Nothing)
             End If
             Dim vDono As Form = Nothing
             If varPosicao = -1 AndAlso Application.OpenForms.OfType(Of fPrincipal).Any Then

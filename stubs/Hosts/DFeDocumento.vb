@@ -410,8 +410,9 @@ Public Class DFeDocumento
         For Each k In {"cNF", "natOp", "mod", "serie", "nNF", "tpNF", "idDest", "indFinal", "indPres", "tpAmb", "finNFe", "tpEmis"}
             sb.AppendLine(k & "=" & Ide(k))
         Next
-        Dim vData As Date
-        If Date.TryParse(Ide("dhEmi"), INV, DateTimeStyles.None, vData) Then sb.AppendLine("dEmi=" & vData.ToString("dd/MM/yyyy HH:mm", BR))
+        ' The document's own clock time (its offset kept), not this machine's.
+        Dim vData As DateTimeOffset
+        If DateTimeOffset.TryParse(Ide("dhEmi"), INV, DateTimeStyles.None, vData) Then sb.AppendLine("dEmi=" & vData.DateTime.ToString("dd/MM/yyyy HH:mm", BR))
         sb.AppendLine().AppendLine("[Emitente]").AppendLine("CNPJCPF=" & Emit("CNPJ"))
         For Each k In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP"}
             sb.AppendLine(k & "=" & Emit(k))

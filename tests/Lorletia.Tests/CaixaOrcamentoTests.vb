@@ -39,6 +39,8 @@ Public Class CaixaOrcamentoTests
         Dim f = Tela()
         Chama(f, "btnPrevisao_Click", Nothing, EventArgs.Empty)
         Assert.Equal(6 + 11, f.grdPrevisao.Columns.Count)
+        Assert.Equal("Fevereiro/30", f.grdPrevisao.Columns("colP203002").HeaderText)
+        Assert.True(f.grdPrevisao.Columns("colP203002").DisplayIndex < f.grdPrevisao.Columns("colP203003").DisplayIndex)
         Dim vLinha = f.grdPrevisao.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colPCodigo").Value.ToString = "9.01")
         vLinha.Cells("colPJaneiro").Value = "1.000,50"
         Chama(f, "grdPrevisto_CellEndEdit", f.grdPrevisao, New DataGridViewCellEventArgs(f.colPJaneiro.Index, vLinha.Index))
@@ -87,7 +89,7 @@ Public Class CaixaOrcamentoTests
         Assert.Equal("Vendas 7", vLinhas(0).Cells("colFPlanContas").Value.ToString)
         Assert.Equal("1", fx.Db.FillTable("Select Count(*) As N From contas_rp Where TipoRP = 'P' And PlanoContas = '7.01' And CodigoParticipante = '870001'").Rows(0)("N").ToString)
         ' A cash exit (TipoES S, stored as a positive value) lowers the current balance.
-        fx.Exec("Insert into caixa_demonstrativo (DataMovimento, Valor, PlanoContas, TipoES) Values ('2030-01-20 10:00', 40, '8.01', 'S')")
+        fx.Exec("Insert into caixa_demonstrativo (DataMovimento, Valor, TipoES) Values ('2030-01-20 10:00', 40, 'S')")
         Chama(f, "btnFluxo_Click", Nothing, EventArgs.Empty)
         Assert.Equal(vSaldoIni - 40, CDbl(f.LblFSaldo.Text))
         f.Close()

@@ -180,6 +180,10 @@ Public Class ComprasTests
             Digita(f.grdProdutos, 0, "colbQtdEmb", "12")
             Assert.Equal("120", Celula(f, 0, "colbQtdTotal"))
             Assert.Equal("2,15", Celula(f, 0, "colfCustoFinal"))
+            ' Quantidade fracionada (meio quilo) fica como está: o unitário vem do subtotal por 0,5.
+            Digita(f.grdProdutos, 2, "colbQuantidade", "0,5")
+            Assert.Equal("0,5", Celula(f, 2, "colbQtdTotal"))
+            Assert.Equal("120,00", Celula(f, 2, "colbValorUnitario"))
         End Using
     End Sub
 

@@ -54,14 +54,15 @@ Public Class ConsultasTests
     <Fact> Public Sub Lista_PorPeriodoETipo_SemCanceladas()
         Dim f = Consulta()
         f.Preenche_grdOperacoes()
-        Assert.Equal("3", f.lblQtdOp.Text)
+        Assert.Equal("3 operação(ões) - Total", f.lblQtdOp.Text)
         Assert.Equal("120,00", f.lblValorTotalOp.Text)
         f.chkCanceladas.Checked = True
         f.Preenche_grdOperacoes()
-        Assert.Equal("4", f.lblQtdOp.Text)
+        Assert.Equal("4 operação(ões) - Total", f.lblQtdOp.Text)
+        Assert.Equal(1, f.grdOperacoes.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.DefaultCellStyle.ForeColor = Color.Firebrick))
         cCombobox.SetIndex(f.cboTipo, "Venda Reserva", -1)
         f.Preenche_grdOperacoes()
-        Assert.Equal("1", f.lblQtdOp.Text)
+        Assert.Equal("1 operação(ões) - Total", f.lblQtdOp.Text)
         Assert.Equal("Cliente Um", f.grdOperacoes.Rows(0).Cells("cNomeCliente").Value)
     End Sub
 
@@ -71,11 +72,11 @@ Public Class ConsultasTests
         f.Procura_Vendedor()
         Assert.Equal("Vendedor A", f.lblVendedor.Text)
         f.Preenche_grdOperacoes()
-        Assert.Equal("2", f.lblQtdOp.Text)
+        Assert.Equal("2 operação(ões) - Total", f.lblQtdOp.Text)
         f.txtVendedor.Text = ""
         f.txtCodCliente.Text = "800002"
         f.Preenche_grdOperacoes()
-        Assert.Equal("2", f.lblQtdOp.Text)
+        Assert.Equal("2 operação(ões) - Total", f.lblQtdOp.Text)
         f.txtCodCliente.Text = ""
         f.txtCodProduto.Text = "P802"
         f.Preenche_grdOperacoes()
@@ -88,7 +89,7 @@ Public Class ConsultasTests
         f.txtVendedor.Text = "899"
         f.Preenche_grdOperacoes()
         Assert.Equal(0, f.grdOperacoes.Rows.Count)
-        Assert.Equal("0", f.lblQtdOp.Text)
+        Assert.Equal("0 operação(ões) - Total", f.lblQtdOp.Text)
         Assert.Equal("0,00", f.lblValorTotalOp.Text)
     End Sub
 
@@ -144,7 +145,7 @@ Public Class ConsultasTests
         fx.Exec("Update opinternai Set Descricao = 'Produto Um', CFOP = '5102', CST = '0102', NCM = '61091000', NCMDescricao = 'Camisetas', Unidade = 'UN' Where Id_Referencia = 'OPC-" & vId & "'")
         Dim f As New fConsultaOperacoes
         Dim vMsg As String = ""
-        f.Emite_NFe(vId, vMsg)
+        Assert.True(f.Emite_NFe(vId, vMsg), vMsg)
         Dim vDFe = fx.Db.FillTable("Select TipoDFe, TotalNotaFiscal From dfec Where Id_Referencia = 'OPC-" & vId & "'")
         Assert.Equal(1, vDFe.Rows.Count)
         Assert.Equal("NFe", vDFe.Rows(0)("TipoDFe"))
@@ -169,7 +170,7 @@ Public Class ConsultasTests
     <Fact> Public Sub Vendas_PorGrupoProdutoVendedorMes()
         Dim f = Consulta()
         f.Preenche_grdGrupos()
-        Assert.Equal("2", f.lblQtdGrupos.Text)
+        Assert.Equal("2 grupo(s) - Total", f.lblQtdGrupos.Text)
         Assert.Equal("120,00", f.lblValorTotalG.Text)
         Assert.Equal("30,00", f.lblTotCustoGrupo.Text)
         f.Preenche_grdProdutos()

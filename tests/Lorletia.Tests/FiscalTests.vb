@@ -178,6 +178,12 @@ Public Class FiscalTests
         Assert.Single(vLinha)
         Assert.Equal("Fornecedor SA", vLinha(0)("xNome").ToString)
         Assert.True(File.Exists(a.ProcuraXMLPath(vChave)))
+        Dim vXML As String = Path.Combine(Path.GetTempPath(), "h4-gerarini.xml")
+        File.Copy(a.ProcuraXMLPath(vChave), vXML, True)
+        Assert.Contains("[Emitente]", CType(a.NFe_GerarIniNFe(vXML), String()))   ' XML to INI, saved beside the XML
+        Assert.Contains("CNPJCPF=04252011000110", File.ReadAllText(Path.ChangeExtension(vXML, ".ini")))
+        Assert.StartsWith("OK", a.SetCSC("000001", "CSC-TESTE"))
+        Assert.StartsWith("OK", a.SetAmbiente("1"))
 
         Assert.True(a.ManifestaDFe(vgEmpresaDados.CNPJ, vChave, "210210", "1"))
         Assert.True(a.ManifestaDFe(vgEmpresaDados.CNPJ, vChave, "210210", "1"))   ' duplicate event counts as done

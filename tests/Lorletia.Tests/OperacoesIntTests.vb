@@ -16,7 +16,8 @@ Public Class OperacoesIntTests
                 "('500001', 'Caneta azul', 'REF-CAN', '7895000000011', 'UN', '00', '84713012', '1', 10, 100, 100, '0102'), " &
                 "('500002', 'Queijo kg', '', '2500002', 'KG', '00', '84713012', '1', 10, 100, 100, '0102'), " &
                 "('500003', 'Kit escolar', '', '', 'UN', '05', '84713012', '1', 25, 0, 0, '0102'), " &
-                "('500004', 'Caderno', '', '', 'UN', '00', '84713012', '1', 20, 100, 100, '0102')")
+                "('500004', 'Caderno', '', '', 'UN', '00', '84713012', '1', 20, 100, 100, '0102'), " &
+                "('500009', 'Queijo inativo', '', '2500009', 'KG', '00', '84713012', '0', 10, 100, 100, '0102')")
         fx.Exec("Insert into subprodutos (CodigoProduto, CodigoComponente, Quantidade) values ('500003', '500001', 2), ('500003', '500004', 1)")
         fx.Exec("Insert into produtos_codbar (CodigoBarras, CodigoProduto) values ('7895000000999', '500004')")
         fx.Exec("Insert into clientes (Codigo, Nome, CPF, Ativo, Telefone, Endereco, Numero, Bairro) values ('000501', 'Maria Souza', '529.982.247-25', '1', '5199990000', 'Rua A', '10', 'Centro')")
@@ -104,6 +105,7 @@ Public Class OperacoesIntTests
             f.btnAOrcamento.PerformClick()
             Assert.Equal("Orçamento", f.btnGravar.Text)
             Assert.True(f.cboImpressora.Visible)
+            Assert.False(f.btnAPreVenda.PN_Checked)
         End Using
     End Sub
 
@@ -125,6 +127,9 @@ Public Class OperacoesIntTests
             Assert.Equal("Caderno", Celula(f, 5, "colbDescricao"))
             ' 10 + 20 + 15 + 10 + kit (2 x 10 + 20)
             Assert.Equal("95,00", f.lblTotalLiquido.Text)
+            ' A kit typed over a middle line pushes the lines below down instead of overwriting them.
+            Digita(f, 1, "colbCodigoProduto", "500003")
+            Assert.Equal({"Caneta azul", "Caneta azul", "Caderno", "Queijo kg"}, Enumerable.Range(0, 4).Select(Function(i) Celula(f, i, "colbDescricao")).ToArray)
         End Using
     End Sub
 
@@ -134,8 +139,13 @@ Public Class OperacoesIntTests
             Lanca(f, "500001")
             Dim vAviso As String = ComAviso(Sub() Lanca(f, "999999"))
             Assert.Contains("Produto não encontrado", vAviso)
+            ' An inactive product is not sold through a scale label either.
+            Assert.Contains("Produto não encontrado", ComAviso(Sub() Lanca(f, "2500009015005")))
             Digita(f, 0, "colbCodigoProduto", "")
             Assert.DoesNotContain(f.grdProdutos.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("colbDescricao").FormattedValue <> "")
+            Assert.Equal("0,00", f.lblTotalLiquido.Text)
+            ' A price typed on a line with no product changes nothing.
+            Digita(f, f.grdProdutos.Rows.Add(), "colbValorUnitario", "5")
             Assert.Equal("0,00", f.lblTotalLiquido.Text)
             Assert.False(Grava(f))
         End Using
@@ -253,11 +263,16 @@ Public Class OperacoesIntTests
     <Fact>
     Public Sub FaturaCondicionalComDevolucao()
         Dim vEstoque As Decimal = Estoque("500001")
-        Dim vId As String = GravaOperacao("btnACondicional", "500001", "5")
-        Assert.Equal(vEstoque - 5, Estoque("500001"))
+        Dim vId As String
         Using f = Tela()
-            f.lblIdOp.Text = vId
-            f.Procura_Operacao()
+            f.btnACondicional.PerformClick()
+            f.txtCodigoCliente.Text = "000501"
+            f.Procura_Cliente()
+            Lanca(f, "500001", "5")
+            Assert.True(Grava(f))
+            vId = f.lblIdOp.Text
+            Assert.Equal(vEstoque - 5, Estoque("500001"))
+            ' The returns are typed on the screen just saved.
             Assert.True(f.btnFaturar.Visible)
             Digita(f, 0, "colDigRetorno", "2")
             Assert.Equal("3", Celula(f, 0, "colbRetorno"))
@@ -329,14 +344,15 @@ Public Class OperacoesIntTests
             f.btnAPreVenda.PerformClick()
             Lanca(f, "500004")
             ComAviso(Sub() f.btnImprimir.PerformClick())
+            ' The PDF icon prints quotes only: elsewhere it has no template and makes nothing.
+            f.picIcon.PerformClick()
         End Using
         Assert.Single(IO.Directory.GetFiles(vPasta, "*PDF3-PreVenda-48*.pdf"))
     End Sub
 
-    ''' <summary>Sheets made by Gera_Excel (App_Path() & "\XLSX\OI-..."; on Mono the path is one file name).</summary>
     Private Function Planilhas() As Integer
-        Return IO.Directory.GetFiles(IO.Path.GetDirectoryName(App_Path())).Concat(If(IO.Directory.Exists(IO.Path.Combine(App_Path(), "XLSX")), IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "XLSX")), {})) _
-            .Count(Function(a) a.Replace("/", "\").Contains("\XLSX\OI-") And a.EndsWith(".xlsx"))
+        Dim vPasta As String = IO.Path.Combine(App_Path(), "XLSX")
+        Return If(IO.Directory.Exists(vPasta), IO.Directory.GetFiles(vPasta, "OI-*.xlsx").Length, 0)
     End Function
 
     <Fact>
@@ -344,8 +360,8 @@ Public Class OperacoesIntTests
         Using f = Tela()
             Lanca(f, "500001")
             Dim vAntes As Integer = Planilhas()
-            ' Opening the sheet afterwards needs a viewer (xdg-open); the sheet is made before.
-            ComAviso(Sub() f.btnAExcel.PerformClick())
+            ' Without a program to open it (xdg-open) the sheet is made all the same, with no error.
+            Assert.DoesNotContain("Erro ao gerar planilha", ComAviso(Sub() f.btnAExcel.PerformClick()))
             Assert.Equal(vAntes + 1, Planilhas())
         End Using
     End Sub

@@ -245,7 +245,9 @@ Public Class ProdutosTests
             For Each vArquivo In {f.Gera_Relatorio(), f.Gera_Etiquetas(31)}
                 Assert.StartsWith("%PDF", IO.File.ReadAllText(vArquivo).Substring(0, 4))
             Next
-            Dim vLinhas = IO.File.ReadAllLines(f.Exporta_Filizola())
+            Dim vFilizola As String = f.Exporta_Filizola()
+            Assert.Matches("^\d{6}[PU]", IO.File.ReadAllText(vFilizola, Text.Encoding.ASCII))   ' texto puro, sem BOM
+            Dim vLinhas = IO.File.ReadAllLines(vFilizola)
             Dim vLinha = vLinhas.Single(Function(l) l.StartsWith(vCodigo))
             Assert.Equal(vCodigo & "P" & "QUEIJO MINAS".PadRight(22) & "0003590" & "000", vLinha)
         End Using
@@ -266,6 +268,25 @@ Public Class ProdutosTests
             Assert.Equal(vCodigo, f.lblID.Text)
             Assert.Equal("Lixa 120", f.txtDescricao.Text)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConsultaDaJanelaPrincipalUsadaComoPesquisa()
+        ' A mesma consulta aberta pelo menu (na janela principal) e depois como pesquisa modal: escolher a
+        ' oculta, e a janela principal volta a ficar habilitada.
+        Dim vPrincipal = Lorletia.My.MyProject.Forms.fPrincipal
+        Dim vConsulta = Lorletia.My.MyProject.Forms.fConsultaProdutos
+        vPrincipal.Show()
+        cForms.openChildForm(vConsulta)
+        Dim vTimer As New Timer With {.Interval = 200}
+        AddHandler vTimer.Tick, Sub() If vConsulta.Modal Then vConsulta.btnSelecionar.PerformClick()
+        vTimer.Start()
+        cForms.OpenModal(vConsulta, -1)
+        vTimer.Stop()
+        vTimer.Dispose()
+        Assert.False(vConsulta.Visible)
+        Assert.True(vPrincipal.Enabled)
+        vPrincipal.Hide()
     End Sub
 
     <Fact>
