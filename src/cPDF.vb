@@ -108,6 +108,7 @@ Public Class cPDF
         Dim vAlturaPag As Double = If(varBobina, vMargem * 2 + vAltura * (vLinhas.Count + 1), 841.89)
         Dim vPDF As New PdfDocument
         vPDF.Options.NoCompression = True
+        vPDF.Options.CompressContentStreams = False
         Dim vGfx As XGraphics = Nothing
         Dim vY As Double = 0
         For i As Integer = 0 To Math.Max(vLinhas.Count, 1) - 1

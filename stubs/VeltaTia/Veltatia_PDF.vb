@@ -39,8 +39,6 @@ Namespace Global.VeltaTia
 
         Public Sub PDFLoad(varArquivo As String)
             varDocument = PdfReader.Open(varArquivo, PdfDocumentOpenMode.Modify)
-            varDocument.Options.NoCompression = True
-            varDocument.Options.CompressContentStreams = False
             varPagina = 0
         End Sub
 
@@ -60,6 +58,9 @@ Namespace Global.VeltaTia
         End Sub
 
         Public Sub PDFSave(varArquivo As String)
+            ' PDFsharp's compressed streams come out with a wrong zlib checksum under Mono: saved plain.
+            varDocument.Options.NoCompression = True
+            varDocument.Options.CompressContentStreams = False
             varDocument.Save(varArquivo)
         End Sub
 

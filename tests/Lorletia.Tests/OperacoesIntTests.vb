@@ -254,6 +254,7 @@ Public Class OperacoesIntTests
             Assert.Equal("Maria Souza", f.lblCliente.Text)
             Assert.Equal("Caneta azul", Celula(f, 0, "colbDescricao"))
             Assert.Equal("40,00", f.lblTotalLiquido.Text)
+            Assert.Equal("40,00", f.lblSubTotal.Text)
             Assert.True(f.grdProdutos.Columns("colbCodigoProduto").ReadOnly)
             Assert.True(f.btnAtualizar.Visible)
             Assert.True(f.LblVencido.Visible)
