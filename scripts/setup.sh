@@ -1,6 +1,6 @@
 #!/bin/bash
 # Installs what is missing (Mono, Xvfb, MariaDB, fonts, imagemagick), starts MariaDB, creates the DB user
-# lorletia/lorletia and the database lorletia with its schema (src/sql/schema.sql) if it is new.
+# lorletia/lorletia and the database lorletia with its schema (src/sql/schema.sql).
 set -e
 cd "$(dirname "$0")/.."
 SUDO=""; [ "$(id -u)" -ne 0 ] && SUDO=sudo
@@ -24,7 +24,6 @@ fi
 $SUDO mysql -uroot -e "CREATE USER IF NOT EXISTS 'lorletia'@'localhost' IDENTIFIED BY 'lorletia';
   CREATE USER IF NOT EXISTS 'lorletia'@'127.0.0.1' IDENTIFIED BY 'lorletia';
   GRANT ALL PRIVILEGES ON *.* TO 'lorletia'@'localhost'; GRANT ALL PRIVILEGES ON *.* TO 'lorletia'@'127.0.0.1';"
-if ! mysql -ulorletia -plorletia -h127.0.0.1 -e "use lorletia" 2>/dev/null; then
-  mysql -ulorletia -plorletia -h127.0.0.1 -e "CREATE DATABASE lorletia CHARACTER SET utf8mb4"
-  mysql -ulorletia -plorletia -h127.0.0.1 lorletia < src/sql/schema.sql
-fi
+# The schema only adds what is missing (IF NOT EXISTS), so an older database gets the new tables and columns too.
+mysql -ulorletia -plorletia -h127.0.0.1 -e "CREATE DATABASE IF NOT EXISTS lorletia CHARACTER SET utf8mb4"
+mysql -ulorletia -plorletia -h127.0.0.1 lorletia < src/sql/schema.sql

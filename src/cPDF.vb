@@ -60,7 +60,14 @@ Public Class cPDF
             End If
             vHTML = vHTML.Substring(0, vIni) & vLinhas.ToString & vHTML.Substring(vFim + 13)
         End If
-        vHTML = System.Text.RegularExpressions.Regex.Replace(vHTML, "\{\{([\w\.]+)\}\}", Function(m) HtmlEntity.Entitize(JSonObj.GetJSonValue(m.Groups(1).Value)))
+        ' A number (QtdPecas) is written as the item rows are, in the program's culture (8,5).
+        Dim vDados As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(JSonObj.GetJSonStr())
+        vHTML = System.Text.RegularExpressions.Regex.Replace(vHTML, "\{\{([\w\.]+)\}\}",
+            Function(m)
+                Dim vToken As Newtonsoft.Json.Linq.JToken = vDados.GetValue(m.Groups(1).Value, StringComparison.OrdinalIgnoreCase)
+                If vToken IsNot Nothing AndAlso (vToken.Type = Newtonsoft.Json.Linq.JTokenType.Float Or vToken.Type = Newtonsoft.Json.Linq.JTokenType.Integer) Then Return HtmlEntity.Entitize(CType(vToken, Newtonsoft.Json.Linq.JValue).Value.ToString)
+                Return HtmlEntity.Entitize(JSonObj.GetJSonValue(m.Groups(1).Value))
+            End Function)
 
         Dim vNome As String = System.IO.Path.GetFileNameWithoutExtension(vArquivo)
         Dim vPasta As String = System.IO.Path.Combine(App_Path(), "PDF")

@@ -237,6 +237,8 @@ Partial Public Class fOperacoesInt
     ''' </summary>
     Public Sub Procura_Cliente()
         Dim vCodigo As String = Trim(txtCodigoCliente.Text)
+        ' The CPF that came with the previous customer goes with it; a CPF typed on the screen stays.
+        If Not IsNothing(varDestinatario) AndAlso txtCPF.Text = varDestinatario.CPF Then txtCPF.Text = ""
         varDestinatario = Nothing
         lblCliente.Text = ""
         LblClienteEspecial.Visible = False
@@ -618,6 +620,8 @@ Partial Public Class fOperacoesInt
                     End If
                 End If
             Next
+            ' Calcula_Total reads the gross from colbSubTotalOrig: an item stored without it gets quantity x unit price.
+            If Not IsNumeric(grdProdutos.Rows(vIndex).Cells("colbSubTotalOrig").FormattedValue) Then grdProdutos.Rows(vIndex).Cells("colbSubTotalOrig").Value = Moeda(grdProdutos.Rows(vIndex).Cells("colbQuantidade").FormattedValue * grdProdutos.Rows(vIndex).Cells("colbValorUnitario").FormattedValue)
             If IsNumeric(grdProdutos.Rows(vIndex).Cells("colbRetornoGravado").FormattedValue) Then
                 grdProdutos.Rows(vIndex).Cells("colDigRetorno").Value = grdProdutos.Rows(vIndex).Cells("colbRetornoGravado").FormattedValue
                 grdProdutos.Rows(vIndex).Cells("colbRetorno").Value = grdProdutos.Rows(vIndex).Cells("colbQuantidade").FormattedValue - grdProdutos.Rows(vIndex).Cells("colbRetornoGravado").FormattedValue

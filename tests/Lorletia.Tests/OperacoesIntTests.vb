@@ -195,6 +195,7 @@ Public Class OperacoesIntTests
             Assert.Contains("Cliente não encontrado", ComAviso(Sub() f.Procura_Cliente()))
             Assert.Equal("", f.lblCliente.Text)
             Assert.Equal("", f.txtCodigoCliente.Text)
+            Assert.Equal("", f.txtCPF.Text)
             ' Condicional sem cliente não é gravado.
             f.btnACondicional.PerformClick()
             Lanca(f, "500001")
@@ -247,6 +248,8 @@ Public Class OperacoesIntTests
     Public Sub CarregaOperacaoGravadaEOrcamentoVencido()
         Dim vId As String = GravaOperacao("btnAOrcamento", "500001", "4")
         fx.Exec("Update opinternac set DataOperacao = '2020-01-01' where Id = " & vId)
+        ' Items written without the gross subtotal (only the net Subtotal) still show their gross.
+        fx.Exec("Update opinternai set SubTotalOrig = Null where Id_Referencia = 'OPC-" & vId & "'")
         Using f = Tela()
             f.lblIdOp.Text = vId
             f.Procura_Operacao()
@@ -335,12 +338,13 @@ Public Class OperacoesIntTests
         Using f = Tela()
             f.btnAOrcamento.PerformClick()
             f.cboImpressora.SelectedItem = "A4"
-            Lanca(f, "500001", "2")
+            Lanca(f, "500001", "2,5")
             ComAviso(Sub() f.btnImprimir.PerformClick())
             Assert.Equal("Impressão finalizada.", f.lblStatus.Text)
             Dim vPDF As String = IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "PDF"), "PDF3-Orcamento-A4-*.pdf").OrderBy(Function(a) IO.File.GetLastWriteTime(a)).Last
             Assert.StartsWith("%PDF", IO.File.ReadAllText(vPDF).Substring(0, 4))
             Assert.Contains("Caneta azul", IO.File.ReadAllText(IO.Path.ChangeExtension(vPDF, ".html")))
+            Assert.Contains("Peças: 2,5", IO.File.ReadAllText(IO.Path.ChangeExtension(vPDF, ".html")))
 
             f.btnAPreVenda.PerformClick()
             Lanca(f, "500004")
