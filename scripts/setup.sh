@@ -1,5 +1,5 @@
 #!/bin/bash
-# Installs what is missing (Mono, Xvfb, MariaDB, fonts, imagemagick), starts MariaDB, creates the DB user
+# Installs what is missing (Mono, Xvfb, MariaDB, fonts, imagemagick, evilwm), starts MariaDB, creates the DB user
 # lorletia/lorletia and the database lorletia with its schema (src/sql/schema.sql).
 set -e
 cd "$(dirname "$0")/.."
@@ -10,6 +10,7 @@ command -v xvfb-run >/dev/null || need="$need xvfb"
 command -v mysqld_safe >/dev/null || need="$need mariadb-server"
 [ -d /usr/share/fonts/truetype/dejavu ] || need="$need fonts-dejavu-core"
 command -v import >/dev/null || need="$need imagemagick"
+command -v evilwm >/dev/null || need="$need evilwm"
 if [ -n "$need" ]; then
   $SUDO apt-get update && DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y $need
 fi
