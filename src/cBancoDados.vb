@@ -81,7 +81,7 @@ Public Class cBancoDados
                 Dim vlFiltro As String = ""
                 If TypeOf varParametro Is String Then vlFiltro = CStr(varParametro).Trim
                 varSQL = "Select * from " & Tabela(varSQL)
-                If vlFiltro.StartsWith("order", StringComparison.OrdinalIgnoreCase) OrElse vlFiltro.StartsWith("limit", StringComparison.OrdinalIgnoreCase) Then
+                If vlFiltro.StartsWith("order", StringComparison.OrdinalIgnoreCase) Then
                     varSQL &= " " & vlFiltro
                 ElseIf vlFiltro <> "" AndAlso System.Text.RegularExpressions.Regex.IsMatch(vlFiltro, "^\w+$") Then
                     varSQL &= " Order by " & vlFiltro

@@ -164,6 +164,7 @@ Partial Public Class fCaixaOrcamento
         For i As Integer = grdPrevisao.Columns.Count - 1 To colPJaneiro.Index + 1 Step -1
             grdPrevisao.Columns.RemoveAt(i)
         Next
+        If vFim < vIni Then Exit Sub
         ' One column per month: colPJaneiro takes the first, a copy of it each further month.
         Dim vMes As Date = vIni
         Do While vMes <= vFim

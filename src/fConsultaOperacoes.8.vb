@@ -158,7 +158,7 @@ Partial Public Class fConsultaOperacoes
         pGeral.vTabela = "usuarios"
         pGeral.vCampoLike = "Nome"
         cForms.OpenModal(pGeral, -1)
-        txtVendedor.Text = pGeral.lblCodigo.Text
+        If pGeral.lblCodigo.Text <> "" Then txtVendedor.Text = pGeral.lblCodigo.Text
         pGeral.Dispose()
         Procura_Vendedor()
     End Sub
@@ -169,6 +169,7 @@ Partial Public Class fConsultaOperacoes
         pGeral.vTabela = "clientes"
         pGeral.vCampoLike = "Nome"
         cForms.OpenModal(pGeral, -1)
+        If pGeral.lblCodigo.Text = "" Then pGeral.Dispose() : Exit Sub
         txtCodCliente.Text = pGeral.lblCodigo.Text
         lblCliente.Text = pGeral.lblDescricao.Text
         pGeral.Dispose()

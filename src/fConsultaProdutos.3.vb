@@ -7,6 +7,15 @@ Partial Public Class fConsultaProdutos
     ' devolve as janelas que o diálogo desabilitou quando ele fecha: o resultado do diálogo o fecha de fato.
     Private Sub fMe_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         If Not Me.Visible AndAlso Me.Modal Then Me.DialogResult = DialogResult.OK
+        ' Tirada da janela principal para a pesquisa (OpenModal) enquanto estava na edição de preços ou fiscal: volta à pesquisa.
+        If Not Me.Visible AndAlso Me.TopLevel AndAlso tabEdit.SelectedIndex <> 0 Then
+            For Each vCol As String In {"cNCM", "cICMS", "cCusto", "cMargem", "cGravar"}
+                grdProdutos.Columns(vCol).Visible = False
+            Next
+            grdProdutos.ReadOnly = True
+            grdProdutos.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            tabEdit.SelectedIndex = 0
+        End If
     End Sub
 
     ''' <summary>

@@ -358,6 +358,11 @@ Partial Public Class fOperacoesInt
         Calcula_Total()
     End Sub
 
+    Private Sub grdProdutos_MouseDown(sender As Object, e As MouseEventArgs) Handles grdProdutos.MouseDown
+        ' Mono: after a modal window the grid keeps ActiveControl without the focus, and a click gives it none (typing then goes nowhere).
+        If Not grdProdutos.Focused Then grdProdutos.Focus()
+    End Sub
+
     Private Sub grdProdutos_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles grdProdutos.CellEnter
         ' Products are typed in a real row: entering the grid's new row adds one and moves to it
         ' (Mono ends the edit of the new row before the typed code reaches its cell).
@@ -410,6 +415,8 @@ Partial Public Class fOperacoesInt
         LblGravado.Text = "Gravado"
         btnAtualizar.Visible = False
         chkDesconto.Checked = False
+        chkDesconto.Text = "Desconto superior"
+        chkDesconto.ForeColor = SystemColors.ControlText
         chkContigencia.Checked = False
         fPagamentos.Limpa_Pagamentos()
         lblFormaPgto.Text = ""

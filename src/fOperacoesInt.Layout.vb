@@ -202,6 +202,9 @@ Partial Public Class fOperacoesInt
         grdProdutos.BackgroundColor = Color.White
         grdProdutos.RowHeadersWidth = 24
         grdProdutos.SelectionMode = DataGridViewSelectionMode.CellSelect
+        ' Rows fit the larger fonts of promotion rows and checkout mode (Mono draws no text in a cell too low for it).
+        grdProdutos.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
+        grdProdutos.RowTemplate.Height = 24
         Me.colbId = Coluna("colbId", "Id", "Id", 40, False)
         Me.colbItem = Coluna("colbItem", "Item", "Item", 40, True)
         Me.colbCodigoProduto = Coluna("colbCodigoProduto", "CodigoProduto", "Código", 110, True)

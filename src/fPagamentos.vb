@@ -104,6 +104,7 @@ Public Class fPagamentos
 
     Public Sub Limpa_Pagamentos()
         grdPgtos.Rows.Clear()
+        varTotal = 0
         lblTroco.Text = "0,00"
         lblTEFAutorizador.Text = ""
         lblTEFBandeira.Text = ""

@@ -50,7 +50,7 @@ Partial Public Class fVendedorExtCad
 
     Friend Sub Procura_Registro()
         Abre_Conexao()
-        Dim vlCodigo As String = Trim(txtCodigoCliente.Text)
+        Dim vlCodigo As String = Digito6(Trim(txtCodigoCliente.Text))
         Limpa_Tela()
         If vlCodigo = "" Then Exit Sub
         Dim vlRow As DataRow = vlADOCom.FindRow("clientes", "Codigo = @Codigo", {New MySqlParameter("@Codigo", vlCodigo)})
@@ -141,9 +141,11 @@ Partial Public Class fVendedorExtCad
         pGeral.vTabela = "clientes"
         pGeral.vCampoLike = "Nome"
         cForms.OpenModal(pGeral, -1)
-        txtCodigoCliente.Text = pGeral.lblCodigo.Text
+        If pGeral.lblCodigo.Text <> "" Then
+            txtCodigoCliente.Text = pGeral.lblCodigo.Text
+            Procura_Registro()
+        End If
         pGeral.Dispose()
-        Procura_Registro()
     End Sub
 
     Private Sub txtCodigoCliente_KeyPressEnter(sender As Object, e As EventArgs) Handles txtCodigoCliente.KeyPressEnter

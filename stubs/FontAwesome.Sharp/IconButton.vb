@@ -4,8 +4,6 @@
 
 Public Enum FlipOrientation
     Normal = 0
-    Horizontal = 1
-    Vertical = 2
 End Enum
 
 Public Enum IconChar

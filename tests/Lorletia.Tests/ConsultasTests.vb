@@ -86,6 +86,21 @@ Public Class ConsultasTests
         f.Preenche_grdOperacoes()
         Assert.Equal("70,00", f.lblValorTotalOp.Text)
         f.txtGrupoInterno.Text = ""
+        ' Seller and customer lookups closed without a choice keep the filter.
+        f.txtVendedor.Text = "801"
+        f.txtCodCliente.Text = "800002"
+        For Each vBotao As String In {"btnFindVend_Click", "btnFindCliente_Click"}
+            Dim t As New Timer With {.Interval = 300}
+            AddHandler t.Tick, Sub()
+                                   t.Stop()
+                                   Lorletia.My.MyProject.Forms.pGeral.Close()
+                               End Sub
+            t.Start()
+            f.GetType().GetMethod(vBotao, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
+        Next
+        Assert.Equal("801", f.txtVendedor.Text)
+        Assert.Equal("800002", f.txtCodCliente.Text)
+        f.txtCodCliente.Text = ""
         f.txtVendedor.Text = "899"
         f.Preenche_grdOperacoes()
         Assert.Equal(0, f.grdOperacoes.Rows.Count)
@@ -243,6 +258,21 @@ Public Class ConsultasTests
         Assert.Equal("SP", vRow("UF"))
         Assert.Equal("0", vRow("Ativo"))
         Assert.Equal("1", vRow("VendedorExterno"))
+        fx.Exec("Insert into clientes (Codigo, Nome, Ativo, VendedorExterno) Values ('000083', 'Externo Zero', '0', '1')")
+        f.txtCodigoCliente.Text = "83"
+        f.Procura_Registro()
+        Assert.Equal("Externo Zero", f.txtNome.Text)
+        Assert.False(f.chkAtivo.Checked)
+
+        ' A lookup closed without a choice keeps the record on screen.
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               Lorletia.My.MyProject.Forms.pGeral.Close()
+                           End Sub
+        t.Start()
+        f.GetType().GetMethod("btnFindCliente_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
+        Assert.Equal("Externo Zero", f.txtNome.Text)
 
         f.txtCodigoCliente.Text = "800001"
         f.Procura_Registro()

@@ -8,7 +8,6 @@ Imports MySql.Data.MySqlClient
 Public Class DBFixture
     Implements IDisposable
 
-    Public ReadOnly Banco As String
     Public ReadOnly Db As cBancoDados
 
     Public Sub New()
@@ -16,7 +15,7 @@ Public Class DBFixture
         Globalization.CultureInfo.DefaultThreadCurrentCulture = vlCultura
         Threading.Thread.CurrentThread.CurrentCulture = vlCultura
 
-        Banco = Environment.GetEnvironmentVariable("LORLETIA_TEST_DB")
+        Dim Banco As String = Environment.GetEnvironmentVariable("LORLETIA_TEST_DB")
         If String.IsNullOrEmpty(Banco) Then Banco = "lorletia_test"
         Dim vlServidor As String = "Server=127.0.0.1;Port=3306;Uid=lorletia;Pwd=lorletia;SslMode=None;CharSet=utf8mb4;Convert Zero Datetime=True"
         Dim vlSchema As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(DBFixture).Assembly.CodeBase).LocalPath), "schema.sql")

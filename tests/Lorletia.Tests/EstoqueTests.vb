@@ -73,16 +73,12 @@ Public Class EstoqueTests
     End Sub
 
     <Fact>
-    Public Sub PrecoAlteradoComRegistro()
+    Public Sub PrecoIgualNaoRegistra()
+        ' a changed price and its log: ProdutosTests.PrecoAlteradoPassaPeloHistorico (fProdutosCad calls Produto_Precos)
         Produto(fx.Db, "E11-P")
-        fx.Exec("UPDATE produtos SET PrecoVenda = 10 WHERE CodigoProduto = 'E11-P'")
+        fx.Exec("UPDATE produtos SET PrecoVenda = 12.5 WHERE CodigoProduto = 'E11-P'")
         Assert.True(cEstoque.Produto_Precos(fx.Db, "E11-P", 12.5, "Teste"))
-        Assert.Equal(12.5D, CDec(Valor(fx.Db, "SELECT PrecoVenda FROM produtos WHERE CodigoProduto = 'E11-P'")))
-        Assert.Equal(10D, CDec(Valor(fx.Db, "SELECT PrecoVendaAnterior FROM produtos WHERE CodigoProduto = 'E11-P'")))
-        Assert.Equal(10D, CDec(Valor(fx.Db, "SELECT PrecoAnterior FROM produtos_precos WHERE CodigoProduto = 'E11-P' AND PrecoVenda = 12.5")))
-        ' the same price again: nothing more is logged
-        Assert.True(cEstoque.Produto_Precos(fx.Db, "E11-P", 12.5, "Teste"))
-        Assert.Equal(1L, CLng(Valor(fx.Db, "SELECT COUNT(*) FROM produtos_precos WHERE CodigoProduto = 'E11-P'")))
+        Assert.Equal(0L, CLng(Valor(fx.Db, "SELECT COUNT(*) FROM produtos_precos WHERE CodigoProduto = 'E11-P'")))
     End Sub
 
     <Fact>

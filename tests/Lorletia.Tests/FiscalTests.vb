@@ -141,7 +141,7 @@ Public Class FiscalTests
         Assert.Contains("cBenef=RS123456", vTexto)
         Assert.Contains("pICMSEfet=17,00", vTexto)
 
-        ' Read back: the IBS/UF group survives, and [IBSCBSTot] no longer blanks the item's group.
+        ' Read back: the item's IBS/CBS group, with its IBS/UF part, survives the [IBSCBSTot] section.
         Dim vLido As New NFe_VeltaTiaRT2(Nothing)
         vLido.LeiaArqINI(vINIIBS)
         Assert.Equal("000", vLido.Produtos(0).IBSCBS.CST)

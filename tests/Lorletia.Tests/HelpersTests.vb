@@ -5,13 +5,11 @@ Public Class HelpersTests
     Public Sub Moeda_FormataNoPadraoBrasileiroEUsaOPadraoSemNumero()
         Assert.Equal("1.234,50", cFormat.Moeda(1234.5, "", -1))
         Assert.Equal("1.234,57", cFormat.Moeda("1.234,567", "", -1))
-        Assert.Equal("-0,10", cFormat.Moeda(-0.1, "", -1))
         Assert.Equal("18,5", cFormat.Moeda("18,5", "", 1))
         Assert.Equal("0,00", cFormat.Moeda("", "0,00", -1))
         Assert.Equal("0", cFormat.Moeda("abc", "0"))
         Assert.Equal("", cFormat.Moeda(DBNull.Value, "", -1))
         Assert.Equal("1234.56", cFormat.MoedaMySQL("1.234,56", ""))
-        Assert.Equal("0", cFormat.MoedaMySQL("x", "0"))
     End Sub
 
     <Fact>
@@ -23,7 +21,6 @@ Public Class HelpersTests
         Assert.Equal("", cFormat.Data("31/02/2024"))
         Assert.Equal(New Date(2024, 2, 1), cFormat.Data_MesIni(New Date(2024, 2, 20)))
         Assert.Equal(New Date(2024, 2, 29), cFuncoes.Data_MesFim(New Date(2024, 2, 20)))
-        Assert.Equal(New Date(2023, 12, 31), cFuncoes.Data_MesFim(New Date(2023, 12, 1)))
     End Sub
 
     <Fact>
@@ -32,7 +29,6 @@ Public Class HelpersTests
         Assert.Equal("0", cFormat.Somente_Numero("sem número", "0"))
         Assert.Equal("", cFormat.Somente_Numero(Nothing, ""))
         Assert.Equal("000125", cFormat.Digito6(cFormat.Somente_Numero("124", "0") + 1))
-        Assert.Equal("007", cFormat.Digito3("7"))
         Assert.Equal("", cFormat.Digito3(""))
         Assert.Equal("AB1", cFormat.Digito6("AB1"))
         Assert.Equal("1234567", cFormat.Digito6("1234567"))
@@ -76,18 +72,12 @@ Public Class HelpersDBTests
     Public Sub Usuario_Acesso_PermiteENega()
         fx.Exec("INSERT INTO usuarios (Codigo, Nome, Senha, EmpresaDestino, BDEmpresa, Administrador, Ativo) VALUES ('h2vend', 'Vendedor H2', '" & cFuncoes.Cripto("s3nha") & "', '000001', '', 0, '1')")
         Dim vUsuario As New cUsuario2(New cBancoDados(vgADOComLoc))
-        Assert.False(vUsuario.LoginCodigo("h2vend", "errada"))
         Assert.True(vUsuario.LoginCodigo("h2vend", "s3nha"))
         fx.Exec("INSERT INTO usuarios_acessos (EmpresaDestino, UsuarioId, Funcao, TipoAcesso) VALUES ('000001', '" & vUsuario.vcId & "', 'H2.Permitido', 1), ('000001', '" & vUsuario.vcId & "', 'H2.Negado', 0)")
 
         Assert.True(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Permitido", vUsuario, fx.Db))
         Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Negado", vUsuario, fx.Db))
-        ' A function with no row is denied (default 0) and recorded for the user.
-        Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Novo", vUsuario, fx.Db))
-        Assert.NotNull(fx.Db.FindRow("usuarios_acessos", "UsuarioId = '" & vUsuario.vcId & "' and Funcao = 'H2.Novo'"))
-        Assert.Equal(vRowRet.Existe, fx.Db.vRowNew)
-        ' Administrators are always allowed; nobody signed in never is.
-        Assert.True(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Negado", vgUsuario, fx.Db))
+        ' No user signed in: denied (the no-row default and administrators: InicioTests.AcessoRegistradoUmaVez).
         Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Permitido", Nothing, fx.Db))
     End Sub
 

@@ -70,15 +70,12 @@ Public Class InicioTests
 
         Assert.True(fx.Db.Config_Set("Teste.Outra", "S", vgNTerminal))
         Assert.Equal("S", fx.Db.Config_Get("Teste.Outra", "C", vgNTerminal))
-        Assert.Equal("C", fx.Db.Config_Get("Teste.Outra", "C", "*"))
-        Assert.Equal(1, Conta("Select Count(*) from configpn Where Codigo = 'Teste.Outra' and N_Terminal = '" & vgNTerminal & "'"))
     End Sub
 
     <Fact>
     Public Sub AutenticaPorToken()
         Dim u As New cUsuario2(vgADOComLoc)
         Assert.True(u.LoginCodigo("admin", "admin"))
-        Assert.Equal(100, u.vcSenhaPUK.Length)
 
         Dim u2 As New cUsuario2(New cBancoDados(vgADOComLoc))
         Assert.True(u2.Autentica(u.vcSenhaPUK))

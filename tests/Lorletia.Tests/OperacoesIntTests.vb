@@ -18,6 +18,7 @@ Public Class OperacoesIntTests
                 "('500003', 'Kit escolar', '', '', 'UN', '05', '84713012', '1', 25, 0, 0, '0102'), " &
                 "('500004', 'Caderno', '', '', 'UN', '00', '84713012', '1', 20, 100, 100, '0102'), " &
                 "('500009', 'Queijo inativo', '', '2500009', 'KG', '00', '84713012', '0', 10, 100, 100, '0102')")
+        fx.Exec("Insert into produtos (CodigoProduto, Descricao, Unidade, TipoItem, NCM_SH, Ativo, PrecoVenda, PrecoPromocao, DataEntradaPromocao, CSOSN) values ('500005', 'Borracha', 'UN', '00', '84713012', '1', 6, 5, '2020-01-01', '0102')")
         fx.Exec("Insert into subprodutos (CodigoProduto, CodigoComponente, Quantidade) values ('500003', '500001', 2), ('500003', '500004', 1)")
         fx.Exec("Insert into produtos_codbar (CodigoBarras, CodigoProduto) values ('7895000000999', '500004')")
         fx.Exec("Insert into clientes (Codigo, Nome, CPF, Ativo, Telefone, Endereco, Numero, Bairro) values ('000501', 'Maria Souza', '529.982.247-25', '1', '5199990000', 'Rua A', '10', 'Centro')")
@@ -110,6 +111,24 @@ Public Class OperacoesIntTests
     End Sub
 
     <Fact>
+    Public Sub CliqueNaGradeAposJanelaModalDaFocoParaDigitar()
+        Using f = Tela()
+            f.grdProdutos.Focus()
+            ' Another window takes the focus (as an alert does) and closes: the grid stays ActiveControl without focus.
+            Using vOutra As New Form
+                Dim vTexto As New TextBox
+                vOutra.Controls.Add(vTexto)
+                vOutra.Show()
+                vTexto.Focus()
+                Application.DoEvents()
+            End Using
+            Assert.False(f.grdProdutos.Focused)
+            Chama(f.grdProdutos, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 50, 30, 0))
+            Assert.True(f.grdProdutos.Focused)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ProdutoPorCodigoBarrasBalancaReferenciaEKit()
         Using f = Tela()
             Lanca(f, "500001")
@@ -130,6 +149,11 @@ Public Class OperacoesIntTests
             ' A kit typed over a middle line pushes the lines below down instead of overwriting them.
             Digita(f, 1, "colbCodigoProduto", "500003")
             Assert.Equal({"Caneta azul", "Caneta azul", "Caderno", "Queijo kg"}, Enumerable.Range(0, 4).Select(Function(i) Celula(f, i, "colbDescricao")).ToArray)
+            ' A promotion row's larger bold font fits in its row (Mono draws no text that does not fit).
+            Lanca(f, "500005")
+            Dim vLinha As Integer = f.grdProdutos.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colbCodigoProduto").FormattedValue = "500005").Index
+            Assert.Equal("(P) - Borracha", Celula(f, vLinha, "colbDescricao"))
+            Assert.True(f.grdProdutos.Rows(vLinha).Height > f.grdProdutos.Rows(vLinha).Cells("colbDescricao").Style.Font.Height + 3)
         End Using
     End Sub
 
@@ -319,8 +343,11 @@ Public Class OperacoesIntTests
         Dim vId As String = GravaOperacao("btnAVender", "500001", "2", "05")
         Assert.Equal(20D, CDec(Valor("Select ValorParcela from contas_rp where Id_Referencia = 'OPC-" & vId & "'")))
         Using f = Tela()
+            ' The total of a smaller sale paid before does not cut the loaded payments.
+            Lorletia.My.MyProject.Forms.fPagamentos.varTotal = 5
             f.lblIdOp.Text = vId
             f.Procura_Operacao()
+            Assert.Equal("Pagamento 20,00", f.lblFormaPgto.Text)
             ComAviso(Sub() f.btnEstorno.PerformClick())
             Assert.Equal("Pré-Venda", f.LblOperacao.Text)
             Assert.Equal("", f.lblIdOp.Text)
@@ -388,6 +415,10 @@ Public Class OperacoesIntTests
             Assert.True(f.chkDesconto.Checked)
             Assert.Equal("Desconto autorizado", f.chkDesconto.Text)
             Assert.True(Grava(f))
+            ' The next operation starts without the authorisation, and says so.
+            f.btnDesfazer.PerformClick()
+            Assert.False(f.chkDesconto.Checked)
+            Assert.Equal("Desconto superior", f.chkDesconto.Text)
         End Using
     End Sub
 

@@ -278,12 +278,21 @@ Public Class ProdutosTests
         Dim vConsulta = Lorletia.My.MyProject.Forms.fConsultaProdutos
         vPrincipal.Show()
         cForms.openChildForm(vConsulta)
+        vConsulta.btnMenuH.PerformClick()
+        vConsulta.btnAPrecoVenda.PerformClick() ' deixada na edição de preços ao trocar de tela
+        Assert.Equal(2, vConsulta.tabEdit.SelectedIndex)
+        Dim vEscolher As Boolean = False
         Dim vTimer As New Timer With {.Interval = 200}
-        AddHandler vTimer.Tick, Sub() If vConsulta.Modal Then vConsulta.btnSelecionar.PerformClick()
+        AddHandler vTimer.Tick, Sub()
+                                    If Not vConsulta.Modal Then Exit Sub
+                                    vEscolher = vConsulta.btnSelecionar.Visible And vConsulta.grdProdutos.ReadOnly
+                                    If vEscolher Then vConsulta.btnSelecionar.PerformClick() Else vConsulta.Hide()
+                                End Sub
         vTimer.Start()
         cForms.OpenModal(vConsulta, -1)
         vTimer.Stop()
         vTimer.Dispose()
+        Assert.True(vEscolher)
         Assert.False(vConsulta.Visible)
         Assert.True(vPrincipal.Enabled)
         vPrincipal.Hide()
