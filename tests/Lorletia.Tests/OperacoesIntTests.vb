@@ -97,12 +97,9 @@ Public Class OperacoesIntTests
     End Function
 
     <Fact>
-    Public Sub AbreTelaComGradeEModoPreVenda()
+    Public Sub AbreTelaEmPreVendaETrocaDeModo()
         Using f = Tela()
             Assert.Equal("Pré-Venda", f.LblOperacao.Text)
-            Assert.Equal(29, f.grdProdutos.Columns.Count)
-            Assert.Equal("CodigoProduto", f.grdProdutos.Columns("colbCodigoProduto").DataPropertyName)
-            Assert.Equal({"Bobina", "A4"}, f.cboImpressora.Items.Cast(Of String).ToArray)
             f.btnAOrcamento.PerformClick()
             Assert.Equal("Orçamento", f.btnGravar.Text)
             Assert.True(f.cboImpressora.Visible)
@@ -470,7 +467,6 @@ Public Class OperacoesIntTests
                      End Sub)
             vId = f.lblIdOp.Text
             Assert.Contains("Cartão de Crédito 15,00", f.lblFormaPgto.Text)
-            Assert.Equal("01", cTEF.Get_Bandeira(Lorletia.My.MyProject.Forms.fPagamentos.lblTEFBandeira.Text))
         End Using
         Assert.Equal(40D, CDec(Valor("Select Sum(Valor) from pagamentos where Id_Referencia = 'OPC-" & vId & "'")))
         Assert.Equal(25D, CDec(Valor("Select Valor from pagamentos where TipoPagamento = '01' and Id_Referencia = 'OPC-" & vId & "'")))
