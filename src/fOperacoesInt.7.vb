@@ -532,6 +532,7 @@ Partial Public Class fOperacoesInt
                 cEstoque.Produtos_MovEstoque(vlADOCom, vIdRef, Date.Now, vgEmpresaCodigo, vRow.Cells("colbCodigoProduto").FormattedValue, vRow.Cells("colbQuantidade").FormattedValue * 1, "S", LblOperacao.Text, "", 0)
             End If
         Next
+        cEstoque.Calcula_EstoqueTotal(vlADOCom)
 
         If LblOperacao.Text = "Venda" Then Grava_Pagamentos(vIdRef)
         lblFormaPgto.Text = fPagamentos.Resumo()
@@ -669,6 +670,7 @@ Partial Public Class fOperacoesInt
                 If grdProdutos.Rows(i).Cells("colbDescricao").FormattedValue = "" Then Continue For
                 cEstoque.Produtos_MovEstoque(vlADOCom, vIdRef, Date.Now, vgEmpresaCodigo, grdProdutos.Rows(i).Cells("colbCodigoProduto").FormattedValue, grdProdutos.Rows(i).Cells("colbQuantidade").FormattedValue * 1, "E", "Estorno", LblOperacao.Text, 0)
             Next
+            cEstoque.Calcula_EstoqueTotal(vlADOCom)
         End If
         LblGravado.Text = "Estornado"
         Habilita_Controles()
@@ -685,6 +687,7 @@ Partial Public Class fOperacoesInt
             If grdProdutos.Rows(i).Cells("colbDescricao").FormattedValue = "" Then Continue For
             cEstoque.Produtos_MovEstoque(vlADOCom, vIdRef, Date.Now, vgEmpresaCodigo, grdProdutos.Rows(i).Cells("colbCodigoProduto").FormattedValue, grdProdutos.Rows(i).Cells("colbQuantidade").FormattedValue * 1, "S", "Venda", "Entrega de pedido", 0)
         Next
+        cEstoque.Calcula_EstoqueTotal(vlADOCom)
         Grava_Pagamentos(vIdRef)
         Return True
     End Function

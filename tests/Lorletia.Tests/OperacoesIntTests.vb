@@ -251,6 +251,7 @@ Public Class OperacoesIntTests
         Next
         ' Venda e condicional tiram do estoque; os demais não.
         Assert.Equal(vEstoque - 4, Estoque("500004"))
+        Assert.Equal(Estoque("500004"), CDec(Valor("Select estoquetotal - EstQuantidade_000002 - EstQuantidade_000003 from produtos where CodigoProduto = '500004'")))
     End Sub
 
     Private Function GravaOperacao(varBotao As String, varCodigo As String, varQtd As String, Optional varPagamento As String = "") As String
