@@ -12,7 +12,9 @@ command -v mysqld_safe >/dev/null || need="$need mariadb-server"
 command -v import >/dev/null || need="$need imagemagick"
 command -v evilwm >/dev/null || need="$need evilwm"
 if [ -n "$need" ]; then
-  $SUDO apt-get update && DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y $need
+  # Into a log: a service that the install starts then writes there, not into the caller's output.
+  { $SUDO apt-get update && DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y $need; } </dev/null >/tmp/lorletia-apt.log 2>&1 \
+    || { tail -20 /tmp/lorletia-apt.log; exit 1; }
 fi
 command -v dotnet >/dev/null || { echo "The .NET SDK (dotnet) is needed to build: https://learn.microsoft.com/dotnet/core/install/linux-debian"; exit 1; }
 
