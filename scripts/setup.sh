@@ -1,9 +1,11 @@
 #!/bin/bash
-# Installs what is missing (Mono, Xvfb, MariaDB, fonts, imagemagick, evilwm), starts MariaDB, creates the DB user
+# Installs what is missing (Mono, Xvfb, MariaDB, fonts, imagemagick, evilwm, xdg-utils), starts MariaDB when none
+# runs (its process id added to $LORLETIA_PIDS, default /tmp/lorletia-stubs/pids), creates the DB user
 # lorletia/lorletia and the database lorletia with its schema (src/sql/schema.sql).
 set -e
 cd "$(dirname "$0")/.."
 SUDO=""; [ "$(id -u)" -ne 0 ] && SUDO=sudo
+PIDS=${LORLETIA_PIDS:-/tmp/lorletia-stubs/pids}; mkdir -p /tmp/lorletia-stubs
 need=""
 command -v mono >/dev/null || need="$need mono-devel"
 command -v xvfb-run >/dev/null || need="$need xvfb"
@@ -15,13 +17,18 @@ if [ -n "$need" ]; then
   # Into a log: a service that the install starts then writes there, not into the caller's output.
   { $SUDO apt-get update && DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y $need; } </dev/null >/tmp/lorletia-apt.log 2>&1 \
     || { tail -20 /tmp/lorletia-apt.log; exit 1; }
+  # A MariaDB that the install itself started is this run's too.
+  case "$need" in *mariadb-server*) $SUDO cat /run/mysqld/mysqld.pid >>"$PIDS" 2>/dev/null || true;; esac
 fi
+# xdg-open alone (no recommends): Process.Start reaches the opener's stand-in through it (BROWSER, scripts/test.sh).
+command -v xdg-open >/dev/null || { DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y --no-install-recommends xdg-utils; } </dev/null >>/tmp/lorletia-apt.log 2>&1 \
+  || { tail -20 /tmp/lorletia-apt.log; exit 1; }
 command -v dotnet >/dev/null || { echo "The .NET SDK (dotnet) is needed to build: https://learn.microsoft.com/dotnet/core/install/linux-debian"; exit 1; }
 
 if ! mysqladmin ping -h127.0.0.1 --silent 2>/dev/null && ! $SUDO mysqladmin ping --silent 2>/dev/null; then
   [ -d /var/lib/mysql/mysql ] || $SUDO mariadb-install-db --user=mysql --datadir=/var/lib/mysql >/dev/null
   $SUDO mkdir -p /run/mysqld && $SUDO chown mysql:mysql /run/mysqld
-  ($SUDO mysqld_safe --bind-address=127.0.0.1 >/dev/null 2>&1 &)
+  ($SUDO mariadbd --user=mysql --bind-address=127.0.0.1 >/tmp/lorletia-stubs/mariadb.log 2>&1 & echo $! >>"$PIDS")
   for i in $(seq 60); do $SUDO mysqladmin ping --silent 2>/dev/null && break; sleep 1; done
 fi
 $SUDO mysql -uroot -e "CREATE USER IF NOT EXISTS 'lorletia'@'localhost' IDENTIFIED BY 'lorletia';

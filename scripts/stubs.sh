@@ -1,23 +1,22 @@
 #!/bin/bash
-# Starts the local stand-ins of the outside servers (stubs/), each in the background, listening on 127.0.0.1.
-# One line per stand-in (each developer adds the line for theirs; see README "Stand-ins").
+# Starts the local stand-ins of the outside servers (stubs/), each in the background, listening on 127.0.0.1, with
+# their data and logs under /tmp/lorletia-stubs. A stand-in that is running already is left as it is; the process id
+# of each one started here is added to the file $LORLETIA_PIDS (default /tmp/lorletia-stubs/pids).
 cd "$(dirname "$0")/.."
-# --- stand-ins: start lines below ---
-# --- H3: tasks (8791), info (8792), downloads (8793, serves PNSync2.exe = the hosts program copied) and PIX API
-#     (8794, mutual TLS; certificates made by stubs/Hosts/pix-certs.sh) stand-ins; data under /tmp/lorletia-stubs ---
-H3RUN=/tmp/lorletia-stubs; mkdir -p $H3RUN/downs
+RUN=/tmp/lorletia-stubs; PIDS=${LORLETIA_PIDS:-$RUN/pids}; HOSTS="$PWD/stubs/Hosts/bin/LorletiaHosts.exe"
+mkdir -p $RUN/downs
 dotnet build stubs/Hosts/Hosts.vbproj -nologo -v q -o stubs/Hosts/bin >/dev/null
-cp -f stubs/Hosts/bin/LorletiaHosts.exe $H3RUN/downs/PNSync2.exe; cp -f stubs/Hosts/bin/LorletiaHosts.exe.config $H3RUN/downs/PNSync2.exe.config
-stubs/Hosts/pix-certs.sh $H3RUN/pix >/dev/null
-h3up() { (exec 3<>/dev/tcp/127.0.0.1/$1) 2>/dev/null; }
-h3up 8791 || (cd $H3RUN && exec setsid mono "$OLDPWD/stubs/Hosts/bin/LorletiaHosts.exe" tarefas 8791 tarefas >tarefas.log 2>&1 &)
-h3up 8792 || (cd $H3RUN && exec setsid mono "$OLDPWD/stubs/Hosts/bin/LorletiaHosts.exe" info 8792 127.0.0.1 >info.log 2>&1 &)
-h3up 8793 || (cd $H3RUN && exec setsid mono "$OLDPWD/stubs/Hosts/bin/LorletiaHosts.exe" downs 8793 downs >downs.log 2>&1 &)
-h3up 8794 || (cd $H3RUN/pix && exec setsid mono "$OLDPWD/stubs/Hosts/bin/LorletiaHosts.exe" pix 8794 servidor.pfx lorletia LORLETIA-PIX-LOCAL >../pix.log 2>&1 &)
-# --- end H3 ---
-# --- H4: DF-e gateway (8781) and ACBr monitor (folder /tmp/lorletia-stubs/ACBrMonitorPLUS = setting ACBr-Pasta) ---
-H4RUN=/tmp/lorletia-stubs; mkdir -p $H4RUN
-[ -f stubs/Hosts/bin/LorletiaHosts.exe ] || dotnet build stubs/Hosts/Hosts.vbproj -nologo -v q -o stubs/Hosts/bin >/dev/null
-(exec 3<>/dev/tcp/127.0.0.1/8781) 2>/dev/null || (cd $H4RUN && exec setsid mono "$OLDPWD/stubs/Hosts/bin/LorletiaHosts.exe" dfe 8781 dfe-gateway >dfe.log 2>&1 &)
-pgrep -f "LorletiaHosts.exe acbr $H4RUN/ACBrMonitorPLUS" >/dev/null || (cd $H4RUN && exec setsid mono "$OLDPWD/stubs/Hosts/bin/LorletiaHosts.exe" acbr $H4RUN/ACBrMonitorPLUS >acbr.log 2>&1 &)
-# --- end H4 ---
+cp -f stubs/Hosts/bin/LorletiaHosts.exe $RUN/downs/PNSync2.exe; cp -f stubs/Hosts/bin/LorletiaHosts.exe.config $RUN/downs/PNSync2.exe.config
+stubs/Hosts/pix-certs.sh $RUN/pix >/dev/null
+escuta() { (exec 3<>/dev/tcp/127.0.0.1/$1) 2>/dev/null; }
+# inicia FOLDER LOG MODE ARGS...: one stand-in, started in FOLDER, its id added to $PIDS.
+inicia() { local vPasta=$1 vLog=$2; shift 2; (cd "$vPasta" && exec setsid mono "$HOSTS" "$@" >"$vLog" 2>&1 & echo $! >>"$PIDS"); }
+# Tasks (8791), info (8792), downloads (8793, serves PNSync2.exe = the hosts program copied) and the PIX API (8794,
+# mutual TLS; certificates made by stubs/Hosts/pix-certs.sh).
+escuta 8791 || inicia $RUN tarefas.log tarefas 8791 tarefas
+escuta 8792 || inicia $RUN info.log info 8792 127.0.0.1
+escuta 8793 || inicia $RUN downs.log downs 8793 downs
+escuta 8794 || inicia $RUN/pix ../pix.log pix 8794 servidor.pfx lorletia LORLETIA-PIX-LOCAL
+# DF-e gateway (8781) and ACBr monitor (folder /tmp/lorletia-stubs/ACBrMonitorPLUS = setting ACBr-Pasta).
+escuta 8781 || inicia $RUN dfe.log dfe 8781 dfe-gateway
+pgrep -f "LorletiaHosts.exe acbr $RUN/ACBrMonitorPLUS" >/dev/null || inicia $RUN acbr.log acbr $RUN/ACBrMonitorPLUS

@@ -96,8 +96,9 @@ Partial Public Class cSPED
 							t_ProdForn = Get_ProdForn(varfornecedor_composto)
 							If Not IsNothing(t_ProdForn) Then
 								varCodigoInterno = t_ProdForn.CodigoInterno
-								' Quantities are scaled by the supplier's multiplier when stored.
-								' Example: 3 boxes with multiplier 12 store 36.
+								' Quantities are scaled by the supplier's multiplier when stored, and the
+								' unit value divided by it. Example: 3 boxes at 24,00 with multiplier 12
+								' store 36 at 2,00.
 								varMultiplicador = t_ProdForn.Multiplicador
 							Else
 								' Without a mapping, CodigoInterno stays empty. The row is still
@@ -166,7 +167,7 @@ Partial Public Class cSPED
 								tRowNovo("TipoES") = varES
 								tRowNovo("Unidade") = tNFeProd.Unidade
 								tRowNovo("Quantidade") = CDbl(tNFeProd.Quantidade) * varMultiplicador
-								tRowNovo("ValorUnitario") = tNFeProd.ValorUnitario
+								tRowNovo("ValorUnitario") = CDbl(tNFeProd.ValorUnitario) / varMultiplicador
 								vcADOCom.UpdateRow(Nothing)
 							End If
 						Else

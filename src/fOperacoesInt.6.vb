@@ -203,12 +203,8 @@ Partial Class fOperacoesInt
         lblTEF.Visible = False
         mPNAlert.ShowAlert("Planilha gerada, abrindo...", mPNAlert.PNAlertType.Success, "")
 
-        Try
-            Process.Start(vArq)
-            Process.Start(App_Path() & "\XLSX\")
-        Catch ex As Exception
-            ' Without a program to open them the spreadsheet is still made: not an export error.
-        End Try
+        Process.Start(vArq)
+        Process.Start(App_Path() & "\XLSX\")
 
     End Sub
 

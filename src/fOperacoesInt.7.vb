@@ -199,7 +199,7 @@ Partial Public Class fOperacoesInt
     End Sub
 
     Private Sub btnAddCliente_Click(sender As Object, e As EventArgs) Handles btnAddCliente.Click
-        ' Quick registration: the name is asked, the CPF comes from the screen.
+        ' Quick registration: the name is asked; the CPF typed on the screen goes with it, not the loaded customer's.
         Dim vNome As String = InputBox("Nome do cliente :", "Novo cliente", "")
         If Trim(vNome) = "" Then Exit Sub
         Dim vRow As DataRow = vlADOCom.FindRow("Select Max(Cast(Codigo as Unsigned)) as MaxCodigo from clientes")
@@ -207,7 +207,7 @@ Partial Public Class fOperacoesInt
         vRow = vlADOCom.FindRow("clientes", "+")
         vRow("Codigo") = vCodigo
         vRow("Nome") = vNome
-        vRow("CPF") = txtCPF.Text
+        If IsNothing(varDestinatario) OrElse txtCPF.Text <> varDestinatario.CPF Then vRow("CPF") = txtCPF.Text
         vRow("Ativo") = "1"
         If Not vlADOCom.UpdateRow(Nothing) Then
             ShowAlert("Erro ao gravar cliente", PNAlertType.Error, "")
@@ -298,10 +298,12 @@ Partial Public Class fOperacoesInt
 
     ''' <summary>List of the active sellers; in the grid (F1 on colbVendedor) the choice goes to the current row.</summary>
     Private Sub Find_Vendedor()
+        ' Asked before the list opens: the modal list takes the focus from the grid.
+        Dim vNaGrade As Boolean = grdProdutos.Focused
         Dim vTabela As DataTable = vlADOCom.FillTable("Select Codigo, Nome from usuarios Where Ativo = '1' And Vendedor = '1' Order by Nome")
         varVendedorEscolhido = Escolhe_Lista("Vendedores", vTabela)
         If varVendedorEscolhido = "" Then Exit Sub
-        If grdProdutos.Focused AndAlso Not IsNothing(grdProdutos.CurrentRow) Then
+        If vNaGrade AndAlso Not IsNothing(grdProdutos.CurrentRow) Then
             grdProdutos.CurrentRow.Cells("colbVendedor").Value = varVendedorEscolhido
             Procura_VendedorGrdProdutos()
         End If

@@ -113,15 +113,13 @@ INSERT INTO usuarios (Codigo, Nome, Senha, EmpresaDestino, BDEmpresa, Administra
   SELECT 'admin', 'Administrador', '8C6976E5B5410415BDE908BD4DEE15DFB167A9C873FC4BB8A81F6F2AB448A918', '000001', '', 1, '1', '1'
   FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM usuarios WHERE Codigo = 'admin');
 
--- Blocks of the other developers (tables/columns their new code needs) follow, each marked with its owner.
-
--- === H8: fConsultaOperacoes / fVendedorExtCad ===
+-- === fConsultaOperacoes / fVendedorExtCad: customers' columns ===
 ALTER TABLE clientes ADD COLUMN IF NOT EXISTS InscricaoEstadual varchar(20), ADD COLUMN IF NOT EXISTS Email varchar(100),
   ADD COLUMN IF NOT EXISTS Complemento varchar(100), ADD COLUMN IF NOT EXISTS Observacao text,
   ADD COLUMN IF NOT EXISTS VendedorExterno char(1) DEFAULT '0';
--- === end H8 ===
+-- === end ===
 
--- === H6: fProdutosCad / fConsultaProdutos / fProdutosFaltas ===
+-- === fProdutosCad / fConsultaProdutos / fProdutosFaltas ===
 -- stock locations (one per EstQuantidade_ column), cash boxes, minimum stock, the write-off's cash-book entry
 CREATE TABLE IF NOT EXISTS estoque_locais (Id int AUTO_INCREMENT PRIMARY KEY, Codigo varchar(20), Descricao varchar(100));
 INSERT INTO estoque_locais (Codigo, Descricao) SELECT '000001', 'Loja' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM estoque_locais WHERE Codigo = '000001');
@@ -132,9 +130,9 @@ ALTER TABLE produtos ADD COLUMN IF NOT EXISTS EstoqueMinimo decimal(15,3);
 ALTER TABLE caixa_demonstrativo ADD COLUMN IF NOT EXISTS DataLancamento datetime, ADD COLUMN IF NOT EXISTS CodigoLoja varchar(20),
   ADD COLUMN IF NOT EXISTS Caixa varchar(20), ADD COLUMN IF NOT EXISTS PlanoContas varchar(20),
   ADD COLUMN IF NOT EXISTS CentroCusto varchar(20), ADD COLUMN IF NOT EXISTS TipoES char(1);
--- === end H6 ===
+-- === end ===
 
--- === H7: fComprasAdd2 (purchase entry: header and items of a purchase) ===
+-- === fComprasAdd2 (purchase entry: header and items of a purchase) ===
 CREATE TABLE IF NOT EXISTS compras (Id int AUTO_INCREMENT PRIMARY KEY, CodigoLoja varchar(20), DataLancamento datetime,
   DataEmissao date, DataEntrada date, NumeroNF varchar(20), ChaveNFe varchar(44), ArquivoXML varchar(300),
   CodigoFornecedor varchar(20), CPFFornecedor varchar(20), NomeFornecedor varchar(200), TipoEntrada varchar(5),
@@ -146,9 +144,9 @@ CREATE TABLE IF NOT EXISTS compras_itens (Id int AUTO_INCREMENT PRIMARY KEY, IdC
   QtdEmbalagem decimal(15,3), QtdTotal decimal(15,3), ValorUnitario decimal(15,4), Desconto decimal(15,2), Subtotal decimal(15,2),
   CFOP varchar(4), NCM varchar(10), CST varchar(4), ValorICMS decimal(15,2), ValorST decimal(15,2), ValorIPI decimal(15,2),
   Frete decimal(15,2), Despesas decimal(15,2), CustoFinal decimal(15,4), PrecoVenda decimal(15,2));
--- === end H7 ===
+-- === end ===
 
--- === H4: NF-e/NFC-e (VeltaTia stand-in: NFe_VeltaTia.Grava_DFe / DFe_LeBancoDados / Grava_AtualizacaoSefaz) ===
+-- === NF-e/NFC-e (VeltaTia stand-in: NFe_VeltaTia.Grava_DFe / DFe_LeBancoDados / Grava_AtualizacaoSefaz) ===
 ALTER TABLE dfec ADD COLUMN IF NOT EXISTS MensagemRetornoSEFAZ varchar(500), ADD COLUMN IF NOT EXISTS ProtocoloSEFAZ varchar(30),
   ADD COLUMN IF NOT EXISTS RTMensagem varchar(500), ADD COLUMN IF NOT EXISTS IndPagamento char(1), ADD COLUMN IF NOT EXISTS OperacaoPresencial char(1),
   ADD COLUMN IF NOT EXISTS TipoES char(1), ADD COLUMN IF NOT EXISTS FinalidadeNFe char(1), ADD COLUMN IF NOT EXISTS InformacoesComplementares varchar(2000),
@@ -164,9 +162,9 @@ INSERT INTO configpn (N_Terminal, Codigo, Valor) SELECT '*', 'DFe-Gateway', 'htt
 -- ACBr monitor stand-in (stubs/Hosts, mode acbr) started on this folder by scripts/stubs.sh.
 INSERT INTO configpn (N_Terminal, Codigo, Valor) SELECT '*', 'ACBr-Pasta', '/tmp/lorletia-stubs/ACBrMonitorPLUS'
   FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM configpn WHERE Codigo = 'ACBr-Pasta');
--- === end H4 ===
+-- === end ===
 
--- === H3: settings of the tasks, info, download and PIX services -> their stand-ins (stubs/Hosts, scripts/stubs.sh) ===
+-- === Settings of the tasks, info, download and PIX services -> their stand-ins (stubs/Hosts, scripts/stubs.sh) ===
 INSERT INTO configpn (N_Terminal, Codigo, Valor) SELECT '*', v.c, v.v FROM (
   SELECT 'Tarefas.WSSalvar' c, 'http://127.0.0.1:8791/Tarefa/WSSalvar' v UNION ALL
   SELECT 'PNInfo.URL', 'http://127.0.0.1:8792/PNInfo/MySqlIP' UNION ALL
@@ -176,9 +174,9 @@ INSERT INTO configpn (N_Terminal, Codigo, Valor) SELECT '*', v.c, v.v FROM (
   SELECT 'PIX.Sicoob.PFX', '/tmp/lorletia-stubs/pix/cliente.pfx' UNION ALL
   SELECT 'PIX.Sicoob.SenhaPFX', 'lorletia') v
   WHERE NOT EXISTS (SELECT 1 FROM configpn WHERE Codigo = v.c);
--- === end H3 ===
+-- === end ===
 
--- === H5: point of sale fOperacoesInt (Grava_Registro / Procura_Operacao / Procura_Cliente / Grava_Pagamentos) ===
+-- === Point of sale fOperacoesInt (Grava_Registro / Procura_Operacao / Procura_Cliente / Grava_Pagamentos) ===
 ALTER TABLE opinternac ADD COLUMN IF NOT EXISTS CPF varchar(20);
 ALTER TABLE opinternai ADD COLUMN IF NOT EXISTS ValorUnitarioOriginal decimal(15,2), ADD COLUMN IF NOT EXISTS SubTotalOrig decimal(15,2),
   ADD COLUMN IF NOT EXISTS CFOP varchar(4), ADD COLUMN IF NOT EXISTS CST varchar(4), ADD COLUMN IF NOT EXISTS NCM varchar(10),
@@ -187,8 +185,8 @@ ALTER TABLE opinternai ADD COLUMN IF NOT EXISTS ValorUnitarioOriginal decimal(15
   ADD COLUMN IF NOT EXISTS AtacadoPreco decimal(15,2), ADD COLUMN IF NOT EXISTS AtacadoQtd decimal(15,3), ADD COLUMN IF NOT EXISTS RetornoGravado decimal(15,3);
 ALTER TABLE caixa_demonstrativo ADD COLUMN IF NOT EXISTS Caixa varchar(10);
 ALTER TABLE clientes ADD COLUMN IF NOT EXISTS ClienteEspecial char(1) DEFAULT '0', ADD COLUMN IF NOT EXISTS CreditoSuspenso char(1) DEFAULT '0';
--- === end H5 ===
+-- === end ===
 
 -- === fCaixaOrcamento: the budget (one value per plan-of-accounts code and month) ===
 CREATE TABLE IF NOT EXISTS caixa_orcamento (Id int AUTO_INCREMENT PRIMARY KEY, PlanoContas varchar(20), Mes date, Valor decimal(15,2));
--- === end fCaixaOrcamento ===
+-- === end ===

@@ -1,4 +1,4 @@
-' Stand-in (H3) for the bank's PIX API that cPIXSicoob calls: HTTPS on 127.0.0.1 (reach it as
+' Stand-in for the bank's PIX API that cPIXSicoob calls: HTTPS on 127.0.0.1 (reach it as
 ' https://localhost:<porta>/pix, the name in its certificate) asking for the client certificate (mutual TLS).
 '   pix [porta] [pfx do servidor] [senha] [clientId]
 '   POST /pix/oauth/token  Basic base64("<clientId>:"), grant_type=client_credentials

@@ -1,4 +1,4 @@
-' Stand-ins (H3) for three outside web services of Lorletia, each a small HTTP service on 127.0.0.1:
+' Stand-ins for three outside web services of Lorletia, each a small HTTP service on 127.0.0.1:
 '   tarefas [porta] [pasta]   the tasks service (cTarefas): POST .../WSSalvar with {"UserKey","Cartao":"<json>"}
 '                             or {"UserKey","Atividade":"<json>"} keeps the card/activity (pasta/tarefas.json) and
 '                             answers {"responseCode":"200","fields":{"Id":..}}; POST .../WSPesquisar with

@@ -1,5 +1,5 @@
-' Stand-in for the VeltaTia library (added by H7 for the purchase entry fComprasAdd2, kept apart from
-' H4's files): the installments (<cobr><dup>) of an NF-e, which the purchase screen turns into payables.
+' Stand-in for the VeltaTia library, for the purchase entry fComprasAdd2: the installments (<cobr><dup>) of an
+' NF-e, which the purchase screen turns into payables.
 ' LeiaXMLCobranca reads them from the file named in Conector.Path_DocumentoXML (the file LeiaXML reads).
 Namespace Global.VeltaTia
 

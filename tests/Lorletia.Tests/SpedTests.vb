@@ -375,6 +375,9 @@ Public Class SpedTests
         ' The purchase read from the XML counts as Compra (the list said "Entrada"); the own sale takes the average cost.
         Assert.Equal({5.33D, 5.33D}, {CDec(vMov.Rows(1)("CustoFiscal")), CDec(vMov.Rows(2)("CustoFiscal"))})
         Assert.Equal({30D, 20D}, {CDec(vMov.Rows(1)("SaldoTotal")), CDec(vMov.Rows(2)("SaldoTotal"))})
+        ' 003: 30 at 2,50, then 2 boxes of 12 at 30,00 (link multiplier 12): 24 more at 2,50 each.
+        Dim vCaixas As DataRow = fx.Db.FillTable("Select Quantidade, CustoFiscal From spd_movxml Where CodigoProduto = '003' And TipoOperacao = 'Compra'").Rows(0)
+        Assert.Equal({24D, 2.5D}, {CDec(vCaixas("Quantidade")), CDec(vCaixas("CustoFiscal"))})
 
         ' The next month after the last inventory (30/09) is closed on 31/10 from the balances of that day.
         Assert.True(s.SPD_GeraInventariosParciais(cEmpresa, fx.Db))
