@@ -1,5 +1,5 @@
 #!/bin/bash
-# Installs what is missing (Mono, Xvfb, MariaDB, fonts, imagemagick, evilwm, xdg-utils), starts MariaDB when none
+# Installs what is missing (Mono, Xvfb, MariaDB, fonts, imagemagick, evilwm), starts MariaDB when none
 # runs (its process id added to $LORLETIA_PIDS, default /tmp/lorletia-stubs/pids), creates the DB user
 # lorletia/lorletia and the database lorletia with its schema (src/sql/schema.sql).
 set -e
@@ -20,9 +20,6 @@ if [ -n "$need" ]; then
   # A MariaDB that the install itself started is this run's too.
   case "$need" in *mariadb-server*) $SUDO cat /run/mysqld/mysqld.pid >>"$PIDS" 2>/dev/null || true;; esac
 fi
-# xdg-open alone (no recommends): Process.Start reaches the opener's stand-in through it (BROWSER, scripts/test.sh).
-command -v xdg-open >/dev/null || { DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y --no-install-recommends xdg-utils; } </dev/null >>/tmp/lorletia-apt.log 2>&1 \
-  || { tail -20 /tmp/lorletia-apt.log; exit 1; }
 command -v dotnet >/dev/null || { echo "The .NET SDK (dotnet) is needed to build: https://learn.microsoft.com/dotnet/core/install/linux-debian"; exit 1; }
 
 if ! mysqladmin ping -h127.0.0.1 --silent 2>/dev/null && ! $SUDO mysqladmin ping --silent 2>/dev/null; then

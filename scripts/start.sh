@@ -5,8 +5,6 @@ set -e
 cd "$(dirname "$0")/.."
 scripts/setup.sh
 scripts/stubs.sh
-# The desktop's opener: Process.Start hands addresses and files to xdg-open, which hands them to BROWSER, its stand-in.
-export BROWSER="mono $PWD/stubs/Hosts/bin/LorletiaHosts.exe abrir /tmp/lorletia-stubs"
 dotnet build src/Lorletia.vbproj -nologo -v q
 cd src/bin/Debug/net48
 # Under Xvfb a small window manager (evilwm) gives the windows focus and their Activated events, as a desktop does.

@@ -326,11 +326,15 @@ Partial Public Class fComprasAdd2
         Dim varKey As String = Config_VeltaTia2("MeuXML-Key", "-", False, False)
         ' "-" is the default returned when no key is configured, so the generic login page opens
         ' instead.
-        If varKey <> "-" Then
-            System.Diagnostics.Process.Start("http://pn.meuxml.com/Login.aspx?user=" & varKey)
-        Else
-            System.Diagnostics.Process.Start("https://meuxml.com/Login")
-        End If
+        Try
+            If varKey <> "-" Then
+                System.Diagnostics.Process.Start("http://pn.meuxml.com/Login.aspx?user=" & varKey)
+            Else
+                System.Diagnostics.Process.Start("https://meuxml.com/Login")
+            End If
+        Catch ex As Exception
+            ' Without a program to open the address (Mono on Linux), the screen and its purchase stay as they are.
+        End Try
     End Sub
 
 

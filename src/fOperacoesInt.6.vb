@@ -203,8 +203,12 @@ Partial Class fOperacoesInt
         lblTEF.Visible = False
         mPNAlert.ShowAlert("Planilha gerada, abrindo...", mPNAlert.PNAlertType.Success, "")
 
-        Process.Start(vArq)
-        Process.Start(App_Path() & "\XLSX\")
+        Try
+            Process.Start(vArq)
+            Process.Start(App_Path() & "\XLSX\")
+        Catch ex As Exception
+            ' Without a program to open them the spreadsheet is still made: not an export error.
+        End Try
 
     End Sub
 

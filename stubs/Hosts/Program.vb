@@ -4,7 +4,6 @@
 '   mono LorletiaHosts.exe tarefas|info|downs ...  tasks, info and download services (ServicosWeb.vb)
 '   mono LorletiaHosts.exe pix [port] [pfx] [senha] [clientId]   PIX API over mutual TLS (PIXSicoob.vb)
 '   copied as PNSync2.exe: the update program's stand-in (ServicosWeb.PNSync2)
-'   mono LorletiaHosts.exe abrir [pasta] [endereço]   the desktop's opener, reached as BROWSER (Abridor.vb)
 Module Program
     Sub Main(args As String())
         Dim vModo As String = If(args.Length > 0, args(0).ToLower, "")
@@ -25,10 +24,8 @@ Module Program
                 PIXSicoob.Executa(If(args.Length > 1, args(1), "8794"), If(args.Length > 2, args(2), "pix/servidor.pfx"), If(args.Length > 3, args(3), "lorletia"), If(args.Length > 4, args(4), "SEU_CLIENT_ID"))
             Case "pnsync2"
                 ServicosWeb.PNSync2()
-            Case "abrir"
-                Abridor.Executa(args(1), If(args.Length > 2, args(2), ""))
             Case Else
-                Console.WriteLine("Modos: dfe [porta] [pasta] | acbr [raiz] | tarefas | info | downs | pix | abrir [pasta] [endereço]")
+                Console.WriteLine("Modos: dfe [porta] [pasta] | acbr [raiz]")
         End Select
     End Sub
 End Module
