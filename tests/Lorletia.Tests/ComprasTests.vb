@@ -56,29 +56,6 @@ Public Class ComprasTests
         Return f.grdProdutos.Rows(varLinha).Cells(varColuna).FormattedValue.ToString
     End Function
 
-    ''' <summary>Roda varAcao fechando a janela modal que ela abrir (aviso ou pesquisa, tratada por varNaJanela); devolve o texto dela.</summary>
-    Private Shared Function ComJanela(varAcao As Action, Optional varNaJanela As Action(Of Form) = Nothing) As String
-        Dim vTexto As String = ""
-        Dim vTimer As New Timer With {.Interval = 200}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToList
-                                        If vForm.Modal Then
-                                            vTexto &= vForm.Text & " " & String.Join(" ", vForm.Controls.Cast(Of Control).Select(Function(c) c.Text))
-                                            ' The message box of Mono draws its text: it is read from the form's fields.
-                                            For Each vCampo In vForm.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(c) c.FieldType Is GetType(String))
-                                                vTexto &= " " & CStr(vCampo.GetValue(vForm))
-                                            Next
-                                            If varNaJanela IsNot Nothing Then varNaJanela(vForm) Else vForm.Close()
-                                        End If
-                                    Next
-                                End Sub
-        vTimer.Start()
-        varAcao()
-        vTimer.Stop()
-        vTimer.Dispose()
-        Return vTexto
-    End Function
-
     <Fact>
     Public Sub ImportaXMLCabecalhoFornecedorItensTotaisEParcelas()
         Prepara()
@@ -102,7 +79,7 @@ Public Class ComprasTests
             Assert.Equal("149,66", f.grdVencimentos.Rows(2).Cells("colrValor").FormattedValue)
 
             ' Outro fornecedor, ainda sem cadastro: fica marcado como novo.
-            Dim vAviso As String = ComJanela(Sub() Assert.True(f.Importa_XML(Arquivo("nfe_fornecedor_beta.xml"))))
+            Dim vAviso As String = ComAviso(Sub() Assert.True(f.Importa_XML(Arquivo("nfe_fornecedor_beta.xml"))))
             Assert.Equal("", vAviso)
             f.tabAbas.SelectedIndex = 0
             Assert.True(f.LblNovo.Visible)
@@ -119,7 +96,7 @@ Public Class ComprasTests
         Using f = Abre()
             Assert.True(f.Importa_XML(Arquivo("nfe_fornecedor_alfa.xml")))
             Dim vResultado As Boolean = True
-            Dim vAviso As String = ComJanela(Sub() vResultado = f.Importa_XML(Arquivo("nao_nfe.xml")))
+            Dim vAviso As String = ComAviso(Sub() vResultado = f.Importa_XML(Arquivo("nao_nfe.xml")))
             Assert.False(vResultado)
             Assert.Contains("não é uma NF-e", vAviso)
             Assert.Equal(3, f.grdProdutos.RowCount)
@@ -150,15 +127,15 @@ Public Class ComprasTests
             f.Importa_XML(Arquivo("nfe_fornecedor_alfa.xml"))
             f.grdProdutos.CurrentCell = f.grdProdutos.Rows(2).Cells("colbDescricao")
             Dim vPreenchido As String = ""
-            ComJanela(Sub() Clica(f.btnProdutoAdd),
-                      Sub(vJanela As Form)
-                          Dim p As fProdutosSCf = vJanela
-                          vPreenchido = p.txtDescricao.Text & "|" & p.txtCodigoBarras.Text
-                          p.txtCusto.Text = "1,38"
-                          p.txtPrecoVenda.Text = "2,50"
-                          p.Grava_Registro()
-                          p.Close()
-                      End Sub)
+            ComAviso(Sub() Clica(f.btnProdutoAdd),
+                     Sub(vJanela As Form)
+                         Dim p As fProdutosSCf = vJanela
+                         vPreenchido = p.txtDescricao.Text & "|" & p.txtCodigoBarras.Text
+                         p.txtCusto.Text = "1,38"
+                         p.txtPrecoVenda.Text = "2,50"
+                         p.Grava_Registro()
+                         p.Close()
+                     End Sub)
             Assert.Equal("BORRACHA BRANCA|7891000300305", vPreenchido)
             Dim vCodigo As String = Celula(f, 2, "colbCodigoProduto")
             Assert.Equal("1", Celula(f, 2, "colProdutoValido"))
@@ -253,7 +230,7 @@ Public Class ComprasTests
             Assert.Equal("070003", Valor("Select EmpresaCodigoProduto from spd_prodforn Where FornecedorCodigoProduto = 'A-300'").ToString)
 
             ' A mesma NF-e não entra duas vezes.
-            Dim vAviso As String = ComJanela(Sub() Assert.False(f.Grava_Registro()))
+            Dim vAviso As String = ComAviso(Sub() Assert.False(f.Grava_Registro()))
             Assert.Contains("já foi lançada", vAviso)
 
             ' Fornecedor novo é cadastrado ao gravar; parcelas geradas pelo botão.
@@ -276,7 +253,7 @@ Public Class ComprasTests
         Prepara()
         Using f = Abre()
             f.Importa_XML(Arquivo("nfe_fornecedor_alfa.xml"))
-            Dim vAviso As String = ComJanela(Sub() Assert.False(f.Grava_Registro()))
+            Dim vAviso As String = ComAviso(Sub() Assert.False(f.Grava_Registro()))
             Assert.Contains("sem produto vinculado", vAviso)
             Assert.Equal(0L, CLng(Valor("Select count(*) from compras")))
         End Using
@@ -286,13 +263,13 @@ Public Class ComprasTests
     Public Sub PlanoDeContasEscolhidoNaPesquisaEContasAPagarListadas()
         Prepara()
         Using f = Abre()
-            ComJanela(Sub() Clica(f.btnFindPC),
-                      Sub(vJanela As Form)
-                          Dim p As fPlanoContasCons = vJanela
-                          p.txtPesquisa.Text = "Fretes"
-                          p.grdPlano.CurrentCell = p.grdPlano.Rows(0).Cells(0)
-                          GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.grdPlano, {New DataGridViewCellEventArgs(0, 0)})
-                      End Sub)
+            ComAviso(Sub() Clica(f.btnFindPC),
+                     Sub(vJanela As Form)
+                         Dim p As fPlanoContasCons = vJanela
+                         p.txtPesquisa.Text = "Fretes"
+                         p.grdPlano.CurrentCell = p.grdPlano.Rows(0).Cells(0)
+                         GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.grdPlano, {New DataGridViewCellEventArgs(0, 0)})
+                     End Sub)
             Assert.Equal("2.07.002", f.txtPlanoContas.Text)
             Assert.Equal("Fretes", f.lblPlanoContas.Text)
         End Using

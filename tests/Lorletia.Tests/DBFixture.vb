@@ -56,3 +56,34 @@ End Class
 Public Class DBCollection
     Implements ICollectionFixture(Of DBFixture)
 End Class
+
+''' <summary>Janelas modais abertas pelo código do programa durante um teste.</summary>
+Public Module Janelas
+
+    ''' <summary>
+    ''' Roda varAcao respondendo as janelas modais que ela abrir: varNaJanela trata a janela, depois o botão
+    ''' Sim/Yes/Autorizar é clicado ou a janela fechada. Devolve o texto das janelas.
+    ''' </summary>
+    Public Function ComAviso(varAcao As Action, Optional varNaJanela As Action(Of Form) = Nothing) As String
+        Dim vTexto As String = ""
+        Dim vTimer As New Timer With {.Interval = 150}
+        AddHandler vTimer.Tick, Sub()
+                                    For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToList
+                                        If Not vForm.Modal Then Continue For
+                                        ' The message box of Mono draws its text: it is read from the window's fields.
+                                        Dim vCampos = vForm.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(c) c.FieldType Is GetType(String))
+                                        vTexto &= vForm.Text & " " & String.Join(" ", vForm.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " &
+                                                  String.Join(" ", vCampos.Select(Function(c) c.GetValue(vForm))) & " | "
+                                        If varNaJanela IsNot Nothing Then varNaJanela(vForm)
+                                        Dim vBotao = vForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) {"Yes", "Sim", "Autorizar"}.Contains(b.Text.Replace("&", "")))
+                                        If vBotao IsNot Nothing Then vBotao.PerformClick() Else vForm.Close()
+                                    Next
+                                End Sub
+        vTimer.Start()
+        varAcao()
+        vTimer.Stop()
+        vTimer.Dispose()
+        Return vTexto
+    End Function
+
+End Module

@@ -62,27 +62,6 @@ Public Class OperacoesIntTests
         Return f.grdProdutos.Rows(varLinha).Cells(varColuna).FormattedValue.ToString
     End Function
 
-    ''' <summary>Roda varAcao respondendo as janelas modais que ela abrir (botão Sim/Yes/OK); devolve o texto delas.</summary>
-    Private Function ComAviso(varAcao As Action, Optional varAntes As Action(Of Form) = Nothing) As String
-        Dim vTexto As String = ""
-        Dim vTimer As New Timer With {.Interval = 150}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToList
-                                        If Not vForm.Modal Then Continue For
-                                        ' The message box keeps its text in a field of its own.
-                                        vTexto &= String.Join(" ", vForm.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) c.GetValue(vForm))) & " | "
-                                        If varAntes IsNot Nothing Then varAntes(vForm)
-                                        Dim vBotao = vForm.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes" Or b.Text.Replace("&", "") = "Sim" Or b.Text = "Autorizar")
-                                        If vBotao IsNot Nothing Then vBotao.PerformClick() Else vForm.Close()
-                                    Next
-                                End Sub
-        vTimer.Start()
-        varAcao()
-        vTimer.Stop()
-        vTimer.Dispose()
-        Return vTexto
-    End Function
-
     ''' <summary>Pagamento já lançado para o total da tela (sem abrir fPagamentos).</summary>
     Private Sub Paga(f As fOperacoesInt, varCodigo As String, varDescricao As String)
         Lorletia.My.MyProject.Forms.fPagamentos.Limpa_Pagamentos()

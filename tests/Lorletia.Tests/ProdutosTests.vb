@@ -39,28 +39,6 @@ Public Class ProdutosTests
         Return f
     End Function
 
-    ''' <summary>Roda varAcao fechando a janela de aviso (mPNAlert) que ela abrir; devolve o texto do aviso.</summary>
-    Private Function ComAviso(varAcao As Action) As String
-        Dim vTexto As String = ""
-        Dim vTimer As New Timer With {.Interval = 200}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToList
-                                        If vForm.Modal Then
-                                            ' O texto da mensagem fica num campo da janela (a MessageBox do Mono o desenha).
-                                            For Each vCampo In vForm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                                If vCampo.FieldType Is GetType(String) Then vTexto &= " " & CStr(vCampo.GetValue(vForm))
-                                            Next
-                                            vForm.Close()
-                                        End If
-                                    Next
-                                End Sub
-        vTimer.Start()
-        varAcao()
-        vTimer.Stop()
-        vTimer.Dispose()
-        Return vTexto
-    End Function
-
     ''' <summary>Digita um valor numa célula da grade como o usuário (dispara CellEndEdit).</summary>
     Private Sub Digita(varGrid As DataGridView, varLinha As Integer, varColuna As String, varTexto As String)
         varGrid.CurrentCell = varGrid.Rows(varLinha).Cells(varColuna)
