@@ -46,38 +46,6 @@ Public Class FiscalTests
     End Function
 
     <Fact>
-    Public Sub NFCe_DuasFormasDePagamento_AutorizaImprimeEGrava()
-        Dim n = NFCe()
-        Dim vMsg As String = ""
-        Assert.True(n.Verifica_Dados(vMsg, Nothing), vMsg)
-        Assert.True(n.Grava_DFe(vgADOComLoc, 0, "OPC-T1", False), n.vcMensagem)
-        Dim vNumero As String = n.NFeIDE.NumeroNFe
-        Assert.Matches("^\d{6}$", vNumero)
-        Dim vXML As String = Path.Combine(Path.GetTempPath(), "h4-nfce-" & vNumero & ".xml")
-        Assert.True(n.Gera_DFe_XML(vXML, vMsg, New XDocument, True), vMsg)
-        n.Conector.Envia_DFe(Nothing)
-        Assert.Equal("00", n.Conector.Retorno_WS_Codigo)
-        Assert.Equal("100", n.Conector.Retorno_Situacao_Codigo)
-        n.LeiaXML("")
-        ' The whole-sale discount is spread over the items: 55,50 - 5,50 = 50,00.
-        Assert.Equal(50D, CDec(n.NFeTotalizador.ValorTotalNota))
-        Assert.Equal(5.5D, CDec(n.NFeTotalizador.ValorDesconto))
-        Assert.Equal(2, n.NFeProdutos.Count)
-        Assert.Equal({"01", "03"}, n.NFePagamentos.Select(Function(p) p.Codigo).ToArray)
-        Assert.Equal(44, n.NFeIDE.ChaveDocumento.Length)
-        Assert.True(n.GeraNFCePDF2(""), n.vcMensagem)
-        Dim vAntes = If(Directory.Exists(Path.Combine(Veltatia_PDF_Form.Pasta_Impressoras(), "Padrao")), Directory.GetFiles(Path.Combine(Veltatia_PDF_Form.Pasta_Impressoras(), "Padrao")).Length, 0)
-        Call New Veltatia_PDF_Form().PDF_Print(n.Conector.Path_DocumentoPDF, "")
-        Assert.Equal(vAntes + 1, Directory.GetFiles(Path.Combine(Veltatia_PDF_Form.Pasta_Impressoras(), "Padrao")).Length)
-        Assert.StartsWith("%PDF", File.ReadAllText(n.Conector.Path_DocumentoPDF).Substring(0, 4))
-        n.Grava_AtualizacaoSefaz(vgADOComLoc)
-        Dim r = Dfec(vNumero, "NFCe")
-        Assert.Equal("AU", r("Situacao").ToString)
-        Assert.Equal(n.NFeIDE.ChaveDocumento, r("ChaveDFe").ToString)
-        Assert.Equal(2, fx.Db.FillTable("Select * From dfei Where Id_Referencia = 'DFE-" & r("Id").ToString & "'").Rows.Count)
-    End Sub
-
-    <Fact>
     Public Sub NFCe_RejeitadaPeloGateway_FicaRJ_EDuplicidadeBuscaODocumento()
         Dim n = NFCe()
         n.NFeProdutos(1).NCM = "00000000"

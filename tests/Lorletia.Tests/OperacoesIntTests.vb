@@ -69,6 +69,21 @@ Public Class OperacoesIntTests
         Lorletia.My.MyProject.Forms.fPagamentos.Adiciona_Pagamento(varCodigo, varDescricao, f.lblTotalLiquido.Text, "")
     End Sub
 
+    ''' <summary>Na janela de pagamentos: 15,00 no cartão pelo TEF e 50,00 em dinheiro, confirmados.</summary>
+    Private Shared Sub CartaoEDinheiro(m As Form)
+        Dim p As fPagamentos = TryCast(m, fPagamentos)
+        If p Is Nothing Then Exit Sub
+        p.cboForma.SelectedIndex = 1
+        p.chkTEF.Checked = True
+        p.txtValor.Text = "15,00"
+        p.btnAdicionar.PerformClick()
+        p.cboForma.SelectedIndex = 0
+        p.chkTEF.Checked = False
+        p.txtValor.Text = "50,00"
+        p.btnAdicionar.PerformClick()
+        p.btnConfirmar.PerformClick()
+    End Sub
+
     Private Function Grava(f As fOperacoesInt) As Boolean
         Dim vOk As Boolean
         ComAviso(Sub() vOk = Chama(f, "Grava_Registro"))
@@ -430,21 +445,8 @@ Public Class OperacoesIntTests
         Using f = Tela()
             f.btnAVender.PerformClick()
             Lanca(f, "500004", "2")
-            ComAviso(Sub() f.btnGravar.PerformClick(),
-                     Sub(m)
-                         Dim p As fPagamentos = TryCast(m, fPagamentos)
-                         If p Is Nothing Then Exit Sub
-                         p.cboForma.SelectedIndex = 1
-                         p.chkTEF.Checked = True
-                         p.txtValor.Text = "15,00"
-                         p.btnAdicionar.PerformClick()
-                         p.cboForma.SelectedIndex = 0
-                         p.chkTEF.Checked = False
-                         p.txtValor.Text = "50,00"
-                         p.btnAdicionar.PerformClick()
-                         Assert.Equal("25,00", p.lblTroco.Text)
-                         p.btnConfirmar.PerformClick()
-                     End Sub)
+            ComAviso(Sub() f.btnGravar.PerformClick(), AddressOf CartaoEDinheiro)
+            Assert.Equal("25,00", Lorletia.My.MyProject.Forms.fPagamentos.lblTroco.Text)
             vId = f.lblIdOp.Text
             Assert.Contains("Cartão de Crédito 15,00", f.lblFormaPgto.Text)
         End Using
@@ -453,18 +455,49 @@ Public Class OperacoesIntTests
     End Sub
 
     <Fact>
-    Public Sub BotaoNFCeGravaVendaEDFe()
+    Public Sub NFCeDaVendaAutorizadaGravadaEImpressa()
+        ' The company's data as the user keeps it in the settings, loaded as at the start.
+        For Each vDado In {"CNPJ=11.222.333/0001-81", "Nome=Loja Teste Ltda", "CRT=1", "UF=RS", "CodigoMunicipio=4314902", "End_Rua=Rua B", "End_Numero=20"}
+            Config_VeltaTia2("Empresa." & vDado.Split("="c)(0), vDado.Split("="c)(1), False, True)
+        Next
+        Carrega_Empresa()
+        Dim vImpressora As String = IO.Path.Combine(VeltaTia.Veltatia_PDF_Form.Pasta_Impressoras(), "Padrao")
+        Dim vImpressos As Integer = If(IO.Directory.Exists(vImpressora), IO.Directory.GetFiles(vImpressora).Length, 0)
+        Dim vInicio As Date = Now.AddSeconds(-1)
+        Dim vAviso As String
         Using f = Tela()
             f.btnAVender.PerformClick()
             Assert.Equal("NFC-e", f.btnImprimir.Text)
-            Lanca(f, "500004")
-            f.txtObservacao.Text = "TESTE"
-            Paga(f, "01", "Dinheiro")
-            Dim vAviso As String = ComAviso(Sub() f.btnImprimir.PerformClick())
-            Assert.Contains("Modo TESTE", vAviso)
+            Lanca(f, "500004", "2")
+            Lanca(f, "500001")
+            Digita(f, 1, "colbDesconto", "10")
+            vAviso = ComAviso(Sub() f.btnImprimir.PerformClick(), AddressOf CartaoEDinheiro)
         End Using
-        Dim vId As String = Valor("Select Max(Id) from opinternac where CodigoTipoOp = 'VEN'").ToString
-        Assert.Equal(1L, CLng(Valor("Select count(*) from dfec where Id_Referencia = 'OPC-" & vId & "'")))
+        Assert.Contains("Autorizado.", vAviso)
+        Dim r As DataRow = fx.Db.FillTable("Select * from dfec where TipoDFe = 'NFCe' order by Id desc limit 1").Rows(0)
+        Assert.Equal("AU", r("Situacao").ToString)
+        Assert.Equal("100", r("CodigoRetornoSEFAZ").ToString)
+        Assert.Matches("^\d{44}$", r("ChaveDFe").ToString)
+        Assert.Equal("NFCe-" & r("NumeroDFe").ToString, Valor("Select DocumentoOrigem from pagamentos where TipoPagamento = '01' and Id_Referencia = '" & r("Id_Referencia").ToString & "'"))
+        Dim vItens = fx.Db.FillTable("Select CodigoProduto, Quantidade, Subtotal, CFOP, NCM, CST from dfei where Id_Referencia = 'DFE-" & r("Id").ToString & "' order by Item").Rows
+        Assert.Equal({"500004 2 40 5102 84713012 0102", "500001 1 9 5102 84713012 0102"},
+                     vItens.Cast(Of DataRow).Select(Function(i) String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1:0.###} {2:0.##} {3} {4} {5}", i.ItemArray)).ToArray)
+        ' The authorised XML: total with the discount, the two payments and the change.
+        Dim vXML = XDocument.Parse(IO.File.ReadAllText(r("PathXML").ToString)).Descendants
+        Dim Campo = Function(varNome As String) vXML.Where(Function(x) x.Name.LocalName = varNome).Select(Function(x) x.Value).ToArray
+        Assert.Equal({"49.00"}, Campo("vNF"))
+        Assert.Equal({"0.00", "1.00", "1.00"}, Campo("vDesc"))
+        Assert.Equal({"03", "01"}, Campo("tPag"))
+        Assert.Equal({"15.00", "50.00"}, Campo("vPag"))
+        Assert.Equal({"16.00"}, Campo("vTroco"))
+        Assert.Equal(r("ChaveDFe").ToString, Campo("chNFe")(0))
+        ' The DANFE PDF written beside it and sent to the default printer.
+        Dim vPDF As String = IO.Path.ChangeExtension(r("PathXML").ToString, ".pdf")
+        Assert.True(IO.File.GetLastWriteTime(vPDF) >= vInicio)
+        Dim vTexto As String = IO.File.ReadAllText(vPDF, Text.Encoding.GetEncoding(28591))
+        Assert.Matches("\(Valor a Pagar R\$\) Tj[^(]+\(49,00\) Tj", vTexto)
+        Assert.Contains("(" & String.Join(" ", Enumerable.Range(0, 11).Select(Function(i) Mid(r("ChaveDFe").ToString, i * 4 + 1, 4))) & ") Tj", vTexto)
+        Assert.Equal(vImpressos + 1, IO.Directory.GetFiles(vImpressora).Length)
     End Sub
 
     <Fact>
