@@ -95,4 +95,25 @@ Public Class CaixaOrcamentoTests
         f.Close()
     End Sub
 
+    <Fact> Public Sub Imprimir_PDFComAsLinhasEOsTotaisDaGrade()
+        ' An account of its own, in 2031 (outside the other tests' months).
+        fx.Exec("Insert into caixa_planocontas (Codigo, Descricao, TipoES) Values ('6.01', 'Servicos 6', 'E')")
+        fx.Exec("Insert into caixa_orcamento (PlanoContas, Mes, Valor) Values ('6.01', '2031-05-01', 800), ('6.01', '2031-06-01', 450.5)")
+        fx.Exec("Insert into caixa_demonstrativo (DataMovimento, Valor, PlanoContas) Values ('2031-05-10 10:00', 200, '6.01')")
+        fx.Exec("Insert into contas_rp (TipoRP, Situacao, Vencimento, ValorParcela, PlanoContas) Values ('R', '00', '2031-06-10', 100, '6.01')")
+        Dim f = Tela()
+        f.dtPrevistoIni.Value = New Date(2031, 5, 1)
+        f.dtPrevistoFim.Value = New Date(2031, 6, 1)
+        Chama(f, "btnAtualizar_Click", Nothing, EventArgs.Empty)
+        f.btnImprimir.PerformClick()
+        Dim vLinhas As Integer = f.grdPrevisto.Rows.Count
+        f.Close()
+        Dim vPDF As String = IO.Directory.GetFiles(IO.Path.Combine(App_Path(), "PDF"), "PDF3-Previsao-A4-*.pdf").OrderBy(Function(a) IO.File.GetLastWriteTime(a)).Last
+        Assert.True(IO.File.GetLastWriteTime(vPDF) > Now.AddSeconds(-30))
+        Dim vTexto As String = IO.File.ReadAllText(vPDF, Text.Encoding.GetEncoding(28591))
+        Assert.Matches("\(6\.01 +Servicos 6 +1\.250,50 +200,00 +100,00 +950,50 *\) Tj", vTexto)
+        Assert.Equal(vLinhas, Text.RegularExpressions.Regex.Matches(vTexto, "\(\d[\d.]* +\w.*\) Tj").Count)
+        Assert.Matches("Receitas Previstas: 1\.250,50\) Tj", vTexto)
+    End Sub
+
 End Class
