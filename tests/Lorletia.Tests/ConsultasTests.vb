@@ -169,6 +169,33 @@ Public Class ConsultasTests
         f.Close()
     End Sub
 
+    <Fact> Public Sub Duplicar_CopiaGravadaComoNovaOperacao()
+        Dim vId = NovaOp("VEN", "801", "", "2020-05-05 10:00", 30, "1", "('P801', 2, 10, 20)", "('P802', 1, 10, 10)")
+        fx.Exec("Update opinternai Set Descricao = If(CodigoProduto = 'P801', 'Produto Um', 'Produto Dois') Where Id_Referencia = 'OPC-" & vId & "'")
+        fx.Exec("Insert into pagamentos (Id_Referencia, TipoPagamento, DescricaoPagamento, Valor) Values ('OPC-" & vId & "', '17', 'PIX', 30)")
+        Dim f = Consulta()
+        f.dtODataInicio.Value = New Date(2020, 5, 5)
+        f.dtODataFinal.Value = New Date(2020, 5, 6)
+        f.Preenche_grdOperacoes()
+        f.grdOperacoes.CurrentCell = f.grdOperacoes.Rows(0).Cells("cDataOp")
+        Lorletia.My.MyProject.Forms.fPrincipal.Show()
+        f.Show()
+        f.btnDuplicar.PerformClick()
+        Dim vTela = Lorletia.My.MyProject.Forms.fOperacoesInt
+        Assert.Equal("", vTela.lblIdOp.Text)
+        ComAviso(Sub() vTela.btnGravar.PerformClick())
+        Dim vNovo As String = vTela.lblIdOp.Text
+        f.Close()
+        Lorletia.My.MyProject.Forms.fPrincipal.Hide()
+        ' The copy is a sale of today: moved to the original's day, as the other tests count today's sales.
+        fx.Exec("Update opinternac Set DataOperacao = '2020-05-05 11:00' Where Id = '" & vNovo & "'")
+        Assert.NotEqual("", vNovo)
+        Assert.NotEqual(vId, vNovo)
+        Dim Linhas = Function(varSQL As String, varId As String) fx.Db.FillTable(varSQL & " Where Id_Referencia = 'OPC-" & varId & "' Order by Id").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray
+        Assert.Equal(Linhas("Select CodigoProduto, Descricao, Quantidade, Subtotal From opinternai", vId), Linhas("Select CodigoProduto, Descricao, Quantidade, Subtotal From opinternai", vNovo))
+        Assert.Equal({"17 PIX 30,00"}, Linhas("Select TipoPagamento, DescricaoPagamento, Valor From pagamentos", vNovo))
+    End Sub
+
     <Fact> Public Sub EmitirNFe_GravaODFeDaOperacao()
         Dim vId = NovaOp("VEN", "801", "800002", "2020-04-03 10:00", 20, "1", "('P801', 2, 10, 20)")
         fx.Exec("Update opinternai Set Descricao = 'Produto Um', CFOP = '5102', CST = '0102', NCM = '61091000', NCMDescricao = 'Camisetas', Unidade = 'UN' Where Id_Referencia = 'OPC-" & vId & "'")
