@@ -166,6 +166,28 @@ Public Class ProdutosTests
     End Sub
 
     <Fact>
+    Public Sub LimparTiraOsComponentesDoKit()
+        Dim vComp As String = NovoProduto("Pincel chato", "", "3,00", "5,00")
+        Dim vKit As String = NovoProduto("Kit pintura", "", "", "12,00")
+        fx.Exec("Insert into subprodutos (CodigoProduto, CodigoComponente, Quantidade) values ('" & vKit & "', '" & vComp & "', 2)")
+        fx.Exec("Update produtos set TipoItem = '05' where CodigoProduto = '" & vKit & "'")
+        Using f = Abre(vKit)
+            f.Show()
+            f.tabAbas.SelectedTab = f.TabPage11
+            Assert.Equal("10,00", f.lblSubTotal.Text)
+            f.btnLimpar2.PerformClick()
+            Assert.DoesNotContain(f.grdProdutos.Rows.Cast(Of DataGridViewRow), Function(r) Not r.IsNewRow)
+            Assert.Equal("0,00", f.lblSubTotal.Text)
+            Assert.Equal("Kit pintura", f.txtDescricao.Text)
+            ' Saved so, the product is no longer a kit.
+            ComAviso(Sub() f.btnSalvarSub.PerformClick())
+            f.Close()
+        End Using
+        Assert.Equal(0L, CLng(Valor("Select count(*) from subprodutos where CodigoProduto = '" & vKit & "'")))
+        Assert.Equal("00", Valor("Select TipoItem from produtos where CodigoProduto = '" & vKit & "'"))
+    End Sub
+
+    <Fact>
     Public Sub EstoqueCorrigidoTransferidoEBaixado()
         fx.Exec("Insert into caixa_planocontas (Codigo, Descricao, TipoES) values ('3.01', 'Perdas', 'S')")
         Dim vCodigo As String = NovoProduto("Cola branca", "", "2,50", "4,00")
