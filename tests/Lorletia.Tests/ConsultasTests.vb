@@ -137,6 +137,20 @@ Public Class ConsultasTests
         Assert.Equal("0", fx.Db.FillTable("Select Situacao From opinternac Where Id = " & vC).Rows(0)(0))
     End Sub
 
+    ' Cancelling rests on Usuario_Acesso: allowed and denied per user and function.
+    <Fact>
+    Public Sub Usuario_Acesso_PermiteENega()
+        fx.Exec("INSERT INTO usuarios (Codigo, Nome, Senha, EmpresaDestino, BDEmpresa, Administrador, Ativo) VALUES ('h2vend', 'Vendedor H2', '" & cFuncoes.Cripto("s3nha") & "', '000001', '', 0, '1')")
+        Dim vUsuario As New cUsuario2(New cBancoDados(vgADOComLoc))
+        Assert.True(vUsuario.LoginCodigo("h2vend", "s3nha"))
+        fx.Exec("INSERT INTO usuarios_acessos (EmpresaDestino, UsuarioId, Funcao, TipoAcesso) VALUES ('000001', '" & vUsuario.vcId & "', 'H2.Permitido', 1), ('000001', '" & vUsuario.vcId & "', 'H2.Negado', 0)")
+
+        Assert.True(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Permitido", vUsuario, fx.Db))
+        Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Negado", vUsuario, fx.Db))
+        ' No user signed in: denied (the no-row default and administrators: InicioTests.AcessoRegistradoUmaVez).
+        Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Permitido", Nothing, fx.Db))
+    End Sub
+
     <Fact> Public Sub EditarDuplicarReceber_AbremOsFormularios()
         Dim f = Consulta()
         f.txtVendedor.Text = "801"
@@ -153,6 +167,33 @@ Public Class ConsultasTests
         f.btnAReceber.PerformClick()
         Assert.Equal("800001", Lorletia.My.MyProject.Forms.fContasReceber.txtCodigoCliente.Text)
         f.Close()
+    End Sub
+
+    <Fact> Public Sub Duplicar_CopiaGravadaComoNovaOperacao()
+        Dim vId = NovaOp("VEN", "801", "", "2020-05-05 10:00", 30, "1", "('P801', 2, 10, 20)", "('P802', 1, 10, 10)")
+        fx.Exec("Update opinternai Set Descricao = If(CodigoProduto = 'P801', 'Produto Um', 'Produto Dois') Where Id_Referencia = 'OPC-" & vId & "'")
+        fx.Exec("Insert into pagamentos (Id_Referencia, TipoPagamento, DescricaoPagamento, Valor) Values ('OPC-" & vId & "', '17', 'PIX', 30)")
+        Dim f = Consulta()
+        f.dtODataInicio.Value = New Date(2020, 5, 5)
+        f.dtODataFinal.Value = New Date(2020, 5, 6)
+        f.Preenche_grdOperacoes()
+        f.grdOperacoes.CurrentCell = f.grdOperacoes.Rows(0).Cells("cDataOp")
+        Lorletia.My.MyProject.Forms.fPrincipal.Show()
+        f.Show()
+        f.btnDuplicar.PerformClick()
+        Dim vTela = Lorletia.My.MyProject.Forms.fOperacoesInt
+        Assert.Equal("", vTela.lblIdOp.Text)
+        ComAviso(Sub() vTela.btnGravar.PerformClick())
+        Dim vNovo As String = vTela.lblIdOp.Text
+        f.Close()
+        Lorletia.My.MyProject.Forms.fPrincipal.Hide()
+        ' The copy is a sale of today: moved to the original's day, as the other tests count today's sales.
+        fx.Exec("Update opinternac Set DataOperacao = '2020-05-05 11:00' Where Id = '" & vNovo & "'")
+        Assert.NotEqual("", vNovo)
+        Assert.NotEqual(vId, vNovo)
+        Dim Linhas = Function(varSQL As String, varId As String) fx.Db.FillTable(varSQL & " Where Id_Referencia = 'OPC-" & varId & "' Order by Id").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray
+        Assert.Equal(Linhas("Select CodigoProduto, Descricao, Quantidade, Subtotal From opinternai", vId), Linhas("Select CodigoProduto, Descricao, Quantidade, Subtotal From opinternai", vNovo))
+        Assert.Equal({"17 PIX 30,00"}, Linhas("Select TipoPagamento, DescricaoPagamento, Valor From pagamentos", vNovo))
     End Sub
 
     <Fact> Public Sub EmitirNFe_GravaODFeDaOperacao()

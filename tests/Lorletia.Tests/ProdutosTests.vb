@@ -39,28 +39,6 @@ Public Class ProdutosTests
         Return f
     End Function
 
-    ''' <summary>Roda varAcao fechando a janela de aviso (mPNAlert) que ela abrir; devolve o texto do aviso.</summary>
-    Private Function ComAviso(varAcao As Action) As String
-        Dim vTexto As String = ""
-        Dim vTimer As New Timer With {.Interval = 200}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToList
-                                        If vForm.Modal Then
-                                            ' O texto da mensagem fica num campo da janela (a MessageBox do Mono o desenha).
-                                            For Each vCampo In vForm.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                                If vCampo.FieldType Is GetType(String) Then vTexto &= " " & CStr(vCampo.GetValue(vForm))
-                                            Next
-                                            vForm.Close()
-                                        End If
-                                    Next
-                                End Sub
-        vTimer.Start()
-        varAcao()
-        vTimer.Stop()
-        vTimer.Dispose()
-        Return vTexto
-    End Function
-
     ''' <summary>Digita um valor numa célula da grade como o usuário (dispara CellEndEdit).</summary>
     Private Sub Digita(varGrid As DataGridView, varLinha As Integer, varColuna As String, varTexto As String)
         varGrid.CurrentCell = varGrid.Rows(varLinha).Cells(varColuna)
@@ -185,6 +163,28 @@ Public Class ProdutosTests
             Assert.Equal("22,00", f.lblSubTotal.Text)
         End Using
         Assert.Equal(2L, CLng(Valor("Select count(*) from subprodutos where CodigoProduto = '" & vKit & "'")))
+    End Sub
+
+    <Fact>
+    Public Sub LimparTiraOsComponentesDoKit()
+        Dim vComp As String = NovoProduto("Pincel chato", "", "3,00", "5,00")
+        Dim vKit As String = NovoProduto("Kit pintura", "", "", "12,00")
+        fx.Exec("Insert into subprodutos (CodigoProduto, CodigoComponente, Quantidade) values ('" & vKit & "', '" & vComp & "', 2)")
+        fx.Exec("Update produtos set TipoItem = '05' where CodigoProduto = '" & vKit & "'")
+        Using f = Abre(vKit)
+            f.Show()
+            f.tabAbas.SelectedTab = f.TabPage11
+            Assert.Equal("10,00", f.lblSubTotal.Text)
+            f.btnLimpar2.PerformClick()
+            Assert.DoesNotContain(f.grdProdutos.Rows.Cast(Of DataGridViewRow), Function(r) Not r.IsNewRow)
+            Assert.Equal("0,00", f.lblSubTotal.Text)
+            Assert.Equal("Kit pintura", f.txtDescricao.Text)
+            ' Saved so, the product is no longer a kit.
+            ComAviso(Sub() f.btnSalvarSub.PerformClick())
+            f.Close()
+        End Using
+        Assert.Equal(0L, CLng(Valor("Select count(*) from subprodutos where CodigoProduto = '" & vKit & "'")))
+        Assert.Equal("00", Valor("Select TipoItem from produtos where CodigoProduto = '" & vKit & "'"))
     End Sub
 
     <Fact>
