@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Runtime.CompilerServices
 
-''' <summary>Issue 7: entrada de compras (fComprasAdd2) pelo XML da NF-e, plano de contas e contas a pagar.</summary>
+''' <summary>Entrada de compras (fComprasAdd2) pelo XML da NF-e, plano de contas e contas a pagar.</summary>
 <Collection("DB")>
 Public Class ComprasTests
     Private ReadOnly fx As DBFixture
@@ -55,6 +55,14 @@ Public Class ComprasTests
     Private Shared Function Celula(f As fComprasAdd2, varLinha As Integer, varColuna As String) As String
         Return f.grdProdutos.Rows(varLinha).Cells(varColuna).FormattedValue.ToString
     End Function
+
+    <Fact>
+    Public Sub MeuXMLSemProgramaQueAbraOEnderecoMantemATela()
+        Using f = Abre()
+            f.btnMeuXML.PerformClick()
+            Assert.True(f.Visible)
+        End Using
+    End Sub
 
     <Fact>
     Public Sub ImportaXMLCabecalhoFornecedorItensTotaisEParcelas()

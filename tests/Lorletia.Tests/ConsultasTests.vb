@@ -140,15 +140,15 @@ Public Class ConsultasTests
     ' Cancelling rests on Usuario_Acesso: allowed and denied per user and function.
     <Fact>
     Public Sub Usuario_Acesso_PermiteENega()
-        fx.Exec("INSERT INTO usuarios (Codigo, Nome, Senha, EmpresaDestino, BDEmpresa, Administrador, Ativo) VALUES ('h2vend', 'Vendedor H2', '" & cFuncoes.Cripto("s3nha") & "', '000001', '', 0, '1')")
+        fx.Exec("INSERT INTO usuarios (Codigo, Nome, Senha, EmpresaDestino, BDEmpresa, Administrador, Ativo) VALUES ('vendtela', 'Vendedor Tela', '" & cFuncoes.Cripto("s3nha") & "', '000001', '', 0, '1')")
         Dim vUsuario As New cUsuario2(New cBancoDados(vgADOComLoc))
-        Assert.True(vUsuario.LoginCodigo("h2vend", "s3nha"))
-        fx.Exec("INSERT INTO usuarios_acessos (EmpresaDestino, UsuarioId, Funcao, TipoAcesso) VALUES ('000001', '" & vUsuario.vcId & "', 'H2.Permitido', 1), ('000001', '" & vUsuario.vcId & "', 'H2.Negado', 0)")
+        Assert.True(vUsuario.LoginCodigo("vendtela", "s3nha"))
+        fx.Exec("INSERT INTO usuarios_acessos (EmpresaDestino, UsuarioId, Funcao, TipoAcesso) VALUES ('000001', '" & vUsuario.vcId & "', 'Tela.Permitido', 1), ('000001', '" & vUsuario.vcId & "', 'Tela.Negado', 0)")
 
-        Assert.True(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Permitido", vUsuario, fx.Db))
-        Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Negado", vUsuario, fx.Db))
+        Assert.True(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela Teste", "Tela.Permitido", vUsuario, fx.Db))
+        Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela Teste", "Tela.Negado", vUsuario, fx.Db))
         ' No user signed in: denied (the no-row default and administrators: InicioTests.AcessoRegistradoUmaVez).
-        Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela H2", "H2.Permitido", Nothing, fx.Db))
+        Assert.False(cUsuario.Usuario_Acesso(vgEmpresaDados.CNPJ, "Tela Teste", "Tela.Permitido", Nothing, fx.Db))
     End Sub
 
     <Fact> Public Sub EditarDuplicarReceber_AbremOsFormularios()

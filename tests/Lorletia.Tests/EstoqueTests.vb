@@ -2,7 +2,7 @@ Imports System.IO
 Imports MySql.Data.MySqlClient
 
 ''' <summary>
-''' Issue 11: estoque (cEstoque). Os trabalhos que percorrem todos os produtos (saldos, inventários, códigos de
+''' Estoque (cEstoque). Os trabalhos que percorrem todos os produtos (saldos, inventários, códigos de
 ''' barras) rodam num banco só deles (LORLETIA_TEST_DB & "_estq"), criado uma vez com o schema.
 ''' </summary>
 <Collection("DB")>

@@ -3,7 +3,7 @@ Imports VeltaTia
 Imports VeltaTia.NFe_VeltaTia
 
 ''' <summary>
-''' Issue 9: NF-e/NFC-e (NFe_VeltaTia stand-in, Conector, ConectorRT2, NFe_VeltaTiaRT2, cACBr, mFiscal).
+''' NF-e/NFC-e (NFe_VeltaTia stand-in, Conector, ConectorRT2, NFe_VeltaTiaRT2, cACBr, mFiscal).
 ''' Needs the stand-ins of scripts/stubs.sh: the DF-e gateway on 127.0.0.1:8781 (setting DFe-Gateway) and
 ''' the ACBr monitor on the folder of the setting ACBr-Pasta.
 ''' </summary>
@@ -51,7 +51,7 @@ Public Class FiscalTests
         n.NFeProdutos(1).NCM = "00000000"
         Dim vMsg As String = ""
         Assert.True(n.Grava_DFe(vgADOComLoc, 0, "", False))
-        Assert.True(n.Gera_DFe_XML(Path.Combine(Path.GetTempPath(), "h4-rej.xml"), vMsg, New XDocument, True))
+        Assert.True(n.Gera_DFe_XML(Path.Combine(Path.GetTempPath(), "lorletia-rej.xml"), vMsg, New XDocument, True))
         n.Conector.Envia_DFe("Migrate", Nothing)
         Assert.Equal("00", n.Conector.Retorno_WS_Codigo)
         Assert.Equal("778", n.Conector.Retorno_Situacao_Codigo)
@@ -61,9 +61,9 @@ Public Class FiscalTests
         ' The same invoice sent twice: 204 with the key in "[chNFe:...]", then the stored document is fetched.
         Dim d = NFCe()
         d.NFeIDE.NumeroNFe = "900" & Format(cFuncoes.Randomize(1, 999), "000")
-        Assert.True(d.Gera_DFe_XML(Path.Combine(Path.GetTempPath(), "h4-dup.xml"), vMsg, New XDocument, True))
+        Assert.True(d.Gera_DFe_XML(Path.Combine(Path.GetTempPath(), "lorletia-dup.xml"), vMsg, New XDocument, True))
         d.Conector.Envia_DFe(Nothing)
-        Assert.True(d.Gera_DFe_XML(Path.Combine(Path.GetTempPath(), "h4-dup.xml"), vMsg, New XDocument, True))
+        Assert.True(d.Gera_DFe_XML(Path.Combine(Path.GetTempPath(), "lorletia-dup.xml"), vMsg, New XDocument, True))
         d.Conector.Envia_DFe(Nothing)
         Assert.Equal("204", d.Conector.Retorno_Situacao_Codigo)
         Dim vChave = cFormat.Somente_Numero(Mid(d.Conector.Retorno_Situacao_Mensagem, InStr(d.Conector.Retorno_Situacao_Mensagem, "[chNFe:"), 99), "")
@@ -101,10 +101,10 @@ Public Class FiscalTests
         n.NFeTotalizador.ValorTotalNota = "100,00"
         n.NFePagamentos.Add(New NFePagamento With {.Codigo = "01", .Valor = "100,00"})
         Assert.True(n.Grava_DFe(vgADOComLoc, 0, "", False))
-        n.Conector.Path_Conector = Path.Combine(Path.GetTempPath(), "h4-conector")
-        Dim vINI As String = Path.Combine(Path.GetTempPath(), "h4-DFeRT.INI")
+        n.Conector.Path_Conector = Path.Combine(Path.GetTempPath(), "lorletia-conector")
+        Dim vINI As String = Path.Combine(Path.GetTempPath(), "lorletia-DFeRT.INI")
         Assert.True(New NFe_VeltaTiaRT2(Nothing).ConverteDFe2INI(n, vINI))
-        Dim vINIIBS As String = Path.Combine(Path.GetTempPath(), "h4-DFeRT-IBSCBS.ini")
+        Dim vINIIBS As String = Path.Combine(Path.GetTempPath(), "lorletia-DFeRT-IBSCBS.ini")
         Dim vTexto As String = File.ReadAllText(vINIIBS)
         Assert.Contains("cBenef=RS123456", vTexto)
         Assert.Contains("pICMSEfet=17,00", vTexto)
@@ -146,7 +146,7 @@ Public Class FiscalTests
         Assert.Single(vLinha)
         Assert.Equal("Fornecedor SA", vLinha(0)("xNome").ToString)
         Assert.True(File.Exists(a.ProcuraXMLPath(vChave)))
-        Dim vXML As String = Path.Combine(Path.GetTempPath(), "h4-gerarini.xml")
+        Dim vXML As String = Path.Combine(Path.GetTempPath(), "lorletia-gerarini.xml")
         File.Copy(a.ProcuraXMLPath(vChave), vXML, True)
         Assert.Contains("[Emitente]", CType(a.NFe_GerarIniNFe(vXML), String()))   ' XML to INI, saved beside the XML
         Assert.Contains("CNPJCPF=04252011000110", File.ReadAllText(Path.ChangeExtension(vXML, ".ini")))

@@ -1,4 +1,4 @@
-''' <summary>Issue 2 / 11: banco (cBancoDados), entrada no programa, configurações e usuários.</summary>
+''' <summary>Banco (cBancoDados), entrada no programa, configurações e usuários.</summary>
 <Collection("DB")>
 Public Class InicioTests
     Private ReadOnly fx As DBFixture

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Issue 4: ponto de venda fOperacoesInt (venda, orçamento, pedido, condicional, pré-venda).</summary>
+''' <summary>Ponto de venda fOperacoesInt (venda, orçamento, pedido, condicional, pré-venda).</summary>
 <Collection("DB")>
 Public Class OperacoesIntTests
     Private ReadOnly fx As DBFixture
@@ -10,7 +10,7 @@ Public Class OperacoesIntTests
         Me.fx = fx
         If vPreparado Then Exit Sub
         vPreparado = True
-        Environment.SetEnvironmentVariable("LORLETIA_IMPRESSORAS", IO.Path.Combine(IO.Path.GetTempPath(), "h5-impressoras"))
+        Environment.SetEnvironmentVariable("LORLETIA_IMPRESSORAS", IO.Path.Combine(IO.Path.GetTempPath(), "lorletia-impressoras"))
         fx.Exec("Insert into produtos_ncm (codigo, Descricao) values ('84713012', 'Computadores portateis')")
         fx.Exec("Insert into produtos (CodigoProduto, Descricao, UReferencia, CodigoBarras, Unidade, TipoItem, NCM_SH, Ativo, PrecoVenda, EstQuantidade_000001, estoquetotal, CSOSN) values " &
                 "('500001', 'Caneta azul', 'REF-CAN', '7895000000011', 'UN', '00', '84713012', '1', 10, 100, 100, '0102'), " &
@@ -216,6 +216,59 @@ Public Class OperacoesIntTests
             Lanca(f, "500001")
             Assert.Contains("Informe o cliente", ComAviso(Sub() Chama(f, "Grava_Registro")))
             Assert.Equal("", f.lblIdOp.Text)
+        End Using
+    End Sub
+
+    ''' <summary>Na lista de escolha aberta pelo programa, o duplo clique na linha do código.</summary>
+    Private Shared Sub EscolheNaLista(varJanela As Form, varCodigo As String)
+        Dim vGrade As DataGridView = varJanela.Controls.OfType(Of DataGridView).Single
+        Dim vLinha As DataGridViewRow = vGrade.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(0).FormattedValue.ToString = varCodigo)
+        Chama(vGrade, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, vLinha.Index))
+    End Sub
+
+    <Fact>
+    Public Sub VendedorDoItemEscolhidoComF1EDoCabecalhoComOBotao()
+        fx.Exec("Insert into usuarios (Codigo, Nome, Ativo, Vendedor) values ('052', 'Ana Vendedora', '1', '1')")
+        Using f = Tela()
+            f.btnAVender.PerformClick()
+            f.txtVendedor.Text = "51"
+            Chama(f, "Procura_Vendedor")
+            Lanca(f, "500001")
+            Lanca(f, "500004")
+            f.grdProdutos.Focus()
+            f.grdProdutos.CurrentCell = f.grdProdutos.Rows(0).Cells("colbVendedor")
+            ComAviso(Sub() Chama(f.grdProdutos, "OnKeyUp", New KeyEventArgs(Keys.F1)), Sub(j) EscolheNaLista(j, "052"))
+            Assert.Equal({"052", "051", "051"}, {Celula(f, 0, "colbCodVendedor"), Celula(f, 1, "colbCodVendedor"), f.txtVendedor.Text})
+            Paga(f, "01", "Dinheiro")
+            Assert.True(Grava(f))
+            Assert.Equal("052", Valor("Select CodigoVendedor from opinternai where Id_Referencia = 'OPC-" & f.lblIdOp.Text & "' and CodigoProduto = '500001'"))
+        End Using
+        ' The header's button sets the header's seller, not the current item's.
+        Using f = Tela()
+            Lanca(f, "500001")
+            f.grdProdutos.CurrentCell = f.grdProdutos.Rows(0).Cells("colbVendedor")
+            f.btnFindVd.Focus()
+            ComAviso(Sub() f.btnFindVd.PerformClick(), Sub(j) EscolheNaLista(j, "052"))
+            Assert.Equal("052", f.txtVendedor.Text)
+            Assert.NotEqual("052", Celula(f, 0, "colbCodVendedor"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClienteRapidoComOCPFDigitadoNaoODoClienteCarregado()
+        Dim Novo = Sub(f As fOperacoesInt, varNome As String) ComAviso(Sub() f.btnAddCliente.PerformClick(), Sub(j)
+                                                                                                                 j.Controls.OfType(Of TextBox).First.Text = varNome
+                                                                                                                 j.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                                                                                             End Sub)
+        Using f = Tela()
+            f.txtCodigoCliente.Text = "501"
+            f.Procura_Cliente()
+            Novo(f, "Carla Nova")
+            Assert.Equal("Carla Nova", f.lblCliente.Text)
+            Assert.Equal("", Valor("Select IfNull(CPF, '') from clientes where Nome = 'Carla Nova'"))
+            f.txtCPF.Text = "111.444.777-35"
+            Novo(f, "Bruno Novo")
+            Assert.Equal("111.444.777-35", Valor("Select CPF from clientes where Nome = 'Bruno Novo'"))
         End Using
     End Sub
 

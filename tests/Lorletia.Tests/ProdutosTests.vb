@@ -1,4 +1,4 @@
-''' <summary>Issue 6: cadastro de produtos (fProdutosCad, fProdutosSCf), consulta (fConsultaProdutos) e faltas.</summary>
+''' <summary>Cadastro de produtos (fProdutosCad, fProdutosSCf), consulta (fConsultaProdutos) e faltas.</summary>
 <Collection("DB")>
 Public Class ProdutosTests
     Private ReadOnly fx As DBFixture

@@ -2,9 +2,9 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 11: tarefas (cTarefas, local e pelo serviço), PIX (cPIXSicoob), PNInfo, PNSync2 e o imposto do item
+''' Tarefas (cTarefas, local e pelo serviço), PIX (cPIXSicoob), PNInfo, PNSync2 e o imposto do item
 ''' (mVendas). Os serviços são os stand-ins de stubs/Hosts iniciados por scripts/stubs.sh, nos endereços dos
-''' settings (configpn, bloco H3 de schema.sql).
+''' settings (configpn, de schema.sql).
 ''' </summary>
 <Collection("DB")>
 Public Class TarefasTests

@@ -69,7 +69,7 @@ Public Class SpedTests
 
     ''' <summary>A clean folder for one test (lower case: GeraPDFInventario lower-cases the model path); XMLs go to its ACBr store.</summary>
     Private Shared Function Pasta(vNome As String) As String
-        Dim vPasta As String = Path.Combine(Path.GetTempPath(), "lorletia_h9_sped", vNome)
+        Dim vPasta As String = Path.Combine(Path.GetTempPath(), "lorletia_sped", vNome)
         If Directory.Exists(vPasta) Then Directory.Delete(vPasta, True)
         Directory.CreateDirectory(vPasta)
         NFe_Chave.PathACBr = Path.Combine(vPasta, "acbr")
