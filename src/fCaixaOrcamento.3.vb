@@ -85,19 +85,6 @@ Partial Public Class fCaixaOrcamento
         If sender Is btnAOutros Then tabAbas.SelectedIndex = 2
     End Sub
 
-    ''' <summary>Runs a SELECT whose values go as parameters (@p0, @p1, ...).</summary>
-    Private Function Consulta(varSQL As String, ParamArray varValores() As Object) As DataTable
-        vlADOCom.OpenBD("")
-        Dim vCmd As New MySqlCommand(varSQL, vlADOCom.vADOComLoc)
-        For i As Integer = 0 To varValores.Length - 1
-            vCmd.Parameters.AddWithValue("@p" & i, varValores(i))
-        Next
-        Dim vTabela As New DataTable
-        Using vDA As New MySqlDataAdapter(vCmd)
-            vDA.Fill(vTabela)
-        End Using
-        Return vTabela
-    End Function
     Private Function MesIni(varData As Date) As Date
         Return New Date(varData.Year, varData.Month, 1)
     End Function
@@ -109,18 +96,18 @@ Partial Public Class fCaixaOrcamento
     Private Sub btnAtualizar_Click(sender As Object, e As EventArgs) Handles btnAtualizar.Click
         Dim vIni As Date = MesIni(dtPrevistoIni.Value), vFim As Date = MesFim(dtPrevistoFim.Value)
         Dim vFiltro As String = ""
-        Dim vValores As New List(Of Object) From {vIni, vFim}
-        If txtDocumento.Text <> "" Then vFiltro &= " And NumeroDocumento Like @p" & vValores.Count : vValores.Add("%" & txtDocumento.Text & "%")
-        If txtParticipante.Text <> "" Then vFiltro &= " And CodigoParticipante = @p" & vValores.Count : vValores.Add(txtParticipante.Text)
-        If txtCentroCusto.Text <> "" Then vFiltro &= " And CentroCusto = @p" & vValores.Count : vValores.Add(txtCentroCusto.Text)
-        If Val(cFormat.MoedaMySQL(txtValorIni.Text, "0")) > 0 Then vFiltro &= " And ValorParcela >= @p" & vValores.Count : vValores.Add(Val(cFormat.MoedaMySQL(txtValorIni.Text, "0")))
-        If Val(cFormat.MoedaMySQL(txtValorFim.Text, "0")) > 0 Then vFiltro &= " And ValorParcela <= @p" & vValores.Count : vValores.Add(Val(cFormat.MoedaMySQL(txtValorFim.Text, "0")))
+        Dim vParametros As New List(Of MySqlParameter) From {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)}
+        If txtDocumento.Text <> "" Then vFiltro &= " And NumeroDocumento Like @p" & vParametros.Count : vParametros.Add(New MySqlParameter("@p" & vParametros.Count, "%" & txtDocumento.Text & "%"))
+        If txtParticipante.Text <> "" Then vFiltro &= " And CodigoParticipante = @p" & vParametros.Count : vParametros.Add(New MySqlParameter("@p" & vParametros.Count, txtParticipante.Text))
+        If txtCentroCusto.Text <> "" Then vFiltro &= " And CentroCusto = @p" & vParametros.Count : vParametros.Add(New MySqlParameter("@p" & vParametros.Count, txtCentroCusto.Text))
+        If Val(cFormat.MoedaMySQL(txtValorIni.Text, "0")) > 0 Then vFiltro &= " And ValorParcela >= @p" & vParametros.Count : vParametros.Add(New MySqlParameter("@p" & vParametros.Count, Val(cFormat.MoedaMySQL(txtValorIni.Text, "0"))))
+        If Val(cFormat.MoedaMySQL(txtValorFim.Text, "0")) > 0 Then vFiltro &= " And ValorParcela <= @p" & vParametros.Count : vParametros.Add(New MySqlParameter("@p" & vParametros.Count, Val(cFormat.MoedaMySQL(txtValorFim.Text, "0"))))
 
-        Dim tbPC As DataTable = Consulta("Select Id, TipoES, Codigo, Descricao From caixa_planocontas Where (@p0 = '' Or Codigo = @p0) Order by Codigo", txtCodigoPC.Text)
-        Dim tbPrev As DataTable = Consulta("Select PlanoContas, Sum(Valor) As Valor From caixa_orcamento Where Mes Between @p0 And @p1 Group by PlanoContas", vIni, vFim)
-        Dim tbReal As DataTable = Consulta("Select PlanoContas, Sum(Valor) As Valor From caixa_demonstrativo Where DataMovimento Between @p0 And @p1 + Interval 1 Day" &
-                                           If(txtDocumento.Text <> "", " And NumeroDocumento Like @p2", "") & " Group by PlanoContas", vIni, vFim, "%" & txtDocumento.Text & "%")
-        Dim tbComp As DataTable = Consulta("Select PlanoContas, Sum(ValorParcela) As Valor From contas_rp Where Situacao = '00' And Vencimento Between @p0 And @p1" & vFiltro & " Group by PlanoContas", vValores.ToArray)
+        Dim tbPC As DataTable = vlADOCom.FillTable("Select Id, TipoES, Codigo, Descricao From caixa_planocontas Where (@p0 = '' Or Codigo = @p0) Order by Codigo", {New MySqlParameter("@p0", txtCodigoPC.Text)})
+        Dim tbPrev As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(Valor) As Valor From caixa_orcamento Where Mes Between @p0 And @p1 Group by PlanoContas", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)})
+        Dim tbReal As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(Valor) As Valor From caixa_demonstrativo Where DataMovimento Between @p0 And @p1 + Interval 1 Day" &
+                                           If(txtDocumento.Text <> "", " And NumeroDocumento Like @p2", "") & " Group by PlanoContas", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim), New MySqlParameter("@p2", "%" & txtDocumento.Text & "%")})
+        Dim tbComp As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(ValorParcela) As Valor From contas_rp Where Situacao = '00' And Vencimento Between @p0 And @p1" & vFiltro & " Group by PlanoContas", vParametros.ToArray)
 
         Dim vNivel As Integer = cboNivel.SelectedIndex
         Dim vTotReceitas, vTotDespesas As Double
@@ -180,8 +167,8 @@ Partial Public Class fCaixaOrcamento
             vCol.Tag = vMes
             vMes = vMes.AddMonths(1)
         Loop
-        Dim tbPC As DataTable = Consulta("Select Id, TipoES, Codigo, Descricao From caixa_planocontas Order by Codigo")
-        Dim tbOrc As DataTable = Consulta("Select PlanoContas, Mes, Valor From caixa_orcamento Where Mes Between @p0 And @p1", vIni, vFim)
+        Dim tbPC As DataTable = vlADOCom.FillTable("Select Id, TipoES, Codigo, Descricao From caixa_planocontas Order by Codigo")
+        Dim tbOrc As DataTable = vlADOCom.FillTable("Select PlanoContas, Mes, Valor From caixa_orcamento Where Mes Between @p0 And @p1", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)})
         For Each vPC As DataRow In tbPC.Rows
             Dim vLinha As Integer = grdPrevisao.Rows.Add(vPC("Id"), vPC("TipoES"), vPC("Codigo"), vPC("Descricao"), 0)
             For Each vOrc As DataRow In tbOrc.Select("PlanoContas = '" & vPC("Codigo").ToString.Replace("'", "''") & "'")
@@ -231,15 +218,15 @@ Partial Public Class fCaixaOrcamento
     ' ----- Fluxo de Caixa (contas_rp open, by due date, with the running balance) -----
     Private Sub btnFluxo_Click(sender As Object, e As EventArgs) Handles btnFluxo.Click
         Dim vIni As Date = MesIni(dtPrevistoIni.Value), vFim As Date = MesFim(dtPrevistoFim.Value)
-        Dim tbSaldo As DataTable = Consulta("Select Sum(If(TipoES = 'S', -Valor, Valor)) As Saldo From caixa_demonstrativo")
+        Dim tbSaldo As DataTable = vlADOCom.FillTable("Select Sum(If(TipoES = 'S', -Valor, Valor)) As Saldo From caixa_demonstrativo")
         Dim vSaldo As Double = Val(tbSaldo.Rows(0)("Saldo").ToString.Replace(",", "."))
         LblFSaldo.Text = cFormat.Moeda(vSaldo, "0,00", 2)
-        Dim tb As DataTable = Consulta("Select contas_rp.Id, TipoRP, Vencimento, clientes.Nome As NomeParticipante, contas_rp.PlanoContas, " &
+        Dim tb As DataTable = vlADOCom.FillTable("Select contas_rp.Id, TipoRP, Vencimento, clientes.Nome As NomeParticipante, contas_rp.PlanoContas, " &
                                        "caixa_planocontas.Descricao As DPlanoContas, ValorParcela, centrocusto.Descricao As DCentroCusto, NumeroDocumento " &
                                        "From contas_rp Left Join clientes On clientes.Codigo = contas_rp.CodigoParticipante " &
                                        "Left Join caixa_planocontas On caixa_planocontas.Codigo = contas_rp.PlanoContas " &
                                        "Left Join centrocusto On centrocusto.Codigo = contas_rp.CentroCusto " &
-                                       "Where contas_rp.Situacao = '00' And Vencimento Between @p0 And @p1 Order by Vencimento, contas_rp.Id", vIni, vFim)
+                                       "Where contas_rp.Situacao = '00' And Vencimento Between @p0 And @p1 Order by Vencimento, contas_rp.Id", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)})
         Dim vReceitas, vDespesas As Double
         grdFluxo.Rows.Clear()
         For Each vRow As DataRow In tb.Rows
@@ -261,7 +248,7 @@ Partial Public Class fCaixaOrcamento
         Dim vLinha As DataGridViewRow = grdFluxo.Rows(e.RowIndex)
         Dim vCodigo As String = If(vLinha.Cells(e.ColumnIndex).Value, "").ToString.Trim
         If vCodigo = varValorAnteriorCell Then Exit Sub
-        Dim tb As DataTable = Consulta("Select Descricao From caixa_planocontas Where Codigo = @p0", vCodigo)
+        Dim tb As DataTable = vlADOCom.FillTable("Select Descricao From caixa_planocontas Where Codigo = @p0", {New MySqlParameter("@p0", vCodigo)})
         If tb.Rows.Count = 0 Then
             mPNAlert.ShowAlert("Plano de contas não encontrado", PNAlertType.Warning, vCodigo)
             vLinha.Cells(e.ColumnIndex).Value = varValorAnteriorCell

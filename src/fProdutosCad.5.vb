@@ -71,7 +71,7 @@ Partial Public Class fProdutosCad
     Private Sub btnBalanca_Click(sender As Object, e As EventArgs) Handles btnBalanca.Click
         tabAbas.SelectedTab = TabPage1
         tabTopo.SelectedTab = TabPage10
-        Dim tb As DataTable = ConsultaP("Select count(*) as Qtd from produtos where Ativo = '1' and CodigoBarras like '2______' ")
+        Dim tb As DataTable = vlADOCom.FillTable("Select count(*) as Qtd from produtos where Ativo = '1' and CodigoBarras like '2______' ")
         If Not IsNothing(tb) Then lblStatusBalancas.Text = tb.Rows(0)("Qtd").ToString & " produto(s) de balança"
     End Sub
 
@@ -163,7 +163,7 @@ Partial Public Class fProdutosCad
     End Sub
     Public Sub Procura_Registro()
         Dim vCodigo As String = Digito6(txtCodigoProduto.Text)
-        Dim tb As DataTable = ConsultaP("Select * from produtos where CodigoProduto = @p0", vCodigo)
+        Dim tb As DataTable = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", vCodigo)})
         If IsNothing(tb) OrElse tb.Rows.Count = 0 Then
             mPNAlert.ShowAlert("Produto não encontrado", PNAlertType.Warning, txtCodigoProduto.Text)
             Exit Sub
@@ -202,7 +202,7 @@ Partial Public Class fProdutosCad
         If IsDate(r("DataEntradaPromocao").ToString) Then dtPDataInicio.Value = r("DataEntradaPromocao")
         If IsDate(r("DataFimPromocao").ToString) Then dtPDataFinal.Value = r("DataFimPromocao")
         If txtPromocao.Text <> "" Then Label32.Text = "Promoção ativa de " & cFormat.Data(dtPDataInicio.Value) & " a " & cFormat.Data(dtPDataFinal.Value)
-        Dim tbCB As DataTable = ConsultaP("Select CodigoBarras from produtos_codbar where CodigoProduto = @p0 order by CodigoBarras", lblID.Text)
+        Dim tbCB As DataTable = vlADOCom.FillTable("Select CodigoBarras from produtos_codbar where CodigoProduto = @p0 order by CodigoBarras", {New MySqlParameter("@p0", lblID.Text)})
         If Not IsNothing(tbCB) Then
             For Each vRow As DataRow In tbCB.Rows
                 grdCB.Rows.Add(vRow("CodigoBarras").ToString)
@@ -275,7 +275,7 @@ Partial Public Class fProdutosCad
         End If
         ' O código de barras fica também em produtos_codbar, onde Produto_FindCB o procura.
         If varCodigoBarrasAnterior <> "" And varCodigoBarrasAnterior <> txtCodigoBarras.Text.Trim Then
-            ComandoP("Delete from produtos_codbar where CodigoProduto = @p0 and CodigoBarras = @p1", vCodigo, varCodigoBarrasAnterior)
+            vlADOCom.Comando_SQL("Delete from produtos_codbar where CodigoProduto = @p0 and CodigoBarras = @p1", False, {New MySqlParameter("@p0", vCodigo), New MySqlParameter("@p1", varCodigoBarrasAnterior)})
         End If
         If txtCodigoBarras.Text.Trim <> "" AndAlso cEstoque.Produto_FindCB(vlADOCom, txtCodigoBarras.Text.Trim) = "" Then
             Dim rCB As DataRow = vlADOCom.FindRow("produtos_codbar", "+")
@@ -305,7 +305,7 @@ Partial Public Class fProdutosCad
         If vCB = "" Then Return True
         Dim vOutro As String = cEstoque.Produto_FindCB(vlADOCom, vCB)
         If vOutro = "" Then
-            Dim tb As DataTable = ConsultaP("Select CodigoProduto from produtos where (CodigoBarras = @p0 or CodigoProduto = @p0) and CodigoProduto <> @p1", vCB, lblID.Text)
+            Dim tb As DataTable = vlADOCom.FillTable("Select CodigoProduto from produtos where (CodigoBarras = @p0 or CodigoProduto = @p0) and CodigoProduto <> @p1", {New MySqlParameter("@p0", vCB), New MySqlParameter("@p1", lblID.Text)})
             If Not IsNothing(tb) AndAlso tb.Rows.Count > 0 Then vOutro = tb.Rows(0)("CodigoProduto").ToString
         End If
         If vOutro <> "" And vOutro <> lblID.Text Then
@@ -352,7 +352,7 @@ Partial Public Class fProdutosCad
         lblNCM.ForeColor = Color.DimGray
         Dim vNCM As String = Somente_Numero(txtNCM.Text, "")
         If vNCM = "" Then Exit Sub
-        Dim tb As DataTable = ConsultaP("Select * from produtos_ncm where codigo = @p0", vNCM)
+        Dim tb As DataTable = vlADOCom.FillTable("Select * from produtos_ncm where codigo = @p0", {New MySqlParameter("@p0", vNCM)})
         If IsNothing(tb) OrElse tb.Rows.Count = 0 Then
             lblNCM.Text = "NCM não encontrado"
             lblNCM.ForeColor = Color.Red
@@ -376,13 +376,13 @@ Partial Public Class fProdutosCad
     Private Sub Procura_Grupo()
         lblGrupo.Text = Procura_Descricao("produtos_grupos", txtGrupoInterno)
         If varMargemGrupo And lblGrupo.Text <> "" Then
-            Dim tb As DataTable = ConsultaP("Select gmargem from produtos_grupos where codigo = @p0", txtGrupoInterno.Text)
+            Dim tb As DataTable = vlADOCom.FillTable("Select gmargem from produtos_grupos where codigo = @p0", {New MySqlParameter("@p0", txtGrupoInterno.Text)})
             If Valor(tb.Rows(0)("gmargem")) <> 0 Then txtMargem.Text = Moeda(tb.Rows(0)("gmargem").ToString)
         End If
     End Sub
     Private Function Procura_Descricao(varTabela As String, varTxt As PN_Text) As String
         If varTxt.Text.Trim = "" Then Return ""
-        Dim tb As DataTable = ConsultaP("Select descricao from " & varTabela & " where codigo = @p0", varTxt.Text.Trim)
+        Dim tb As DataTable = vlADOCom.FillTable("Select descricao from " & varTabela & " where codigo = @p0", {New MySqlParameter("@p0", varTxt.Text.Trim)})
         If IsNothing(tb) OrElse tb.Rows.Count = 0 Then Return ""
         Return tb.Rows(0)("descricao").ToString
     End Function
@@ -470,7 +470,7 @@ Partial Public Class fProdutosCad
     '---------------------------------------------------------------------------------------------
     Private Sub Carrega_SubProdutos()
         grdProdutos.Rows.Clear()
-        Dim tb As DataTable = ConsultaP("Select * from subprodutos where CodigoProduto = @p0 order by Id", lblID.Text)
+        Dim tb As DataTable = vlADOCom.FillTable("Select * from subprodutos where CodigoProduto = @p0 order by Id", {New MySqlParameter("@p0", lblID.Text)})
         If Not IsNothing(tb) Then
             For Each vRow As DataRow In tb.Rows
                 Dim i As Integer = grdProdutos.Rows.Add()
@@ -485,7 +485,7 @@ Partial Public Class fProdutosCad
     Private Sub Procura_Componente(varRow As Integer)
         Dim vCodigo As String = grdProdutos.Rows(varRow).Cells("colbCodigoProduto").FormattedValue
         Dim tb As DataTable = Nothing
-        If vCodigo.Trim <> "" Then tb = ConsultaP("Select * from produtos where CodigoProduto = @p0 or CodigoBarras = @p1", Digito6(vCodigo), vCodigo)
+        If vCodigo.Trim <> "" Then tb = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0 or CodigoBarras = @p1", {New MySqlParameter("@p0", Digito6(vCodigo)), New MySqlParameter("@p1", vCodigo)})
         If IsNothing(tb) OrElse tb.Rows.Count = 0 OrElse tb.Rows(0)("CodigoProduto").ToString = lblID.Text Then
             grdProdutos.Rows(varRow).Cells("colbCodigoProduto").Value = ""
             grdProdutos.Rows(varRow).Cells("colbDescricao").Value = ""
@@ -530,7 +530,7 @@ Partial Public Class fProdutosCad
             mPNAlert.ShowAlert("Grave ou escolha o produto primeiro", PNAlertType.Warning)
             Return False
         End If
-        ComandoP("Delete from subprodutos where CodigoProduto = @p0", lblID.Text)
+        vlADOCom.Comando_SQL("Delete from subprodutos where CodigoProduto = @p0", False, {New MySqlParameter("@p0", lblID.Text)})
         Dim vQtdLinhas As Integer = 0
         For i As Integer = 0 To grdProdutos.Rows.Count - 1
             If grdProdutos.Rows(i).IsNewRow OrElse grdProdutos.Rows(i).Cells("colbDescricao").FormattedValue = "" Then Continue For
@@ -564,7 +564,7 @@ Partial Public Class fProdutosCad
         varLblEstoque.Text = ""
         If varTxt.Text.Trim = "" Then Return False
         varTxt.Text = Digito6(varTxt.Text)
-        Dim tb As DataTable = ConsultaP("Select Descricao from estoque_locais where Codigo = @p0", varTxt.Text)
+        Dim tb As DataTable = vlADOCom.FillTable("Select Descricao from estoque_locais where Codigo = @p0", {New MySqlParameter("@p0", varTxt.Text)})
         If IsNothing(tb) OrElse tb.Rows.Count = 0 Then
             mPNAlert.ShowAlert("Local de estoque não encontrado", PNAlertType.Warning, varTxt.Text)
             Return False
@@ -575,7 +575,7 @@ Partial Public Class fProdutosCad
     End Function
     Private Function Estoque_Local(varLocal As String) As Double
         If lblID.Text = "" Then Return 0
-        Dim tb As DataTable = ConsultaP("Select EstQuantidade_" & Digito6(varLocal) & " as Estoque from produtos where CodigoProduto = @p0", lblID.Text)
+        Dim tb As DataTable = vlADOCom.FillTable("Select EstQuantidade_" & Digito6(varLocal) & " as Estoque from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", lblID.Text)})
         If IsNothing(tb) OrElse tb.Rows.Count = 0 Then Return 0
         Return Valor(tb.Rows(0)("Estoque"))
     End Function
@@ -700,7 +700,7 @@ Partial Public Class fProdutosCad
         grdEstoque.Rows.Clear()
         tabEstoque.SelectedTab = TabPage6
         If lblID.Text = "" Then Exit Sub
-        Dim tb As DataTable = ConsultaP("Select * from produtos where CodigoProduto = @p0", lblID.Text)
+        Dim tb As DataTable = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", lblID.Text)})
         Dim tbLocais As DataTable = vlADOCom.FillTable("Select * from estoque_locais order by Codigo")
         If IsNothing(tb) OrElse tb.Rows.Count = 0 OrElse IsNothing(tbLocais) Then Exit Sub
         For Each vLocal As DataRow In tbLocais.Rows
@@ -727,7 +727,7 @@ Partial Public Class fProdutosCad
                 Label50.Text = "Movimentos de estoque de " & txtDescricao.Text
                 vSQL = vSQL & " order by DataMovimento desc, Id desc limit 500"
         End Select
-        grdLista.DataSource = ConsultaP(vSQL, lblID.Text)
+        grdLista.DataSource = vlADOCom.FillTable(vSQL, {New MySqlParameter("@p0", lblID.Text)})
     End Sub
 
     '---------------------------------------------------------------------------------------------
@@ -788,7 +788,7 @@ Partial Public Class fProdutosCad
         Next
         vLinhas.Add("")
         vLinhas.Add("Últimos movimentos de estoque:")
-        Dim tb As DataTable = ConsultaP("Select * from produtos_movestoquef where CodigoProduto = @p0 order by DataMovimento desc, Id desc limit 20", lblID.Text)
+        Dim tb As DataTable = vlADOCom.FillTable("Select * from produtos_movestoquef where CodigoProduto = @p0 order by DataMovimento desc, Id desc limit 20", {New MySqlParameter("@p0", lblID.Text)})
         For Each r As DataRow In tb.Rows
             vLinhas.Add("    " & cFormat.Data(r("DataMovimento")) & "  " & r("CodigoLoja").ToString & "  " & r("TipoES").ToString & "  " &
                         Format(Valor(r("Quantidade")), "0.000") & "  " & r("CodigoHistorico").ToString & "  " & r("Complemento").ToString)
@@ -829,7 +829,7 @@ Partial Public Class fProdutosCad
     ''' lida por fOperacoesInt.Procura_Produto.
     ''' </summary>
     Public Function Exporta_Filizola() As String
-        Dim tb As DataTable = ConsultaP("Select CodigoBarras, Descricao, Unidade, PrecoVenda from produtos where Ativo = '1' and CodigoBarras like '2______' order by CodigoBarras")
+        Dim tb As DataTable = vlADOCom.FillTable("Select CodigoBarras, Descricao, Unidade, PrecoVenda from produtos where Ativo = '1' and CodigoBarras like '2______' order by CodigoBarras")
         If IsNothing(tb) OrElse tb.Rows.Count = 0 Then
             lblStatusBalancas.Text = "Nenhum produto de balança"
             Return ""
@@ -850,7 +850,7 @@ Partial Public Class fProdutosCad
     End Function
 
     '---------------------------------------------------------------------------------------------
-    ' Consultas com parâmetros (@p0, @p1, ...)
+    ' Números do banco e dos campos
     '---------------------------------------------------------------------------------------------
     ''' <summary>Número de um campo do banco ou de um texto em pt-BR ("1.234,56"); 0 quando vazio.</summary>
     Private Function Valor(varValor As Object) As Double
@@ -858,18 +858,5 @@ Partial Public Class fProdutosCad
         If IsNothing(varValor) OrElse IsDBNull(varValor) Then Return 0
         Double.TryParse(varValor.ToString, vNum)
         Return vNum
-    End Function
-    Private Function Parametros(varValores() As Object) As MySqlParameter()
-        Dim vPar(varValores.Length - 1) As MySqlParameter
-        For i As Integer = 0 To varValores.Length - 1
-            vPar(i) = New MySqlParameter("@p" & i, varValores(i))
-        Next
-        Return vPar
-    End Function
-    Private Function ConsultaP(varSQL As String, ParamArray varValores() As Object) As DataTable
-        Return vlADOCom.FillTable(varSQL, Parametros(varValores))
-    End Function
-    Private Function ComandoP(varSQL As String, ParamArray varValores() As Object) As Long
-        Return vlADOCom.Comando_SQL(varSQL, False, Parametros(varValores))
     End Function
 End Class

@@ -249,30 +249,6 @@ Namespace Global.VeltaTia
 #End Region
 
 #Region "Banco de dados"
-        Private Shared Function SQL_Tabela(varADOCom As Lorletia.cBancoDados, varSQL As String, ParamArray varParametros() As Object) As DataTable
-            varADOCom.OpenBD("")
-            Dim vTabela As New DataTable
-            Using vCmd As New MySqlCommand(varSQL, varADOCom.vADOComLoc)
-                For i As Integer = 0 To varParametros.Length - 2 Step 2
-                    vCmd.Parameters.AddWithValue(varParametros(i), varParametros(i + 1))
-                Next
-                Using vAdaptador As New MySqlDataAdapter(vCmd)
-                    vAdaptador.Fill(vTabela)
-                End Using
-            End Using
-            Return vTabela
-        End Function
-
-        Private Shared Function SQL_Executa(varADOCom As Lorletia.cBancoDados, varSQL As String, ParamArray varParametros() As Object) As Integer
-            varADOCom.OpenBD("")
-            Using vCmd As New MySqlCommand(varSQL, varADOCom.vADOComLoc)
-                For i As Integer = 0 To varParametros.Length - 2 Step 2
-                    vCmd.Parameters.AddWithValue(varParametros(i), varParametros(i + 1))
-                Next
-                Return vCmd.ExecuteNonQuery()
-            End Using
-        End Function
-
         ''' <summary>
         ''' Records the invoice in dfec (header, Situacao 'NT' until the SEFAZ answer is recorded) and dfei
         ''' (items). A NumeroNFe of "+" takes the next number of the series.
@@ -280,7 +256,7 @@ Namespace Global.VeltaTia
         Public Function Grava_DFe(varADOCom As Lorletia.cBancoDados, ByRef varMargem As Integer, varIdReferencia As String, varSomenteXML As Boolean) As Boolean
             Try
                 If NFeIDE.NumeroNFe = "+" OrElse NFeIDE.NumeroNFe = "" Then
-                    Dim vMax As DataTable = SQL_Tabela(varADOCom, "Select Max(Cast(NumeroDFe as unsigned)) as MaxNumero From dfec Where TipoDFe = @tipo and SerieDFe = @serie", "@tipo", TipoDFe(), "@serie", NFeIDE.SerieNFe)
+                    Dim vMax As DataTable = varADOCom.FillTable("Select Max(Cast(NumeroDFe as unsigned)) as MaxNumero From dfec Where TipoDFe = @tipo and SerieDFe = @serie", {New MySqlParameter("@tipo", TipoDFe()), New MySqlParameter("@serie", NFeIDE.SerieNFe)})
                     NFeIDE.NumeroNFe = Lorletia.cFormat.Digito6(Val(vMax.Rows(0)("MaxNumero").ToString) + 1)
                 End If
                 Dim vRow As DataRow = varADOCom.FindRow("dfec", "+")
@@ -350,7 +326,7 @@ Namespace Global.VeltaTia
 
         ''' <summary>Reads a recorded invoice (dfec/dfei) back into a new object, for a resend.</summary>
         Public Function DFe_LeBancoDados(varADOCom As Lorletia.cBancoDados, varId As String, varTipoDFe As String, varNumero As String, varSerie As String, varLeProdutos As Boolean) As NFe_VeltaTia
-            Dim vCab As DataTable = SQL_Tabela(varADOCom, "Select * From dfec Where Id = @id", "@id", varId)
+            Dim vCab As DataTable = varADOCom.FillTable("Select * From dfec Where Id = @id", {New MySqlParameter("@id", varId)})
             If vCab.Rows.Count = 0 Then
                 vcMensagem = "DF-e " & varId & " não encontrado."
                 Return Me
@@ -380,7 +356,7 @@ Namespace Global.VeltaTia
                 vNFe.NFePagamentos.Add(New NFePagamento With {.Codigo = c(0), .Valor = Num(c(1)).ToString, .DescricaoPagamento = c(2), .TEFtpIntegra = c(3), .TEFCNPJ = c(4), .TEFtBand = c(5), .TEFcAut = c(6)})
             Next
             If varLeProdutos Then
-                For Each i As DataRow In SQL_Tabela(varADOCom, "Select * From dfei Where Id_Referencia = @ref Order by Item", "@ref", "DFE-" & vNFe.varIdDFe).Rows
+                For Each i As DataRow In varADOCom.FillTable("Select * From dfei Where Id_Referencia = @ref Order by Item", {New MySqlParameter("@ref", "DFE-" & vNFe.varIdDFe)}).Rows
                     Dim SI = Function(varCampo As String) As String
                                  Return If(IsDBNull(i(varCampo)), "", i(varCampo).ToString)
                              End Function
@@ -412,18 +388,18 @@ Namespace Global.VeltaTia
             If Conector.Retorno_WS_Codigo = "00" OrElse Conector.Retorno_WS_Codigo = "01" Then
                 vSituacao = If(Conector.Retorno_Situacao_Codigo = "100" OrElse Conector.Retorno_Situacao_Codigo = "150", "AU", "RJ")
             End If
-            SQL_Executa(varADOCom, "Update dfec set Situacao = @sit, CodigoRetornoSEFAZ = @cod, MensagemRetornoSEFAZ = @msg, ChaveDFe = @chave, ProtocoloSEFAZ = @prot, " &
-                "PathXML = @xml, EnvioTentativa = IfNull(EnvioTentativa, 0) + @tentativa Where Id = @id",
-                "@sit", vSituacao, "@cod", Conector.Retorno_Situacao_Codigo, "@msg", Left(Conector.Retorno_Situacao_Mensagem, 500),
-                "@chave", If(vSituacao = "AU", vChave, ""), "@prot", If(vSituacao = "AU", vProtocolo, ""),
-                "@xml", Conector.Path_DocumentoXML, "@tentativa", If(varReenvio AndAlso vSituacao <> "AU", 1, 0), "@id", varIdDFe)
+            If varADOCom.Comando_SQL("Update dfec set Situacao = @sit, CodigoRetornoSEFAZ = @cod, MensagemRetornoSEFAZ = @msg, ChaveDFe = @chave, ProtocoloSEFAZ = @prot, " &
+                "PathXML = @xml, EnvioTentativa = IfNull(EnvioTentativa, 0) + @tentativa Where Id = @id", False,
+                {New MySqlParameter("@sit", vSituacao), New MySqlParameter("@cod", Conector.Retorno_Situacao_Codigo), New MySqlParameter("@msg", Left(Conector.Retorno_Situacao_Mensagem, 500)),
+                New MySqlParameter("@chave", If(vSituacao = "AU", vChave, "")), New MySqlParameter("@prot", If(vSituacao = "AU", vProtocolo, "")),
+                New MySqlParameter("@xml", Conector.Path_DocumentoXML), New MySqlParameter("@tentativa", If(varReenvio AndAlso vSituacao <> "AU", 1, 0)), New MySqlParameter("@id", varIdDFe)}) < 0 Then Throw New InvalidOperationException("Erro ao gravar o retorno da SEFAZ (dfec).")
         End Sub
 
         ''' <summary>Records the answer to the RT2 (IBS/CBS) send; a send that got no answer stays pending (null).</summary>
         Public Sub Grava_AtualizacaoSefazRT2(varADOCom As Lorletia.cBancoDados)
             If varIdDFe = "" OrElse Conector.Retorno_WS_Codigo <> "00" Then Exit Sub
-            SQL_Executa(varADOCom, "Update dfec set RTSituacao = @sit, RTMensagem = @msg Where Id = @id",
-                "@sit", Conector.Retorno_Situacao_Codigo, "@msg", Left(Conector.Retorno_Situacao_Mensagem, 500), "@id", varIdDFe)
+            If varADOCom.Comando_SQL("Update dfec set RTSituacao = @sit, RTMensagem = @msg Where Id = @id", False,
+                {New MySqlParameter("@sit", Conector.Retorno_Situacao_Codigo), New MySqlParameter("@msg", Left(Conector.Retorno_Situacao_Mensagem, 500)), New MySqlParameter("@id", varIdDFe)}) < 0 Then Throw New InvalidOperationException("Erro ao gravar o retorno RT2 (dfec).")
         End Sub
 #End Region
 
