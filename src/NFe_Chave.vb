@@ -15,7 +15,7 @@ Public Class NFe_Chave
 
     Public Sub New(ByVal varChave As String)
         ChaveNum = cFormat.Somente_Numero(varChave, "")
-        ChaveValida = ChaveNum.Length = 44 AndAlso DigitoVerificador(ChaveNum.Substring(0, 43)) = ChaveNum.Substring(43, 1)
+        ChaveValida = ChaveNum.Length = 44 AndAlso cFormat.DigitoMod11(ChaveNum.Substring(0, 43)) = ChaveNum.Substring(43, 1)
     End Sub
 
     ''' <summary>The issuer's CNPJ, formatted ("00.000.000/0000-00"); "" for an invalid key.</summary>
@@ -39,18 +39,5 @@ Public Class NFe_Chave
             Return PathACBr & "\Arqs\" & ChaveNum.Substring(6, 14) & "\" & vModelo & "\20" & ChaveNum.Substring(2, 4) & "\" & vModelo & "\" & ChaveNum & "-nfe.xml"
         End Get
     End Property
-
-    Private Shared Function DigitoVerificador(ByVal varBase As String) As String
-        Dim vSoma As Integer = 0
-        Dim vPeso As Integer = 2
-        For i As Integer = varBase.Length - 1 To 0 Step -1
-            vSoma += (AscW(varBase(i)) - 48) * vPeso
-            vPeso += 1
-            If vPeso > 9 Then vPeso = 2
-        Next
-        Dim vResto As Integer = vSoma Mod 11
-        If vResto < 2 Then Return "0"
-        Return (11 - vResto).ToString
-    End Function
 
 End Class

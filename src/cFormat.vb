@@ -138,9 +138,9 @@ Public Module cFormat
         If vNum.Length <> 11 And vNum.Length <> 14 Then Return False
         If vNum = New String(vNum(0), vNum.Length) Then Return False
         If vNum.Length = 11 Then
-            Return vNum.Substring(9, 2) = DigitoMod11(vNum.Substring(0, 9), {10, 9, 8, 7, 6, 5, 4, 3, 2}) & DigitoMod11(vNum.Substring(0, 10), {11, 10, 9, 8, 7, 6, 5, 4, 3, 2})
+            Return vNum.Substring(9, 2) = DigitoMod11(vNum.Substring(0, 9), 11) & DigitoMod11(vNum.Substring(0, 10), 11)
         End If
-        Return vNum.Substring(12, 2) = DigitoMod11(vNum.Substring(0, 12), {5, 4, 3, 2, 9, 8, 7, 6, 5, 4, 3, 2}) & DigitoMod11(vNum.Substring(0, 13), {6, 5, 4, 3, 2, 9, 8, 7, 6, 5, 4, 3, 2})
+        Return vNum.Substring(12, 2) = DigitoMod11(vNum.Substring(0, 12)) & DigitoMod11(vNum.Substring(0, 13))
     End Function
 
     ''' <summary>Text with accents taken off and only printable ASCII kept (for tax files).</summary>
@@ -205,10 +205,14 @@ Public Module cFormat
         Return vTexto.PadLeft(varQtd, "0"c)
     End Function
 
-    Private Function DigitoMod11(ByVal varBase As String, ByVal varPesos As Integer()) As String
+    ''' <summary>Modulo-11 check digit: weights 2, 3, ... from the right, back to 2 after varPesoMax (9 for a CNPJ or an NF-e key, 11 for a CPF).</summary>
+    Public Function DigitoMod11(ByVal varBase As String, Optional ByVal varPesoMax As Integer = 9) As String
         Dim vSoma As Integer = 0
-        For i As Integer = 0 To varPesos.Length - 1
-            vSoma += (AscW(varBase(i)) - 48) * varPesos(i)
+        Dim vPeso As Integer = 2
+        For i As Integer = varBase.Length - 1 To 0 Step -1
+            vSoma += (AscW(varBase(i)) - 48) * vPeso
+            vPeso += 1
+            If vPeso > varPesoMax Then vPeso = 2
         Next
         Dim vResto As Integer = vSoma Mod 11
         If vResto < 2 Then Return "0"
