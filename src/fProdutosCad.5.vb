@@ -71,8 +71,8 @@ Partial Public Class fProdutosCad
     Private Sub btnBalanca_Click(sender As Object, e As EventArgs) Handles btnBalanca.Click
         tabAbas.SelectedTab = TabPage1
         tabTopo.SelectedTab = TabPage10
-        Dim tb As DataTable = vlADOCom.FillTable("Select count(*) as Qtd from produtos where Ativo = '1' and CodigoBarras like '2______' ")
-        If Not IsNothing(tb) Then lblStatusBalancas.Text = tb.Rows(0)("Qtd").ToString & " produto(s) de balança"
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select count(*) as Qtd from produtos where Ativo = '1' and CodigoBarras like '2______' ")
+        If Not IsNothing(vTabela) Then lblStatusBalancas.Text = vTabela.Rows(0)("Qtd").ToString & " produto(s) de balança"
     End Sub
 
     '---------------------------------------------------------------------------------------------
@@ -108,10 +108,10 @@ Partial Public Class fProdutosCad
         cCombobox.AddItem(cboTipoItem, "07 - Material de uso e consumo", "07")
         cCombobox.AddItem(cboTipoItem, "09 - Serviço", "09")
         cboTributacao.Items.Clear()
-        Dim tb As DataTable = vlADOCom.FillTable("tributacaoicms", "Ordem")
-        If (Not IsNothing(tb)) Then
-            For i As Integer = 0 To tb.Rows.Count - 1
-                cCombobox.AddItem(cboTributacao, tb.Rows(i)("DescricaoICMS").ToString, tb.Rows(i)("Id").ToString)
+        Dim vTabela As DataTable = vlADOCom.FillTable("tributacaoicms", "Ordem")
+        If (Not IsNothing(vTabela)) Then
+            For i As Integer = 0 To vTabela.Rows.Count - 1
+                cCombobox.AddItem(cboTributacao, vTabela.Rows(i)("DescricaoICMS").ToString, vTabela.Rows(i)("Id").ToString)
             Next
         End If
         pnlAtacado.Visible = Config_VeltaTia2("Venda-PrecoAtacado", "0")
@@ -163,48 +163,48 @@ Partial Public Class fProdutosCad
     End Sub
     Public Sub Procura_Registro()
         Dim vCodigo As String = Digito6(txtCodigoProduto.Text)
-        Dim tb As DataTable = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", vCodigo)})
-        If IsNothing(tb) OrElse tb.Rows.Count = 0 Then
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", vCodigo)})
+        If IsNothing(vTabela) OrElse vTabela.Rows.Count = 0 Then
             mPNAlert.ShowAlert("Produto não encontrado", PNAlertType.Warning, txtCodigoProduto.Text)
             Exit Sub
         End If
         Limpa_Tela()
-        Dim r As DataRow = tb.Rows(0)
-        varIdProduto = r("Id")
-        txtCodigoProduto.Text = r("CodigoProduto").ToString
-        lblID.Text = r("CodigoProduto").ToString
-        txtDescricao.Text = r("Descricao").ToString
-        txtReferencia.Text = r("UReferencia").ToString
-        txtCodigoBarras.Text = r("CodigoBarras").ToString
+        Dim vRowProduto As DataRow = vTabela.Rows(0)
+        varIdProduto = vRowProduto("Id")
+        txtCodigoProduto.Text = vRowProduto("CodigoProduto").ToString
+        lblID.Text = vRowProduto("CodigoProduto").ToString
+        txtDescricao.Text = vRowProduto("Descricao").ToString
+        txtReferencia.Text = vRowProduto("UReferencia").ToString
+        txtCodigoBarras.Text = vRowProduto("CodigoBarras").ToString
         varCodigoBarrasAnterior = txtCodigoBarras.Text
         chkCodBarras.Checked = (txtCodigoBarras.Text = "2" & txtCodigoProduto.Text)
-        cboUnidade.Text = r("Unidade").ToString
-        cCombobox.SetIndex(cboTipoItem, r("TipoItem").ToString)
-        txtNCM.Text = r("NCM_SH").ToString
+        cboUnidade.Text = vRowProduto("Unidade").ToString
+        cCombobox.SetIndex(cboTipoItem, vRowProduto("TipoItem").ToString)
+        txtNCM.Text = vRowProduto("NCM_SH").ToString
         Procura_NCM()
-        cCombobox.SetIndex(cboTributacao, r("idICMS").ToString)
-        txtFabricante.Text = r("grupom").ToString
+        cCombobox.SetIndex(cboTributacao, vRowProduto("idICMS").ToString)
+        txtFabricante.Text = vRowProduto("grupom").ToString
         Procura_Fabricante()
-        txtGrupoInterno.Text = r("grupo").ToString
+        txtGrupoInterno.Text = vRowProduto("grupo").ToString
         Procura_Grupo()
-        txtObservacao.Text = r("Observacao").ToString
-        txtMinimo.Text = r("EstoqueMinimo").ToString
-        chkAtivo.Checked = (r("Ativo").ToString = "1")
-        lblCustoMed.Text = Moeda(r("MCusto_NotaFiscalGeral"), "0,00")
-        lblCustoUlt.Text = Moeda(r("UCusto_NotaFiscalGeral"), "0,00")
-        txtCusto.Text = Moeda(r(vlADOCom.Config_Get("Estoque.Custo", "M", "*") & "Custo_NotaFiscalGeral").ToString, "0,00")
-        txtMargem.Text = Moeda(r("margem").ToString, "0,00")
-        txtPrecoVenda.Text = Moeda(r("PrecoVenda").ToString, "0,00")
-        varPrecoAnterior = Valor(r("PrecoVenda").ToString)
-        txtAtacadoQtd.Text = r("AtacadoQtd").ToString
-        txtAtacadoPreco.Text = Moeda(r("AtacadoPreco").ToString)
-        txtPromocao.Text = Moeda(r("PrecoPromocao").ToString)
-        If IsDate(r("DataEntradaPromocao").ToString) Then dtPDataInicio.Value = r("DataEntradaPromocao")
-        If IsDate(r("DataFimPromocao").ToString) Then dtPDataFinal.Value = r("DataFimPromocao")
+        txtObservacao.Text = vRowProduto("Observacao").ToString
+        txtMinimo.Text = vRowProduto("EstoqueMinimo").ToString
+        chkAtivo.Checked = (vRowProduto("Ativo").ToString = "1")
+        lblCustoMed.Text = Moeda(vRowProduto("MCusto_NotaFiscalGeral"), "0,00")
+        lblCustoUlt.Text = Moeda(vRowProduto("UCusto_NotaFiscalGeral"), "0,00")
+        txtCusto.Text = Moeda(vRowProduto(vlADOCom.Config_Get("Estoque.Custo", "M", "*") & "Custo_NotaFiscalGeral").ToString, "0,00")
+        txtMargem.Text = Moeda(vRowProduto("margem").ToString, "0,00")
+        txtPrecoVenda.Text = Moeda(vRowProduto("PrecoVenda").ToString, "0,00")
+        varPrecoAnterior = Valor(vRowProduto("PrecoVenda").ToString)
+        txtAtacadoQtd.Text = vRowProduto("AtacadoQtd").ToString
+        txtAtacadoPreco.Text = Moeda(vRowProduto("AtacadoPreco").ToString)
+        txtPromocao.Text = Moeda(vRowProduto("PrecoPromocao").ToString)
+        If IsDate(vRowProduto("DataEntradaPromocao").ToString) Then dtPDataInicio.Value = vRowProduto("DataEntradaPromocao")
+        If IsDate(vRowProduto("DataFimPromocao").ToString) Then dtPDataFinal.Value = vRowProduto("DataFimPromocao")
         If txtPromocao.Text <> "" Then Label32.Text = "Promoção ativa de " & cFormat.Data(dtPDataInicio.Value) & " a " & cFormat.Data(dtPDataFinal.Value)
-        Dim tbCB As DataTable = vlADOCom.FillTable("Select CodigoBarras from produtos_codbar where CodigoProduto = @p0 order by CodigoBarras", {New MySqlParameter("@p0", lblID.Text)})
-        If Not IsNothing(tbCB) Then
-            For Each vRow As DataRow In tbCB.Rows
+        Dim vTabelaCB As DataTable = vlADOCom.FillTable("Select CodigoBarras from produtos_codbar where CodigoProduto = @p0 order by CodigoBarras", {New MySqlParameter("@p0", lblID.Text)})
+        If Not IsNothing(vTabelaCB) Then
+            For Each vRow As DataRow In vTabelaCB.Rows
                 grdCB.Rows.Add(vRow("CodigoBarras").ToString)
             Next
         End If
@@ -227,8 +227,8 @@ Partial Public Class fProdutosCad
         Dim vNovo As Boolean = (varIdProduto = 0)
         Dim vCodigo As String
         If vNovo Then
-            Dim tb As DataTable = vlADOCom.FillTable("Select max(CodigoProduto * 1) as Ultimo from produtos")
-            vCodigo = Digito6(Valor(tb.Rows(0)("Ultimo")) + 1)
+            Dim vTabela As DataTable = vlADOCom.FillTable("Select max(CodigoProduto * 1) as Ultimo from produtos")
+            vCodigo = Digito6(Valor(vTabela.Rows(0)("Ultimo")) + 1)
         Else
             vCodigo = lblID.Text
         End If
@@ -237,35 +237,35 @@ Partial Public Class fProdutosCad
         ' O preço alterado passa primeiro pelo histórico (produtos_precos); depois a linha é gravada.
         If Not vNovo And vPreco <> varPrecoAnterior Then cEstoque.Produto_Precos(vlADOCom, vCodigo, vPreco, lblTitulo.Text)
 
-        Dim r As DataRow
-        If vNovo Then r = vlADOCom.FindRow("produtos", "+") Else r = vlADOCom.FindRow("produtos", "Id = " & varIdProduto)
+        Dim vRow As DataRow
+        If vNovo Then vRow = vlADOCom.FindRow("produtos", "+") Else vRow = vlADOCom.FindRow("produtos", "Id = " & varIdProduto)
         If vlADOCom.vRowNew = vRowRet.Erro Then Return False
-        r("CodigoProduto") = vCodigo
-        r("Descricao") = txtDescricao.Text.Trim
-        r("UReferencia") = txtReferencia.Text
-        r("CodigoBarras") = txtCodigoBarras.Text.Trim
-        r("Unidade") = cboUnidade.Text
-        r("TipoItem") = cCombobox.GetValue(cboTipoItem)
-        r("NCM_SH") = Somente_Numero(txtNCM.Text, "")
-        r("idICMS") = Val(cCombobox.GetValue(cboTributacao))
-        r("grupom") = txtFabricante.Text
-        r("grupo") = txtGrupoInterno.Text
-        r("Observacao") = txtObservacao.Text
-        r("EstoqueMinimo") = Valor(txtMinimo.Text)
-        r("Ativo") = cFormat.chkTo01(chkAtivo)
-        r("margem") = Valor(txtMargem.Text)
-        r("PrecoVenda") = vPreco
-        r("AtacadoQtd") = Valor(txtAtacadoQtd.Text)
-        r("AtacadoPreco") = Valor(txtAtacadoPreco.Text)
+        vRow("CodigoProduto") = vCodigo
+        vRow("Descricao") = txtDescricao.Text.Trim
+        vRow("UReferencia") = txtReferencia.Text
+        vRow("CodigoBarras") = txtCodigoBarras.Text.Trim
+        vRow("Unidade") = cboUnidade.Text
+        vRow("TipoItem") = cCombobox.GetValue(cboTipoItem)
+        vRow("NCM_SH") = Somente_Numero(txtNCM.Text, "")
+        vRow("idICMS") = Val(cCombobox.GetValue(cboTributacao))
+        vRow("grupom") = txtFabricante.Text
+        vRow("grupo") = txtGrupoInterno.Text
+        vRow("Observacao") = txtObservacao.Text
+        vRow("EstoqueMinimo") = Valor(txtMinimo.Text)
+        vRow("Ativo") = cFormat.chkTo01(chkAtivo)
+        vRow("margem") = Valor(txtMargem.Text)
+        vRow("PrecoVenda") = vPreco
+        vRow("AtacadoQtd") = Valor(txtAtacadoQtd.Text)
+        vRow("AtacadoPreco") = Valor(txtAtacadoPreco.Text)
         Dim vCusto As Double = Valor(txtCusto.Text)
         If vNovo Then
-            r("MCusto_NotaFiscalGeral") = vCusto
-            r("UCusto_NotaFiscalGeral") = vCusto
-            r("DataAlteracaoPrecoVenda") = Today
+            vRow("MCusto_NotaFiscalGeral") = vCusto
+            vRow("UCusto_NotaFiscalGeral") = vCusto
+            vRow("DataAlteracaoPrecoVenda") = Today
             lblCustoMed.Text = Moeda(vCusto, "0,00")
             lblCustoUlt.Text = lblCustoMed.Text
         Else
-            r(vlADOCom.Config_Get("Estoque.Custo", "M", "*") & "Custo_NotaFiscalGeral") = vCusto
+            vRow(vlADOCom.Config_Get("Estoque.Custo", "M", "*") & "Custo_NotaFiscalGeral") = vCusto
         End If
         If Not vlADOCom.UpdateRow(Nothing) Then Return False
         If vNovo Then
@@ -278,9 +278,9 @@ Partial Public Class fProdutosCad
             vlADOCom.Comando_SQL("Delete from produtos_codbar where CodigoProduto = @p0 and CodigoBarras = @p1", False, {New MySqlParameter("@p0", vCodigo), New MySqlParameter("@p1", varCodigoBarrasAnterior)})
         End If
         If txtCodigoBarras.Text.Trim <> "" AndAlso cEstoque.Produto_FindCB(vlADOCom, txtCodigoBarras.Text.Trim) = "" Then
-            Dim rCB As DataRow = vlADOCom.FindRow("produtos_codbar", "+")
-            rCB("CodigoBarras") = txtCodigoBarras.Text.Trim
-            rCB("CodigoProduto") = vCodigo
+            Dim vRowCB As DataRow = vlADOCom.FindRow("produtos_codbar", "+")
+            vRowCB("CodigoBarras") = txtCodigoBarras.Text.Trim
+            vRowCB("CodigoProduto") = vCodigo
             vlADOCom.UpdateRow(Nothing)
         End If
         txtCodigoProduto.Text = vCodigo
@@ -305,8 +305,8 @@ Partial Public Class fProdutosCad
         If vCB = "" Then Return True
         Dim vOutro As String = cEstoque.Produto_FindCB(vlADOCom, vCB)
         If vOutro = "" Then
-            Dim tb As DataTable = vlADOCom.FillTable("Select CodigoProduto from produtos where (CodigoBarras = @p0 or CodigoProduto = @p0) and CodigoProduto <> @p1", {New MySqlParameter("@p0", vCB), New MySqlParameter("@p1", lblID.Text)})
-            If Not IsNothing(tb) AndAlso tb.Rows.Count > 0 Then vOutro = tb.Rows(0)("CodigoProduto").ToString
+            Dim vTabela As DataTable = vlADOCom.FillTable("Select CodigoProduto from produtos where (CodigoBarras = @p0 or CodigoProduto = @p0) and CodigoProduto <> @p1", {New MySqlParameter("@p0", vCB), New MySqlParameter("@p1", lblID.Text)})
+            If Not IsNothing(vTabela) AndAlso vTabela.Rows.Count > 0 Then vOutro = vTabela.Rows(0)("CodigoProduto").ToString
         End If
         If vOutro <> "" And vOutro <> lblID.Text Then
             mPNAlert.ShowAlert("Código de barras já usado por outro produto", PNAlertType.Warning, "Produto " & vOutro)
@@ -352,14 +352,14 @@ Partial Public Class fProdutosCad
         lblNCM.ForeColor = Color.DimGray
         Dim vNCM As String = Somente_Numero(txtNCM.Text, "")
         If vNCM = "" Then Exit Sub
-        Dim tb As DataTable = vlADOCom.FillTable("Select * from produtos_ncm where codigo = @p0", {New MySqlParameter("@p0", vNCM)})
-        If IsNothing(tb) OrElse tb.Rows.Count = 0 Then
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select * from produtos_ncm where codigo = @p0", {New MySqlParameter("@p0", vNCM)})
+        If IsNothing(vTabela) OrElse vTabela.Rows.Count = 0 Then
             lblNCM.Text = "NCM não encontrado"
             lblNCM.ForeColor = Color.Red
             Exit Sub
         End If
-        lblNCM.Text = tb.Rows(0)("descricao").ToString
-        If IsDate(tb.Rows(0)("VigenciaFim").ToString) AndAlso CDate(tb.Rows(0)("VigenciaFim")) < Today Then
+        lblNCM.Text = vTabela.Rows(0)("descricao").ToString
+        If IsDate(vTabela.Rows(0)("VigenciaFim").ToString) AndAlso CDate(vTabela.Rows(0)("VigenciaFim")) < Today Then
             lblNCM.Text = "NCM fora de vigência: " & lblNCM.Text
             lblNCM.ForeColor = Color.Red
         End If
@@ -376,15 +376,15 @@ Partial Public Class fProdutosCad
     Private Sub Procura_Grupo()
         lblGrupo.Text = Procura_Descricao("produtos_grupos", txtGrupoInterno)
         If varMargemGrupo And lblGrupo.Text <> "" Then
-            Dim tb As DataTable = vlADOCom.FillTable("Select gmargem from produtos_grupos where codigo = @p0", {New MySqlParameter("@p0", txtGrupoInterno.Text)})
-            If Valor(tb.Rows(0)("gmargem")) <> 0 Then txtMargem.Text = Moeda(tb.Rows(0)("gmargem").ToString)
+            Dim vTabela As DataTable = vlADOCom.FillTable("Select gmargem from produtos_grupos where codigo = @p0", {New MySqlParameter("@p0", txtGrupoInterno.Text)})
+            If Valor(vTabela.Rows(0)("gmargem")) <> 0 Then txtMargem.Text = Moeda(vTabela.Rows(0)("gmargem").ToString)
         End If
     End Sub
     Private Function Procura_Descricao(varTabela As String, varTxt As PN_Text) As String
         If varTxt.Text.Trim = "" Then Return ""
-        Dim tb As DataTable = vlADOCom.FillTable("Select descricao from " & varTabela & " where codigo = @p0", {New MySqlParameter("@p0", varTxt.Text.Trim)})
-        If IsNothing(tb) OrElse tb.Rows.Count = 0 Then Return ""
-        Return tb.Rows(0)("descricao").ToString
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select descricao from " & varTabela & " where codigo = @p0", {New MySqlParameter("@p0", varTxt.Text.Trim)})
+        If IsNothing(vTabela) OrElse vTabela.Rows.Count = 0 Then Return ""
+        Return vTabela.Rows(0)("descricao").ToString
     End Function
     Private Sub btnFindM_Click(sender As Object, e As EventArgs) Handles btnFindM.Click
         If Busca_Geral("fabricantes", "Pesquisa de Marcas", txtFabricante) Then Procura_Fabricante()
@@ -406,11 +406,11 @@ Partial Public Class fProdutosCad
     End Sub
     ''' <summary>Inclui uma marca ou um grupo com o próximo código (6 dígitos) e devolve o código.</summary>
     Public Function Adiciona_Codigo(varTabela As String, varDescricao As String) As String
-        Dim tb As DataTable = vlADOCom.FillTable("Select max(codigo * 1) as Ultimo from " & varTabela)
-        Dim vCodigo As String = Digito6(Valor(tb.Rows(0)("Ultimo")) + 1)
-        Dim r As DataRow = vlADOCom.FindRow(varTabela, "+")
-        r("codigo") = vCodigo
-        r("descricao") = varDescricao.Trim
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select max(codigo * 1) as Ultimo from " & varTabela)
+        Dim vCodigo As String = Digito6(Valor(vTabela.Rows(0)("Ultimo")) + 1)
+        Dim vRow As DataRow = vlADOCom.FindRow(varTabela, "+")
+        vRow("codigo") = vCodigo
+        vRow("descricao") = varDescricao.Trim
         If Not vlADOCom.UpdateRow(Nothing) Then Return ""
         Return vCodigo
     End Function
@@ -449,16 +449,16 @@ Partial Public Class fProdutosCad
             mPNAlert.ShowAlert("Informe o preço e o período da promoção", PNAlertType.Warning)
             Return False
         End If
-        Dim r As DataRow = vlADOCom.FindRow("produtos", "Id = " & varIdProduto)
+        Dim vRow As DataRow = vlADOCom.FindRow("produtos", "Id = " & varIdProduto)
         If varGravar Then
-            r("PrecoPromocao") = Valor(txtPromocao.Text)
-            r("DataEntradaPromocao") = dtPDataInicio.Value.Date
-            r("DataFimPromocao") = dtPDataFinal.Value.Date
+            vRow("PrecoPromocao") = Valor(txtPromocao.Text)
+            vRow("DataEntradaPromocao") = dtPDataInicio.Value.Date
+            vRow("DataFimPromocao") = dtPDataFinal.Value.Date
             Label32.Text = "Promoção ativa de " & cFormat.Data(dtPDataInicio.Value) & " a " & cFormat.Data(dtPDataFinal.Value)
         Else
-            r("PrecoPromocao") = DBNull.Value
-            r("DataEntradaPromocao") = DBNull.Value
-            r("DataFimPromocao") = DBNull.Value
+            vRow("PrecoPromocao") = DBNull.Value
+            vRow("DataEntradaPromocao") = DBNull.Value
+            vRow("DataFimPromocao") = DBNull.Value
             txtPromocao.Text = ""
             Label32.Text = ""
         End If
@@ -470,9 +470,9 @@ Partial Public Class fProdutosCad
     '---------------------------------------------------------------------------------------------
     Private Sub Carrega_SubProdutos()
         grdProdutos.Rows.Clear()
-        Dim tb As DataTable = vlADOCom.FillTable("Select * from subprodutos where CodigoProduto = @p0 order by Id", {New MySqlParameter("@p0", lblID.Text)})
-        If Not IsNothing(tb) Then
-            For Each vRow As DataRow In tb.Rows
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select * from subprodutos where CodigoProduto = @p0 order by Id", {New MySqlParameter("@p0", lblID.Text)})
+        If Not IsNothing(vTabela) Then
+            For Each vRow As DataRow In vTabela.Rows
                 Dim i As Integer = grdProdutos.Rows.Add()
                 grdProdutos.Rows(i).Cells("colbCodigoProduto").Value = vRow("CodigoComponente").ToString
                 Procura_Componente(i)
@@ -484,17 +484,17 @@ Partial Public Class fProdutosCad
     End Sub
     Private Sub Procura_Componente(varRow As Integer)
         Dim vCodigo As String = grdProdutos.Rows(varRow).Cells("colbCodigoProduto").FormattedValue
-        Dim tb As DataTable = Nothing
-        If vCodigo.Trim <> "" Then tb = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0 or CodigoBarras = @p1", {New MySqlParameter("@p0", Digito6(vCodigo)), New MySqlParameter("@p1", vCodigo)})
-        If IsNothing(tb) OrElse tb.Rows.Count = 0 OrElse tb.Rows(0)("CodigoProduto").ToString = lblID.Text Then
+        Dim vTabela As DataTable = Nothing
+        If vCodigo.Trim <> "" Then vTabela = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0 or CodigoBarras = @p1", {New MySqlParameter("@p0", Digito6(vCodigo)), New MySqlParameter("@p1", vCodigo)})
+        If IsNothing(vTabela) OrElse vTabela.Rows.Count = 0 OrElse vTabela.Rows(0)("CodigoProduto").ToString = lblID.Text Then
             grdProdutos.Rows(varRow).Cells("colbCodigoProduto").Value = ""
             grdProdutos.Rows(varRow).Cells("colbDescricao").Value = ""
             Exit Sub
         End If
-        grdProdutos.Rows(varRow).Cells("colbCodigoProduto").Value = tb.Rows(0)("CodigoProduto").ToString
-        grdProdutos.Rows(varRow).Cells("colbDescricao").Value = tb.Rows(0)("Descricao").ToString
-        grdProdutos.Rows(varRow).Cells("colbUnidade").Value = tb.Rows(0)("Unidade").ToString
-        grdProdutos.Rows(varRow).Cells("colbValorUnitario").Value = Moeda(tb.Rows(0)("PrecoVenda").ToString, "0,00")
+        grdProdutos.Rows(varRow).Cells("colbCodigoProduto").Value = vTabela.Rows(0)("CodigoProduto").ToString
+        grdProdutos.Rows(varRow).Cells("colbDescricao").Value = vTabela.Rows(0)("Descricao").ToString
+        grdProdutos.Rows(varRow).Cells("colbUnidade").Value = vTabela.Rows(0)("Unidade").ToString
+        grdProdutos.Rows(varRow).Cells("colbValorUnitario").Value = Moeda(vTabela.Rows(0)("PrecoVenda").ToString, "0,00")
         If Not IsNumeric(grdProdutos.Rows(varRow).Cells("colbQuantidade").FormattedValue) Then grdProdutos.Rows(varRow).Cells("colbQuantidade").Value = "1"
     End Sub
     Private Sub Calcula_SubTotal(varRow As Integer)
@@ -534,17 +534,17 @@ Partial Public Class fProdutosCad
         Dim vQtdLinhas As Integer = 0
         For i As Integer = 0 To grdProdutos.Rows.Count - 1
             If grdProdutos.Rows(i).IsNewRow OrElse grdProdutos.Rows(i).Cells("colbDescricao").FormattedValue = "" Then Continue For
-            Dim r As DataRow = vlADOCom.FindRow("subprodutos", "+")
-            r("CodigoProduto") = lblID.Text
-            r("CodigoComponente") = grdProdutos.Rows(i).Cells("colbCodigoProduto").FormattedValue
-            r("Quantidade") = Valor(grdProdutos.Rows(i).Cells("colbQuantidade").FormattedValue)
+            Dim vRow As DataRow = vlADOCom.FindRow("subprodutos", "+")
+            vRow("CodigoProduto") = lblID.Text
+            vRow("CodigoComponente") = grdProdutos.Rows(i).Cells("colbCodigoProduto").FormattedValue
+            vRow("Quantidade") = Valor(grdProdutos.Rows(i).Cells("colbQuantidade").FormattedValue)
             vlADOCom.UpdateRow(Nothing)
             vQtdLinhas += 1
         Next
-        Dim rP As DataRow = vlADOCom.FindRow("produtos", "Id = " & varIdProduto)
-        rP("TipoItem") = If(vQtdLinhas > 0, "05", If(cCombobox.GetValue(cboTipoItem) = "05", "00", cCombobox.GetValue(cboTipoItem)))
+        Dim vRowProduto As DataRow = vlADOCom.FindRow("produtos", "Id = " & varIdProduto)
+        vRowProduto("TipoItem") = If(vQtdLinhas > 0, "05", If(cCombobox.GetValue(cboTipoItem) = "05", "00", cCombobox.GetValue(cboTipoItem)))
         vlADOCom.UpdateRow(Nothing)
-        cCombobox.SetIndex(cboTipoItem, rP("TipoItem").ToString)
+        cCombobox.SetIndex(cboTipoItem, vRowProduto("TipoItem").ToString)
         Return True
     End Function
     Private Sub btnDesfazSub_Click(sender As Object, e As EventArgs) Handles btnDesfazSub.Click
@@ -564,20 +564,20 @@ Partial Public Class fProdutosCad
         varLblEstoque.Text = ""
         If varTxt.Text.Trim = "" Then Return False
         varTxt.Text = Digito6(varTxt.Text)
-        Dim tb As DataTable = vlADOCom.FillTable("Select Descricao from estoque_locais where Codigo = @p0", {New MySqlParameter("@p0", varTxt.Text)})
-        If IsNothing(tb) OrElse tb.Rows.Count = 0 Then
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select Descricao from estoque_locais where Codigo = @p0", {New MySqlParameter("@p0", varTxt.Text)})
+        If IsNothing(vTabela) OrElse vTabela.Rows.Count = 0 Then
             mPNAlert.ShowAlert("Local de estoque não encontrado", PNAlertType.Warning, varTxt.Text)
             Return False
         End If
-        varLblLocal.Text = tb.Rows(0)("Descricao").ToString
+        varLblLocal.Text = vTabela.Rows(0)("Descricao").ToString
         varLblEstoque.Text = Format(Estoque_Local(varTxt.Text), "0.000")
         Return True
     End Function
     Private Function Estoque_Local(varLocal As String) As Double
         If lblID.Text = "" Then Return 0
-        Dim tb As DataTable = vlADOCom.FillTable("Select EstQuantidade_" & Digito6(varLocal) & " as Estoque from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", lblID.Text)})
-        If IsNothing(tb) OrElse tb.Rows.Count = 0 Then Return 0
-        Return Valor(tb.Rows(0)("Estoque"))
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select EstQuantidade_" & Digito6(varLocal) & " as Estoque from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", lblID.Text)})
+        If IsNothing(vTabela) OrElse vTabela.Rows.Count = 0 Then Return 0
+        Return Valor(vTabela.Rows(0)("Estoque"))
     End Function
     Private Function Busca_Local(varTxt As PN_Text, varLblLocal As Label, varLblEstoque As Label) As Boolean
         If Not Busca_Geral("estoque_locais", "Locais de estoque", varTxt) Then Return False
@@ -674,18 +674,18 @@ Partial Public Class fProdutosCad
         cEstoque.Produtos_MovEstoque(vlADOCom, vRef, Now, txtEBLocal.Text, lblID.Text, vQtd, "S", "Baixa", txtEBMotivo.Text, vCusto)
         cEstoque.Calcula_EstoqueTotal(vlADOCom)
         If txtEBPlanoContas.Text <> "" Then
-            Dim r As DataRow = vlADOCom.FindRow("caixa_demonstrativo", "+")
-            r("DataLancamento") = Now
-            r("DataMovimento") = Today
-            r("CodigoLoja") = txtEBLocal.Text
-            r("Id_Referencia") = vRef
-            r("NumeroDocumento") = vRef
-            r("Caixa") = txtEBCaixaInc.Text
-            r("PlanoContas") = txtEBPlanoContas.Text
-            r("CentroCusto") = txtEBCentroCusto.Text
-            r("TipoES") = "S"
-            r("Historico") = "Baixa de estoque " & lblID.Text & " - " & txtDescricao.Text & ": " & txtEBMotivo.Text
-            r("Valor") = Math.Round(vQtd * vCusto, 2)
+            Dim vRow As DataRow = vlADOCom.FindRow("caixa_demonstrativo", "+")
+            vRow("DataLancamento") = Now
+            vRow("DataMovimento") = Today
+            vRow("CodigoLoja") = txtEBLocal.Text
+            vRow("Id_Referencia") = vRef
+            vRow("NumeroDocumento") = vRef
+            vRow("Caixa") = txtEBCaixaInc.Text
+            vRow("PlanoContas") = txtEBPlanoContas.Text
+            vRow("CentroCusto") = txtEBCentroCusto.Text
+            vRow("TipoES") = "S"
+            vRow("Historico") = "Baixa de estoque " & lblID.Text & " - " & txtDescricao.Text & ": " & txtEBMotivo.Text
+            vRow("Valor") = Math.Round(vQtd * vCusto, 2)
             vlADOCom.UpdateRow(Nothing)
         End If
         Procura_Local(txtEBLocal, lblEBLocal, lblEBEstoqueA)
@@ -700,14 +700,14 @@ Partial Public Class fProdutosCad
         grdEstoque.Rows.Clear()
         tabEstoque.SelectedTab = TabPage6
         If lblID.Text = "" Then Exit Sub
-        Dim tb As DataTable = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", lblID.Text)})
-        Dim tbLocais As DataTable = vlADOCom.FillTable("Select * from estoque_locais order by Codigo")
-        If IsNothing(tb) OrElse tb.Rows.Count = 0 OrElse IsNothing(tbLocais) Then Exit Sub
-        For Each vLocal As DataRow In tbLocais.Rows
-            grdEstoque.Rows.Add(vLocal("Codigo").ToString & " - " & vLocal("Descricao").ToString, Format(Valor(tb.Rows(0)("EstQuantidade_" & vLocal("Codigo").ToString)), "0.000"))
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select * from produtos where CodigoProduto = @p0", {New MySqlParameter("@p0", lblID.Text)})
+        Dim vTabelaLocais As DataTable = vlADOCom.FillTable("Select * from estoque_locais order by Codigo")
+        If IsNothing(vTabela) OrElse vTabela.Rows.Count = 0 OrElse IsNothing(vTabelaLocais) Then Exit Sub
+        For Each vLocal As DataRow In vTabelaLocais.Rows
+            grdEstoque.Rows.Add(vLocal("Codigo").ToString & " - " & vLocal("Descricao").ToString, Format(Valor(vTabela.Rows(0)("EstQuantidade_" & vLocal("Codigo").ToString)), "0.000"))
         Next
-        grdEstoque.Rows.Add("Comprometido (reservas)", Format(Valor(tb.Rows(0)("EstoqueComprometido")), "0.000"))
-        grdEstoque.Rows.Add("Total", Format(Valor(tb.Rows(0)("estoquetotal")), "0.000"))
+        grdEstoque.Rows.Add("Comprometido (reservas)", Format(Valor(vTabela.Rows(0)("EstoqueComprometido")), "0.000"))
+        grdEstoque.Rows.Add("Total", Format(Valor(vTabela.Rows(0)("estoquetotal")), "0.000"))
     End Sub
     ''' <summary>Lista do produto na página de movimentos: V = vendas, C = compras, M = todos os movimentos de estoque.</summary>
     Public Sub Lista_Movimentos(varTipo As String)
@@ -788,10 +788,10 @@ Partial Public Class fProdutosCad
         Next
         vLinhas.Add("")
         vLinhas.Add("Últimos movimentos de estoque:")
-        Dim tb As DataTable = vlADOCom.FillTable("Select * from produtos_movestoquef where CodigoProduto = @p0 order by DataMovimento desc, Id desc limit 20", {New MySqlParameter("@p0", lblID.Text)})
-        For Each r As DataRow In tb.Rows
-            vLinhas.Add("    " & cFormat.Data(r("DataMovimento")) & "  " & r("CodigoLoja").ToString & "  " & r("TipoES").ToString & "  " &
-                        Format(Valor(r("Quantidade")), "0.000") & "  " & r("CodigoHistorico").ToString & "  " & r("Complemento").ToString)
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select * from produtos_movestoquef where CodigoProduto = @p0 order by DataMovimento desc, Id desc limit 20", {New MySqlParameter("@p0", lblID.Text)})
+        For Each vRowMov As DataRow In vTabela.Rows
+            vLinhas.Add("    " & cFormat.Data(vRowMov("DataMovimento")) & "  " & vRowMov("CodigoLoja").ToString & "  " & vRowMov("TipoES").ToString & "  " &
+                        Format(Valor(vRowMov("Quantidade")), "0.000") & "  " & vRowMov("CodigoHistorico").ToString & "  " & vRowMov("Complemento").ToString)
         Next
         Dim vTop As Double = 60
         For Each vLinha As String In vLinhas
@@ -829,23 +829,23 @@ Partial Public Class fProdutosCad
     ''' lida por fOperacoesInt.Procura_Produto.
     ''' </summary>
     Public Function Exporta_Filizola() As String
-        Dim tb As DataTable = vlADOCom.FillTable("Select CodigoBarras, Descricao, Unidade, PrecoVenda from produtos where Ativo = '1' and CodigoBarras like '2______' order by CodigoBarras")
-        If IsNothing(tb) OrElse tb.Rows.Count = 0 Then
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select CodigoBarras, Descricao, Unidade, PrecoVenda from produtos where Ativo = '1' and CodigoBarras like '2______' order by CodigoBarras")
+        If IsNothing(vTabela) OrElse vTabela.Rows.Count = 0 Then
             lblStatusBalancas.Text = "Nenhum produto de balança"
             Return ""
         End If
         Dim vPasta As String = vlADOCom.Config_Get("Balanca.Filizola.Pasta", System.IO.Path.Combine(App_Path(), "Balancas"), vgNTerminal)
         System.IO.Directory.CreateDirectory(vPasta)
         Dim vTexto As New System.Text.StringBuilder
-        For Each r As DataRow In tb.Rows
-            Dim vTipo As String = If(r("Unidade").ToString.ToUpper = "KG", "P", "U")
-            Dim vDescricao As String = cFormat.ASCII_Puro(r("Descricao").ToString).ToUpper.PadRight(22).Substring(0, 22)
-            Dim vPreco As String = Format(Math.Round(Valor(r("PrecoVenda")) * 100), "0000000")
-            vTexto.Append(Mid(r("CodigoBarras").ToString, 2, 6) & vTipo & vDescricao & vPreco & "000" & vbCrLf)
+        For Each vRow As DataRow In vTabela.Rows
+            Dim vTipo As String = If(vRow("Unidade").ToString.ToUpper = "KG", "P", "U")
+            Dim vDescricao As String = cFormat.ASCII_Puro(vRow("Descricao").ToString).ToUpper.PadRight(22).Substring(0, 22)
+            Dim vPreco As String = Format(Math.Round(Valor(vRow("PrecoVenda")) * 100), "0000000")
+            vTexto.Append(Mid(vRow("CodigoBarras").ToString, 2, 6) & vTipo & vDescricao & vPreco & "000" & vbCrLf)
         Next
         Dim vArquivo As String = System.IO.Path.Combine(vPasta, "CADTXT.TXT")
         System.IO.File.WriteAllText(vArquivo, vTexto.ToString, System.Text.Encoding.ASCII) ' texto puro, sem BOM, como a balança lê
-        lblStatusBalancas.Text = tb.Rows.Count & " produto(s) exportado(s) para " & vArquivo
+        lblStatusBalancas.Text = vTabela.Rows.Count & " produto(s) exportado(s) para " & vArquivo
         Return vArquivo
     End Function
 
