@@ -60,9 +60,9 @@ Partial Public Class fCaixaOrcamento
         dtEditFim.Value = vIni.AddMonths(11)
         ' Levels of the plan of accounts: one per part of the longest code ("1.01.001" has 3).
         Dim vNiveis As Integer = 1
-        Dim tb As DataTable = vlADOCom.FillTable("caixa_planocontas", "Codigo")
-        If Not IsNothing(tb) Then
-            For Each vRow As DataRow In tb.Rows
+        Dim vTabela As DataTable = vlADOCom.FillTable("caixa_planocontas", "Codigo")
+        If Not IsNothing(vTabela) Then
+            For Each vRow As DataRow In vTabela.Rows
                 vNiveis = Math.Max(vNiveis, vRow("Codigo").ToString.Split("."c).Length)
             Next
         End If
@@ -103,21 +103,21 @@ Partial Public Class fCaixaOrcamento
         If Val(cFormat.MoedaMySQL(txtValorIni.Text, "0")) > 0 Then vFiltro &= " And ValorParcela >= @p" & vParametros.Count : vParametros.Add(New MySqlParameter("@p" & vParametros.Count, Val(cFormat.MoedaMySQL(txtValorIni.Text, "0"))))
         If Val(cFormat.MoedaMySQL(txtValorFim.Text, "0")) > 0 Then vFiltro &= " And ValorParcela <= @p" & vParametros.Count : vParametros.Add(New MySqlParameter("@p" & vParametros.Count, Val(cFormat.MoedaMySQL(txtValorFim.Text, "0"))))
 
-        Dim tbPC As DataTable = vlADOCom.FillTable("Select Id, TipoES, Codigo, Descricao From caixa_planocontas Where (@p0 = '' Or Codigo = @p0) Order by Codigo", {New MySqlParameter("@p0", txtCodigoPC.Text)})
-        Dim tbPrev As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(Valor) As Valor From caixa_orcamento Where Mes Between @p0 And @p1 Group by PlanoContas", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)})
-        Dim tbReal As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(Valor) As Valor From caixa_demonstrativo Where DataMovimento Between @p0 And @p1 + Interval 1 Day" &
+        Dim vTabelaPC As DataTable = vlADOCom.FillTable("Select Id, TipoES, Codigo, Descricao From caixa_planocontas Where (@p0 = '' Or Codigo = @p0) Order by Codigo", {New MySqlParameter("@p0", txtCodigoPC.Text)})
+        Dim vTabelaPrev As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(Valor) As Valor From caixa_orcamento Where Mes Between @p0 And @p1 Group by PlanoContas", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)})
+        Dim vTabelaReal As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(Valor) As Valor From caixa_demonstrativo Where DataMovimento Between @p0 And @p1 + Interval 1 Day" &
                                            If(txtDocumento.Text <> "", " And NumeroDocumento Like @p2", "") & " Group by PlanoContas", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim), New MySqlParameter("@p2", "%" & txtDocumento.Text & "%")})
-        Dim tbComp As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(ValorParcela) As Valor From contas_rp Where Situacao = '00' And Vencimento Between @p0 And @p1" & vFiltro & " Group by PlanoContas", vParametros.ToArray)
+        Dim vTabelaComp As DataTable = vlADOCom.FillTable("Select PlanoContas, Sum(ValorParcela) As Valor From contas_rp Where Situacao = '00' And Vencimento Between @p0 And @p1" & vFiltro & " Group by PlanoContas", vParametros.ToArray)
 
         Dim vNivel As Integer = cboNivel.SelectedIndex
         Dim vTotReceitas, vTotDespesas As Double
         grdPrevisto.Rows.Clear()
-        For Each vPC As DataRow In tbPC.Rows
+        For Each vPC As DataRow In vTabelaPC.Rows
             Dim vCodigo As String = vPC("Codigo").ToString
             If vNivel > 0 AndAlso vCodigo.Split("."c).Length <> vNivel Then Continue For
-            Dim vPrevisto As Double = Soma(tbPrev, vCodigo, vNivel > 0)
-            Dim vRealizado As Double = Soma(tbReal, vCodigo, vNivel > 0)
-            Dim vComprometido As Double = Soma(tbComp, vCodigo, vNivel > 0)
+            Dim vPrevisto As Double = Soma(vTabelaPrev, vCodigo, vNivel > 0)
+            Dim vRealizado As Double = Soma(vTabelaReal, vCodigo, vNivel > 0)
+            Dim vComprometido As Double = Soma(vTabelaComp, vCodigo, vNivel > 0)
             grdPrevisto.Rows.Add(vPC("Id"), vPC("TipoES"), vCodigo, vPC("Descricao"), vPrevisto, vRealizado, vComprometido, vPrevisto - vRealizado - vComprometido)
             If vPC("TipoES").ToString = "E" Then vTotReceitas += vPrevisto Else vTotDespesas += vPrevisto
         Next
@@ -167,11 +167,11 @@ Partial Public Class fCaixaOrcamento
             vCol.Tag = vMes
             vMes = vMes.AddMonths(1)
         Loop
-        Dim tbPC As DataTable = vlADOCom.FillTable("Select Id, TipoES, Codigo, Descricao From caixa_planocontas Order by Codigo")
-        Dim tbOrc As DataTable = vlADOCom.FillTable("Select PlanoContas, Mes, Valor From caixa_orcamento Where Mes Between @p0 And @p1", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)})
-        For Each vPC As DataRow In tbPC.Rows
+        Dim vTabelaPC As DataTable = vlADOCom.FillTable("Select Id, TipoES, Codigo, Descricao From caixa_planocontas Order by Codigo")
+        Dim vTabelaOrc As DataTable = vlADOCom.FillTable("Select PlanoContas, Mes, Valor From caixa_orcamento Where Mes Between @p0 And @p1", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)})
+        For Each vPC As DataRow In vTabelaPC.Rows
             Dim vLinha As Integer = grdPrevisao.Rows.Add(vPC("Id"), vPC("TipoES"), vPC("Codigo"), vPC("Descricao"), 0)
-            For Each vOrc As DataRow In tbOrc.Select("PlanoContas = '" & vPC("Codigo").ToString.Replace("'", "''") & "'")
+            For Each vOrc As DataRow In vTabelaOrc.Select("PlanoContas = '" & vPC("Codigo").ToString.Replace("'", "''") & "'")
                 For c As Integer = colPJaneiro.Index To grdPrevisao.Columns.Count - 1
                     If CDate(grdPrevisao.Columns(c).Tag) = CDate(vOrc("Mes")) Then grdPrevisao.Rows(vLinha).Cells(c).Value = CDbl(vOrc("Valor"))
                 Next
@@ -218,10 +218,10 @@ Partial Public Class fCaixaOrcamento
     ' ----- Fluxo de Caixa (contas_rp open, by due date, with the running balance) -----
     Private Sub btnFluxo_Click(sender As Object, e As EventArgs) Handles btnFluxo.Click
         Dim vIni As Date = MesIni(dtPrevistoIni.Value), vFim As Date = MesFim(dtPrevistoFim.Value)
-        Dim tbSaldo As DataTable = vlADOCom.FillTable("Select Sum(If(TipoES = 'S', -Valor, Valor)) As Saldo From caixa_demonstrativo")
-        Dim vSaldo As Double = Val(tbSaldo.Rows(0)("Saldo").ToString.Replace(",", "."))
+        Dim vTabelaSaldo As DataTable = vlADOCom.FillTable("Select Sum(If(TipoES = 'S', -Valor, Valor)) As Saldo From caixa_demonstrativo")
+        Dim vSaldo As Double = Val(vTabelaSaldo.Rows(0)("Saldo").ToString.Replace(",", "."))
         LblFSaldo.Text = cFormat.Moeda(vSaldo, "0,00", 2)
-        Dim tb As DataTable = vlADOCom.FillTable("Select contas_rp.Id, TipoRP, Vencimento, clientes.Nome As NomeParticipante, contas_rp.PlanoContas, " &
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select contas_rp.Id, TipoRP, Vencimento, clientes.Nome As NomeParticipante, contas_rp.PlanoContas, " &
                                        "caixa_planocontas.Descricao As DPlanoContas, ValorParcela, centrocusto.Descricao As DCentroCusto, NumeroDocumento " &
                                        "From contas_rp Left Join clientes On clientes.Codigo = contas_rp.CodigoParticipante " &
                                        "Left Join caixa_planocontas On caixa_planocontas.Codigo = contas_rp.PlanoContas " &
@@ -229,7 +229,7 @@ Partial Public Class fCaixaOrcamento
                                        "Where contas_rp.Situacao = '00' And Vencimento Between @p0 And @p1 Order by Vencimento, contas_rp.Id", {New MySqlParameter("@p0", vIni), New MySqlParameter("@p1", vFim)})
         Dim vReceitas, vDespesas As Double
         grdFluxo.Rows.Clear()
-        For Each vRow As DataRow In tb.Rows
+        For Each vRow As DataRow In vTabela.Rows
             Dim vValor As Double = CDbl(vRow("ValorParcela"))
             If vRow("TipoRP").ToString = "P" Then vValor = -vValor : vDespesas -= vValor Else vReceitas += vValor
             vSaldo += vValor
@@ -248,8 +248,8 @@ Partial Public Class fCaixaOrcamento
         Dim vLinha As DataGridViewRow = grdFluxo.Rows(e.RowIndex)
         Dim vCodigo As String = If(vLinha.Cells(e.ColumnIndex).Value, "").ToString.Trim
         If vCodigo = varValorAnteriorCell Then Exit Sub
-        Dim tb As DataTable = vlADOCom.FillTable("Select Descricao From caixa_planocontas Where Codigo = @p0", {New MySqlParameter("@p0", vCodigo)})
-        If tb.Rows.Count = 0 Then
+        Dim vTabela As DataTable = vlADOCom.FillTable("Select Descricao From caixa_planocontas Where Codigo = @p0", {New MySqlParameter("@p0", vCodigo)})
+        If vTabela.Rows.Count = 0 Then
             mPNAlert.ShowAlert("Plano de contas não encontrado", PNAlertType.Warning, vCodigo)
             vLinha.Cells(e.ColumnIndex).Value = varValorAnteriorCell
             Exit Sub
@@ -259,7 +259,7 @@ Partial Public Class fCaixaOrcamento
         vCmd.Parameters.AddWithValue("@pc", vCodigo)
         vCmd.Parameters.AddWithValue("@id", vLinha.Cells("colFId").Value)
         vCmd.ExecuteNonQuery()
-        vLinha.Cells("colFPlanContas").Value = tb.Rows(0)("Descricao")
+        vLinha.Cells("colFPlanContas").Value = vTabela.Rows(0)("Descricao")
     End Sub
 
 End Class
