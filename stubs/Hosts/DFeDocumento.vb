@@ -26,23 +26,23 @@ Public Class DFeDocumento
     ''' <summary>Number from text: a comma means pt-BR ("1234,50"), otherwise invariant ("1234.50").</summary>
     Public Shared Function Num(varTexto As String) As Decimal
         If String.IsNullOrWhiteSpace(varTexto) Then Return 0
-        Dim v As Decimal
+        Dim vNum As Decimal
         If varTexto.Contains(",") Then
-            Decimal.TryParse(varTexto.Trim, NumberStyles.Any, BR, v)
+            Decimal.TryParse(varTexto.Trim, NumberStyles.Any, BR, vNum)
         Else
-            Decimal.TryParse(varTexto.Trim, NumberStyles.Any, INV, v)
+            Decimal.TryParse(varTexto.Trim, NumberStyles.Any, INV, vNum)
         End If
-        Return v
+        Return vNum
     End Function
 
     Public Shared Function F(varValor As Decimal, Optional varCasas As String = "0.00") As String
         Return varValor.ToString(varCasas, INV)
     End Function
 
-    Private Shared Function V(d As Dictionary(Of String, String), ParamArray varChaves() As String) As String
-        If d Is Nothing Then Return ""
-        For Each k In varChaves
-            If d.ContainsKey(k) AndAlso d(k).Trim <> "" Then Return d(k).Trim
+    Private Shared Function V(varDic As Dictionary(Of String, String), ParamArray varChaves() As String) As String
+        If varDic Is Nothing Then Return ""
+        For Each vChave In varChaves
+            If varDic.ContainsKey(vChave) AndAlso varDic(vChave).Trim <> "" Then Return varDic(vChave).Trim
         Next
         Return ""
     End Function
@@ -57,99 +57,99 @@ Public Class DFeDocumento
         Dim vSecoes As New Dictionary(Of String, Dictionary(Of String, String))(StringComparer.OrdinalIgnoreCase)
         Dim vAtual As Dictionary(Of String, String) = Nothing
         For Each vLinha In varTexto.Replace(ChrW(&HFEFF), "").Split({vbCrLf, vbLf}, StringSplitOptions.None)
-            Dim l = vLinha.Trim
-            If l.StartsWith("[") AndAlso l.EndsWith("]") Then
+            Dim vLinhaLimpa = vLinha.Trim
+            If vLinhaLimpa.StartsWith("[") AndAlso vLinhaLimpa.EndsWith("]") Then
                 vAtual = NovoDic()
-                vSecoes(l.Substring(1, l.Length - 2).Trim) = vAtual
-            ElseIf l.Contains("=") AndAlso vAtual IsNot Nothing Then
-                Dim p = l.IndexOf("="c)
-                vAtual(l.Substring(0, p).Trim) = l.Substring(p + 1).Trim
+                vSecoes(vLinhaLimpa.Substring(1, vLinhaLimpa.Length - 2).Trim) = vAtual
+            ElseIf vLinhaLimpa.Contains("=") AndAlso vAtual IsNot Nothing Then
+                Dim vPosIgual = vLinhaLimpa.IndexOf("="c)
+                vAtual(vLinhaLimpa.Substring(0, vPosIgual).Trim) = vLinhaLimpa.Substring(vPosIgual + 1).Trim
             End If
         Next
-        Dim S = Function(nome As String) As Dictionary(Of String, String)
-                    Return If(vSecoes.ContainsKey(nome), vSecoes(nome), Nothing)
+        Dim vSecao = Function(varNome As String) As Dictionary(Of String, String)
+                    Return If(vSecoes.ContainsKey(varNome), vSecoes(varNome), Nothing)
                 End Function
-        Dim d As New DFeDocumento
-        Dim ide = S("Identificacao")
-        For Each k In {"cNF", "natOp", "mod", "serie", "nNF", "tpNF", "idDest", "indFinal", "indPres", "tpAmb", "finNFe", "tpEmis", "indPag"}
-            d.Ide(k) = V(ide, k)
+        Dim vDoc As New DFeDocumento
+        Dim vIde = vSecao("Identificacao")
+        For Each vChave In {"cNF", "natOp", "mod", "serie", "nNF", "tpNF", "idDest", "indFinal", "indPres", "tpAmb", "finNFe", "tpEmis", "indPag"}
+            vDoc.Ide(vChave) = V(vIde, vChave)
         Next
-        d.Ide("dhEmi") = V(ide, "dhEmi", "dEmi")
-        Dim em = S("Emitente")
-        d.Emit("CNPJ") = Digitos(V(em, "CNPJCPF", "CNPJ"))
-        For Each k In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP"}
-            d.Emit(k) = V(em, k)
+        vDoc.Ide("dhEmi") = V(vIde, "dhEmi", "dEmi")
+        Dim vEmit = vSecao("Emitente")
+        vDoc.Emit("CNPJ") = Digitos(V(vEmit, "CNPJCPF", "CNPJ"))
+        For Each vChave In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP"}
+            vDoc.Emit(vChave) = V(vEmit, vChave)
         Next
-        d.Emit("fone") = V(em, "Fone")
-        Dim de = S("Destinatario")
-        If de IsNot Nothing Then
-            d.Dest = NovoDic()
-            d.Dest("CPFCNPJ") = Digitos(V(de, "CNPJCPF", "CPF", "CNPJ"))
-            d.Dest("xNome") = V(de, "xNome", "NomeRazao")
-            d.Dest("xLgr") = V(de, "xLgr", "Logradouro")
-            d.Dest("nro") = V(de, "nro", "Numero")
-            d.Dest("xBairro") = V(de, "xBairro", "Bairro")
-            d.Dest("cMun") = V(de, "cMun", "CidadeCod")
-            d.Dest("xMun") = V(de, "xMun", "Cidade")
-            d.Dest("UF") = V(de, "UF")
+        vDoc.Emit("fone") = V(vEmit, "Fone")
+        Dim vDest = vSecao("Destinatario")
+        If vDest IsNot Nothing Then
+            vDoc.Dest = NovoDic()
+            vDoc.Dest("CPFCNPJ") = Digitos(V(vDest, "CNPJCPF", "CPF", "CNPJ"))
+            vDoc.Dest("xNome") = V(vDest, "xNome", "NomeRazao")
+            vDoc.Dest("xLgr") = V(vDest, "xLgr", "Logradouro")
+            vDoc.Dest("nro") = V(vDest, "nro", "Numero")
+            vDoc.Dest("xBairro") = V(vDest, "xBairro", "Bairro")
+            vDoc.Dest("cMun") = V(vDest, "cMun", "CidadeCod")
+            vDoc.Dest("xMun") = V(vDest, "xMun", "Cidade")
+            vDoc.Dest("UF") = V(vDest, "UF")
         End If
         Dim i As Integer = 1
-        Do While S("Produto" & Format(i, "000")) IsNot Nothing
-            Dim sq = Format(i, "000")
-            Dim p = S("Produto" & sq), ic = S("ICMS" & sq), pis = S("PIS" & sq), cof = S("COFINS" & sq), ipi = S("IPI" & sq)
-            Dim it = NovoDic()
-            it("cProd") = V(p, "cProd", "Codigo") : it("cEAN") = V(p, "cEAN") : it("xProd") = V(p, "xProd", "Descricao")
-            it("NCM") = V(p, "NCM") : it("cBenef") = V(p, "cBenef") : it("CFOP") = V(p, "CFOP") : it("uCom") = V(p, "uCom", "Unidade")
-            it("qCom") = F(Num(V(p, "qCom", "Quantidade")), "0.0000") : it("vUnCom") = F(Num(V(p, "vUnCom")), "0.0000")
-            it("vProd") = F(Num(V(p, "vProd"))) : it("vDesc") = F(Num(V(p, "vDesc"))) : it("vFrete") = F(Num(V(p, "vFrete"))) : it("vOutro") = F(Num(V(p, "vOutro")))
-            it("orig") = V(ic, "orig", "Origem") : it("CST") = V(ic, "CST") : it("CSOSN") = V(ic, "CSOSN")
-            it("vBC") = F(Num(V(ic, "vBC"))) : it("pICMS") = F(Num(V(ic, "pICMS"))) : it("vICMS") = F(Num(V(ic, "vICMS")))
-            it("vBCST") = F(Num(V(ic, "vBCST"))) : it("vICMSST") = F(Num(V(ic, "vICMSST")))
-            it("CSTPIS") = V(pis, "CST") : it("vBCPIS") = F(Num(V(pis, "vBC", "ValorBase"))) : it("pPIS") = F(Num(V(pis, "pPIS", "Aliquota")), "0.0000") : it("vPIS") = F(Num(V(pis, "vPIS", "Valor")))
-            it("CSTCOFINS") = V(cof, "CST") : it("vBCCOFINS") = F(Num(V(cof, "vBC", "ValorBase"))) : it("pCOFINS") = F(Num(V(cof, "pCOFINS", "Aliquota")), "0.0000") : it("vCOFINS") = F(Num(V(cof, "vCOFINS", "Valor")))
-            it("vIPI") = F(Num(V(ipi, "vIPI", "Valor")))
-            Dim ib = S("IBSCBS" & sq)
-            If ib IsNot Nothing Then
-                it("CSTIBS") = V(ib, "CST") : it("cClassTrib") = V(ib, "cClassTrib")
-                it("vBCIBS") = F(Num(V(S("gIBSCBS" & sq), "vBC")))
-                it("pIBSUF") = F(Num(V(S("gIBSUF" & sq), "pIBSUF")), "0.0000") : it("vIBSUF") = F(Num(V(S("gIBSUF" & sq), "vIBSUF")))
-                it("pIBSMun") = F(Num(V(S("gIBSMUN" & sq), "pIBSMUN")), "0.0000") : it("vIBSMun") = F(Num(V(S("gIBSMUN" & sq), "vIBSMUN")))
-                it("vIBS") = F(Num(it("vIBSUF")) + Num(it("vIBSMun")))
-                it("pCBS") = F(Num(V(S("gCBS" & sq), "pCBS")), "0.0000") : it("vCBS") = F(Num(V(S("gCBS" & sq), "vCBS")))
+        Do While vSecao("Produto" & Format(i, "000")) IsNot Nothing
+            Dim vSeq = Format(i, "000")
+            Dim vProduto = vSecao("Produto" & vSeq), vICMS = vSecao("ICMS" & vSeq), vPIS = vSecao("PIS" & vSeq), vCOFINS = vSecao("COFINS" & vSeq), vIPI = vSecao("IPI" & vSeq)
+            Dim vItem = NovoDic()
+            vItem("cProd") = V(vProduto, "cProd", "Codigo") : vItem("cEAN") = V(vProduto, "cEAN") : vItem("xProd") = V(vProduto, "xProd", "Descricao")
+            vItem("NCM") = V(vProduto, "NCM") : vItem("cBenef") = V(vProduto, "cBenef") : vItem("CFOP") = V(vProduto, "CFOP") : vItem("uCom") = V(vProduto, "uCom", "Unidade")
+            vItem("qCom") = F(Num(V(vProduto, "qCom", "Quantidade")), "0.0000") : vItem("vUnCom") = F(Num(V(vProduto, "vUnCom")), "0.0000")
+            vItem("vProd") = F(Num(V(vProduto, "vProd"))) : vItem("vDesc") = F(Num(V(vProduto, "vDesc"))) : vItem("vFrete") = F(Num(V(vProduto, "vFrete"))) : vItem("vOutro") = F(Num(V(vProduto, "vOutro")))
+            vItem("orig") = V(vICMS, "orig", "Origem") : vItem("CST") = V(vICMS, "CST") : vItem("CSOSN") = V(vICMS, "CSOSN")
+            vItem("vBC") = F(Num(V(vICMS, "vBC"))) : vItem("pICMS") = F(Num(V(vICMS, "pICMS"))) : vItem("vICMS") = F(Num(V(vICMS, "vICMS")))
+            vItem("vBCST") = F(Num(V(vICMS, "vBCST"))) : vItem("vICMSST") = F(Num(V(vICMS, "vICMSST")))
+            vItem("CSTPIS") = V(vPIS, "CST") : vItem("vBCPIS") = F(Num(V(vPIS, "vBC", "ValorBase"))) : vItem("pPIS") = F(Num(V(vPIS, "pPIS", "Aliquota")), "0.0000") : vItem("vPIS") = F(Num(V(vPIS, "vPIS", "Valor")))
+            vItem("CSTCOFINS") = V(vCOFINS, "CST") : vItem("vBCCOFINS") = F(Num(V(vCOFINS, "vBC", "ValorBase"))) : vItem("pCOFINS") = F(Num(V(vCOFINS, "pCOFINS", "Aliquota")), "0.0000") : vItem("vCOFINS") = F(Num(V(vCOFINS, "vCOFINS", "Valor")))
+            vItem("vIPI") = F(Num(V(vIPI, "vIPI", "Valor")))
+            Dim vIBS = vSecao("IBSCBS" & vSeq)
+            If vIBS IsNot Nothing Then
+                vItem("CSTIBS") = V(vIBS, "CST") : vItem("cClassTrib") = V(vIBS, "cClassTrib")
+                vItem("vBCIBS") = F(Num(V(vSecao("gIBSCBS" & vSeq), "vBC")))
+                vItem("pIBSUF") = F(Num(V(vSecao("gIBSUF" & vSeq), "pIBSUF")), "0.0000") : vItem("vIBSUF") = F(Num(V(vSecao("gIBSUF" & vSeq), "vIBSUF")))
+                vItem("pIBSMun") = F(Num(V(vSecao("gIBSMUN" & vSeq), "pIBSMUN")), "0.0000") : vItem("vIBSMun") = F(Num(V(vSecao("gIBSMUN" & vSeq), "vIBSMUN")))
+                vItem("vIBS") = F(Num(vItem("vIBSUF")) + Num(vItem("vIBSMun")))
+                vItem("pCBS") = F(Num(V(vSecao("gCBS" & vSeq), "pCBS")), "0.0000") : vItem("vCBS") = F(Num(V(vSecao("gCBS" & vSeq), "vCBS")))
             End If
-            d.Itens.Add(it)
+            vDoc.Itens.Add(vItem)
             i += 1
         Loop
-        Dim t = S("Total")
-        d.Total("vBC") = F(Num(V(t, "vBC", "BaseICMS"))) : d.Total("vICMS") = F(Num(V(t, "vICMS", "ValorICMS")))
-        d.Total("vBCST") = F(Num(V(t, "vBCST", "BaseICMSSubstituicao"))) : d.Total("vST") = F(Num(V(t, "vST", "ValorICMSSubstituicao")))
-        d.Total("vProd") = F(Num(V(t, "vProd", "ValorProduto"))) : d.Total("vFrete") = F(Num(V(t, "vFrete", "ValorFrete")))
-        d.Total("vDesc") = F(Num(V(t, "vDesc", "ValorDesconto"))) : d.Total("vIPI") = F(Num(V(t, "vIPI", "ValorIPI")))
-        d.Total("vPIS") = F(Num(V(t, "vPIS", "ValorPIS"))) : d.Total("vCOFINS") = F(Num(V(t, "vCOFINS", "ValorCOFINS")))
-        d.Total("vOutro") = F(Num(V(t, "vOutro", "ValorOutrasDespesas"))) : d.Total("vNF") = F(Num(V(t, "vNF", "ValorNota")))
-        If S("IBSCBSTot") IsNot Nothing Then
-            d.Total("vBCIBSCBS") = F(Num(V(S("IBSCBSTot"), "vBCIBSCBS")))
-            d.Total("vIBS") = F(Num(V(S("gIBS"), "vIBS")))
-            d.Total("vCBS") = F(Num(V(S("gCBSTot"), "vCBS")))
+        Dim vTot = vSecao("Total")
+        vDoc.Total("vBC") = F(Num(V(vTot, "vBC", "BaseICMS"))) : vDoc.Total("vICMS") = F(Num(V(vTot, "vICMS", "ValorICMS")))
+        vDoc.Total("vBCST") = F(Num(V(vTot, "vBCST", "BaseICMSSubstituicao"))) : vDoc.Total("vST") = F(Num(V(vTot, "vST", "ValorICMSSubstituicao")))
+        vDoc.Total("vProd") = F(Num(V(vTot, "vProd", "ValorProduto"))) : vDoc.Total("vFrete") = F(Num(V(vTot, "vFrete", "ValorFrete")))
+        vDoc.Total("vDesc") = F(Num(V(vTot, "vDesc", "ValorDesconto"))) : vDoc.Total("vIPI") = F(Num(V(vTot, "vIPI", "ValorIPI")))
+        vDoc.Total("vPIS") = F(Num(V(vTot, "vPIS", "ValorPIS"))) : vDoc.Total("vCOFINS") = F(Num(V(vTot, "vCOFINS", "ValorCOFINS")))
+        vDoc.Total("vOutro") = F(Num(V(vTot, "vOutro", "ValorOutrasDespesas"))) : vDoc.Total("vNF") = F(Num(V(vTot, "vNF", "ValorNota")))
+        If vSecao("IBSCBSTot") IsNot Nothing Then
+            vDoc.Total("vBCIBSCBS") = F(Num(V(vSecao("IBSCBSTot"), "vBCIBSCBS")))
+            vDoc.Total("vIBS") = F(Num(V(vSecao("gIBS"), "vIBS")))
+            vDoc.Total("vCBS") = F(Num(V(vSecao("gCBSTot"), "vCBS")))
         End If
-        d.modFrete = If(V(S("Transportador"), "modFrete") = "", "9", V(S("Transportador"), "modFrete"))
+        vDoc.modFrete = If(V(vSecao("Transportador"), "modFrete") = "", "9", V(vSecao("Transportador"), "modFrete"))
         i = 1
-        Do While S("pag" & Format(i, "000")) IsNot Nothing
-            Dim pg = S("pag" & Format(i, "000"))
-            Dim vp = NovoDic()
-            vp("tPag") = V(pg, "tPag") : vp("xPag") = V(pg, "xPag") : vp("vPag") = F(Num(V(pg, "vPag")))
-            If V(pg, "vTroco") <> "" Then d.vTroco = F(Num(V(pg, "vTroco")))
-            d.Pags.Add(vp)
+        Do While vSecao("pag" & Format(i, "000")) IsNot Nothing
+            Dim vGrupoPag = vSecao("pag" & Format(i, "000"))
+            Dim vPag = NovoDic()
+            vPag("tPag") = V(vGrupoPag, "tPag") : vPag("xPag") = V(vGrupoPag, "xPag") : vPag("vPag") = F(Num(V(vGrupoPag, "vPag")))
+            If V(vGrupoPag, "vTroco") <> "" Then vDoc.vTroco = F(Num(V(vGrupoPag, "vTroco")))
+            vDoc.Pags.Add(vPag)
             i += 1
         Loop
-        d.infCpl = V(S("DadosAdicionais"), "infCpl")
-        Return d
+        vDoc.infCpl = V(vSecao("DadosAdicionais"), "infCpl")
+        Return vDoc
     End Function
 
     Private Shared Function X(varPai As XElement, varNome As String) As String
         If varPai Is Nothing Then Return ""
-        Dim e = varPai.Descendants.FirstOrDefault(Function(n) n.Name.LocalName = varNome)
-        Return If(e Is Nothing, "", e.Value.Trim)
+        Dim vElemento = varPai.Descendants.FirstOrDefault(Function(n) n.Name.LocalName = varNome)
+        Return If(vElemento Is Nothing, "", vElemento.Value.Trim)
     End Function
 
     Private Shared Function XE(varPai As XElement, varNome As String) As XElement
@@ -159,141 +159,141 @@ Public Class DFeDocumento
 
     ''' <summary>Reads the program's internal ("Migrate") XML written by NFe_VeltaTia.Gera_DFe_XML.</summary>
     Public Shared Function LeXMLMigrate(varTexto As String) As DFeDocumento
-        Dim r = XDocument.Parse(varTexto).Root
-        Dim d As New DFeDocumento
-        For Each k In {"cNF", "natOp", "indPag", "mod", "serie", "nNF", "finNFe", "idDest", "indFinal", "indPres", "tpAmb", "dhEmi"}
-            d.Ide(k) = X(r, k)
+        Dim vRaiz = XDocument.Parse(varTexto).Root
+        Dim vDoc As New DFeDocumento
+        For Each vChave In {"cNF", "natOp", "indPag", "mod", "serie", "nNF", "finNFe", "idDest", "indFinal", "indPres", "tpAmb", "dhEmi"}
+            vDoc.Ide(vChave) = X(vRaiz, vChave)
         Next
-        d.Ide("tpNF") = X(r, "tpNf")
-        d.Emit("CNPJ") = Digitos(X(r, "CNPJ_emit"))
-        For Each k In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP", "fone"}
-            d.Emit(k) = X(r, k)
+        vDoc.Ide("tpNF") = X(vRaiz, "tpNf")
+        vDoc.Emit("CNPJ") = Digitos(X(vRaiz, "CNPJ_emit"))
+        For Each vChave In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP", "fone"}
+            vDoc.Emit(vChave) = X(vRaiz, vChave)
         Next
-        Dim de = XE(r, "Dest")
-        If de IsNot Nothing Then
-            d.Dest = NovoDic()
-            d.Dest("CPFCNPJ") = Digitos(X(de, "CPF_dest") & X(de, "CNPJ_dest"))
-            For Each k In {"xNome", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF"}
-                d.Dest(k) = X(de, k & "_dest")
+        Dim vDest = XE(vRaiz, "Dest")
+        If vDest IsNot Nothing Then
+            vDoc.Dest = NovoDic()
+            vDoc.Dest("CPFCNPJ") = Digitos(X(vDest, "CPF_dest") & X(vDest, "CNPJ_dest"))
+            For Each vChave In {"xNome", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF"}
+                vDoc.Dest(vChave) = X(vDest, vChave & "_dest")
             Next
         End If
-        For Each ei In XE(r, "det").Elements
-            Dim it = NovoDic()
-            For Each k In {"cProd", "cEAN", "xProd", "NCM", "cBenef", "CFOP"}
-                it(k) = X(ei, k)
+        For Each vDet In XE(vRaiz, "det").Elements
+            Dim vItem = NovoDic()
+            For Each vChave In {"cProd", "cEAN", "xProd", "NCM", "cBenef", "CFOP"}
+                vItem(vChave) = X(vDet, vChave)
             Next
-            it("uCom") = X(ei, "uCOM") : it("qCom") = F(Num(X(ei, "qCOM")), "0.0000") : it("vUnCom") = F(Num(X(ei, "vUnCom")), "0.0000")
-            it("vProd") = F(Num(X(ei, "vProd"))) : it("vDesc") = F(Num(X(ei, "vDesc"))) : it("vFrete") = F(Num(X(ei, "vFrete"))) : it("vOutro") = F(Num(X(ei, "vOutro_item")))
-            Dim ic = XE(ei, "ICMS")
-            it("orig") = X(ic, "orig")
-            If X(r, "CRT") = "3" Then it("CST") = X(ic, "CST") Else it("CSOSN") = X(ic, "CST")
-            it("vBC") = F(Num(X(ic, "vBC"))) : it("pICMS") = F(Num(X(ic, "pICMS"))) : it("vICMS") = F(Num(X(ic, "vICMS_icms")))
-            it("vBCST") = F(Num(X(ic, "vBCST"))) : it("vICMSST") = F(Num(X(ic, "vICMSST_icms")))
-            it("CSTPIS") = X(ei, "CST_pis") : it("vBCPIS") = F(Num(X(ei, "vBC_pis"))) : it("pPIS") = F(Num(X(ei, "pPIS")), "0.0000") : it("vPIS") = F(Num(X(ei, "vPIS")))
-            it("CSTCOFINS") = X(ei, "CST_cofins") : it("vBCCOFINS") = F(Num(X(ei, "vBC_cofins"))) : it("pCOFINS") = F(Num(X(ei, "pCOFINS")), "0.0000") : it("vCOFINS") = F(Num(X(ei, "vCOFINS")))
-            it("vIPI") = F(Num(X(ei, "vIPI")))
-            d.Itens.Add(it)
+            vItem("uCom") = X(vDet, "uCOM") : vItem("qCom") = F(Num(X(vDet, "qCOM")), "0.0000") : vItem("vUnCom") = F(Num(X(vDet, "vUnCom")), "0.0000")
+            vItem("vProd") = F(Num(X(vDet, "vProd"))) : vItem("vDesc") = F(Num(X(vDet, "vDesc"))) : vItem("vFrete") = F(Num(X(vDet, "vFrete"))) : vItem("vOutro") = F(Num(X(vDet, "vOutro_item")))
+            Dim vICMS = XE(vDet, "ICMS")
+            vItem("orig") = X(vICMS, "orig")
+            If X(vRaiz, "CRT") = "3" Then vItem("CST") = X(vICMS, "CST") Else vItem("CSOSN") = X(vICMS, "CST")
+            vItem("vBC") = F(Num(X(vICMS, "vBC"))) : vItem("pICMS") = F(Num(X(vICMS, "pICMS"))) : vItem("vICMS") = F(Num(X(vICMS, "vICMS_icms")))
+            vItem("vBCST") = F(Num(X(vICMS, "vBCST"))) : vItem("vICMSST") = F(Num(X(vICMS, "vICMSST_icms")))
+            vItem("CSTPIS") = X(vDet, "CST_pis") : vItem("vBCPIS") = F(Num(X(vDet, "vBC_pis"))) : vItem("pPIS") = F(Num(X(vDet, "pPIS")), "0.0000") : vItem("vPIS") = F(Num(X(vDet, "vPIS")))
+            vItem("CSTCOFINS") = X(vDet, "CST_cofins") : vItem("vBCCOFINS") = F(Num(X(vDet, "vBC_cofins"))) : vItem("pCOFINS") = F(Num(X(vDet, "pCOFINS")), "0.0000") : vItem("vCOFINS") = F(Num(X(vDet, "vCOFINS")))
+            vItem("vIPI") = F(Num(X(vDet, "vIPI")))
+            vDoc.Itens.Add(vItem)
         Next
-        Dim t = XE(r, "Total")
-        For Each k In {"vBC", "vICMS", "vBCST", "vST", "vProd", "vFrete", "vDesc", "vIPI", "vPIS", "vCOFINS"}
-            d.Total(k) = F(Num(X(t, k & "_ttlnfe")))
+        Dim vTot = XE(vRaiz, "Total")
+        For Each vChave In {"vBC", "vICMS", "vBCST", "vST", "vProd", "vFrete", "vDesc", "vIPI", "vPIS", "vCOFINS"}
+            vDoc.Total(vChave) = F(Num(X(vTot, vChave & "_ttlnfe")))
         Next
-        d.Total("vOutro") = F(Num(X(t, "vOutro"))) : d.Total("vNF") = F(Num(X(t, "vNF")))
-        d.modFrete = If(X(r, "modFrete") = "", "9", X(r, "modFrete"))
-        Dim pg = XE(r, "pag")
-        If pg IsNot Nothing Then
-            For Each ep In pg.Elements.Where(Function(e) e.Name.LocalName = "pagItem")
-                Dim vp = NovoDic()
-                vp("tPag") = X(ep, "tPag") : vp("xPag") = X(ep, "xPag") : vp("vPag") = F(Num(X(ep, "vPag")))
-                d.Pags.Add(vp)
+        vDoc.Total("vOutro") = F(Num(X(vTot, "vOutro"))) : vDoc.Total("vNF") = F(Num(X(vTot, "vNF")))
+        vDoc.modFrete = If(X(vRaiz, "modFrete") = "", "9", X(vRaiz, "modFrete"))
+        Dim vGrupoPag = XE(vRaiz, "pag")
+        If vGrupoPag IsNot Nothing Then
+            For Each vItemPag In vGrupoPag.Elements.Where(Function(e) e.Name.LocalName = "pagItem")
+                Dim vPag = NovoDic()
+                vPag("tPag") = X(vItemPag, "tPag") : vPag("xPag") = X(vItemPag, "xPag") : vPag("vPag") = F(Num(X(vItemPag, "vPag")))
+                vDoc.Pags.Add(vPag)
             Next
-            d.vTroco = F(Num(X(pg, "vTroco")))
+            vDoc.vTroco = F(Num(X(vGrupoPag, "vTroco")))
         End If
-        d.infCpl = X(r, "infCpl")
-        Return d
+        vDoc.infCpl = X(vRaiz, "infCpl")
+        Return vDoc
     End Function
 
     ''' <summary>Reads an NF-e/NFC-e XML (NFe or nfeProc).</summary>
     Public Shared Function LeNFeXML(varTexto As String) As DFeDocumento
-        Dim r = XDocument.Parse(varTexto).Root
-        Dim d As New DFeDocumento
-        Dim ide = XE(r, "ide"), em = XE(r, "emit"), de = XE(r, "dest")
-        For Each k In {"cNF", "natOp", "mod", "serie", "nNF", "dhEmi", "tpNF", "idDest", "indFinal", "indPres", "tpAmb", "finNFe", "tpEmis"}
-            d.Ide(k) = X(ide, k)
+        Dim vRaiz = XDocument.Parse(varTexto).Root
+        Dim vDoc As New DFeDocumento
+        Dim vIde = XE(vRaiz, "ide"), vEmit = XE(vRaiz, "emit"), vDest = XE(vRaiz, "dest")
+        For Each vChave In {"cNF", "natOp", "mod", "serie", "nNF", "dhEmi", "tpNF", "idDest", "indFinal", "indPres", "tpAmb", "finNFe", "tpEmis"}
+            vDoc.Ide(vChave) = X(vIde, vChave)
         Next
-        d.Emit("CNPJ") = X(em, "CNPJ")
-        For Each k In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP", "fone"}
-            d.Emit(k) = X(em, k)
+        vDoc.Emit("CNPJ") = X(vEmit, "CNPJ")
+        For Each vChave In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP", "fone"}
+            vDoc.Emit(vChave) = X(vEmit, vChave)
         Next
-        If de IsNot Nothing Then
-            d.Dest = NovoDic()
-            d.Dest("CPFCNPJ") = X(de, "CPF") & X(de, "CNPJ")
-            For Each k In {"xNome", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF"}
-                d.Dest(k) = X(de, k)
+        If vDest IsNot Nothing Then
+            vDoc.Dest = NovoDic()
+            vDoc.Dest("CPFCNPJ") = X(vDest, "CPF") & X(vDest, "CNPJ")
+            For Each vChave In {"xNome", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF"}
+                vDoc.Dest(vChave) = X(vDest, vChave)
             Next
         End If
-        For Each ei In r.Descendants.Where(Function(n) n.Name.LocalName = "det")
-            Dim it = NovoDic()
-            For Each k In {"cProd", "cEAN", "xProd", "NCM", "cBenef", "CFOP", "uCom", "qCom", "vUnCom", "vProd", "vDesc", "vFrete", "vOutro"}
-                it(k) = X(XE(ei, "prod"), k)
+        For Each vDet In vRaiz.Descendants.Where(Function(n) n.Name.LocalName = "det")
+            Dim vItem = NovoDic()
+            For Each vChave In {"cProd", "cEAN", "xProd", "NCM", "cBenef", "CFOP", "uCom", "qCom", "vUnCom", "vProd", "vDesc", "vFrete", "vOutro"}
+                vItem(vChave) = X(XE(vDet, "prod"), vChave)
             Next
-            Dim ic = XE(ei, "ICMS")
-            For Each k In {"orig", "CST", "CSOSN", "vBC", "pICMS", "vICMS", "vBCST", "vICMSST"}
-                it(k) = X(ic, k)
+            Dim vICMS = XE(vDet, "ICMS")
+            For Each vChave In {"orig", "CST", "CSOSN", "vBC", "pICMS", "vICMS", "vBCST", "vICMSST"}
+                vItem(vChave) = X(vICMS, vChave)
             Next
-            it("CSTPIS") = X(XE(ei, "PIS"), "CST") : it("vBCPIS") = X(XE(ei, "PIS"), "vBC") : it("pPIS") = X(XE(ei, "PIS"), "pPIS") : it("vPIS") = X(XE(ei, "PIS"), "vPIS")
-            it("CSTCOFINS") = X(XE(ei, "COFINS"), "CST") : it("vBCCOFINS") = X(XE(ei, "COFINS"), "vBC") : it("pCOFINS") = X(XE(ei, "COFINS"), "pCOFINS") : it("vCOFINS") = X(XE(ei, "COFINS"), "vCOFINS")
-            it("vIPI") = X(XE(ei, "IPI"), "vIPI")
-            d.Itens.Add(it)
+            vItem("CSTPIS") = X(XE(vDet, "PIS"), "CST") : vItem("vBCPIS") = X(XE(vDet, "PIS"), "vBC") : vItem("pPIS") = X(XE(vDet, "PIS"), "pPIS") : vItem("vPIS") = X(XE(vDet, "PIS"), "vPIS")
+            vItem("CSTCOFINS") = X(XE(vDet, "COFINS"), "CST") : vItem("vBCCOFINS") = X(XE(vDet, "COFINS"), "vBC") : vItem("pCOFINS") = X(XE(vDet, "COFINS"), "pCOFINS") : vItem("vCOFINS") = X(XE(vDet, "COFINS"), "vCOFINS")
+            vItem("vIPI") = X(XE(vDet, "IPI"), "vIPI")
+            vDoc.Itens.Add(vItem)
         Next
-        Dim t = XE(r, "ICMSTot")
-        For Each k In {"vBC", "vICMS", "vBCST", "vST", "vProd", "vFrete", "vDesc", "vIPI", "vPIS", "vCOFINS", "vOutro", "vNF"}
-            d.Total(k) = X(t, k)
+        Dim vTot = XE(vRaiz, "ICMSTot")
+        For Each vChave In {"vBC", "vICMS", "vBCST", "vST", "vProd", "vFrete", "vDesc", "vIPI", "vPIS", "vCOFINS", "vOutro", "vNF"}
+            vDoc.Total(vChave) = X(vTot, vChave)
         Next
-        d.modFrete = X(r, "modFrete")
-        For Each ep In r.Descendants.Where(Function(n) n.Name.LocalName = "detPag")
-            Dim vp = NovoDic()
-            vp("tPag") = X(ep, "tPag") : vp("xPag") = X(ep, "xPag") : vp("vPag") = X(ep, "vPag")
-            d.Pags.Add(vp)
+        vDoc.modFrete = X(vRaiz, "modFrete")
+        For Each vItemPag In vRaiz.Descendants.Where(Function(n) n.Name.LocalName = "detPag")
+            Dim vPag = NovoDic()
+            vPag("tPag") = X(vItemPag, "tPag") : vPag("xPag") = X(vItemPag, "xPag") : vPag("vPag") = X(vItemPag, "vPag")
+            vDoc.Pags.Add(vPag)
         Next
-        d.vTroco = X(r, "vTroco")
-        d.infCpl = X(r, "infCpl")
-        Return d
+        vDoc.vTroco = X(vRaiz, "vTroco")
+        vDoc.infCpl = X(vRaiz, "infCpl")
+        Return vDoc
     End Function
 #End Region
 
 #Region "Validação, chave e XML autorizado"
     Public Shared Function CNPJValido(varCNPJ As String) As Boolean
-        Dim c = Digitos(varCNPJ)
-        If c.Length <> 14 OrElse c.Distinct.Count = 1 Then Return False
-        Return c.Substring(12) = DVCNPJ(c.Substring(0, 12))
+        Dim vNum = Digitos(varCNPJ)
+        If vNum.Length <> 14 OrElse vNum.Distinct.Count = 1 Then Return False
+        Return vNum.Substring(12) = DVCNPJ(vNum.Substring(0, 12))
     End Function
 
     Private Shared Function DVCNPJ(varBase As String) As String
         Dim vRet As String = varBase
         For n = 1 To 2
-            Dim soma = 0, peso = 2
+            Dim vSoma = 0, vPeso = 2
             For i = vRet.Length - 1 To 0 Step -1
-                soma += Val(vRet(i)) * peso
-                peso = If(peso = 9, 2, peso + 1)
+                vSoma += Val(vRet(i)) * vPeso
+                vPeso = If(vPeso = 9, 2, vPeso + 1)
             Next
-            Dim r = soma Mod 11
-            vRet &= If(r < 2, "0", (11 - r).ToString)
+            Dim vResto = vSoma Mod 11
+            vRet &= If(vResto < 2, "0", (11 - vResto).ToString)
         Next
         Return vRet.Substring(varBase.Length)
     End Function
 
     Public Shared Function CPFValido(varCPF As String) As Boolean
-        Dim c = Digitos(varCPF)
-        If c.Length <> 11 OrElse c.Distinct.Count = 1 Then Return False
+        Dim vNum = Digitos(varCPF)
+        If vNum.Length <> 11 OrElse vNum.Distinct.Count = 1 Then Return False
         For n = 9 To 10
-            Dim soma = 0
+            Dim vSoma = 0
             For i = 0 To n - 1
-                soma += Val(c(i)) * (n + 1 - i)
+                vSoma += Val(vNum(i)) * (n + 1 - i)
             Next
-            Dim r = (soma * 10) Mod 11
-            If r = 10 Then r = 0
-            If r <> Val(c(n)) Then Return False
+            Dim vResto = (vSoma * 10) Mod 11
+            If vResto = 10 Then vResto = 0
+            If vResto <> Val(vNum(n)) Then Return False
         Next
         Return True
     End Function
@@ -326,13 +326,13 @@ Public Class DFeDocumento
         If Not Date.TryParse(Ide("dhEmi"), BR, DateTimeStyles.None, vData) Then vData = Date.Now
         Dim vBase = vCUF & vData.ToString("yyMM") & Emit("CNPJ").PadLeft(14, "0"c) & Ide("mod").PadLeft(2, "0"c) &
             Digitos(Ide("serie")).PadLeft(3, "0"c) & Digitos(Ide("nNF")).PadLeft(9, "0"c) & varTpEmis & Digitos(Ide("cNF")).PadLeft(8, "0"c)
-        Dim soma = 0, peso = 2
+        Dim vSoma = 0, vPeso = 2
         For i = vBase.Length - 1 To 0 Step -1
-            soma += Val(vBase(i)) * peso
-            peso = If(peso = 9, 2, peso + 1)
+            vSoma += Val(vBase(i)) * vPeso
+            vPeso = If(vPeso = 9, 2, vPeso + 1)
         Next
-        Dim r = soma Mod 11
-        Return vBase & If(r < 2, "0", (11 - r).ToString)
+        Dim vResto = vSoma Mod 11
+        Return vBase & If(vResto < 2, "0", (11 - vResto).ToString)
     End Function
 
     Private Shared Function E(varNome As String, ParamArray varConteudo() As Object) As XElement
@@ -358,27 +358,27 @@ Public Class DFeDocumento
                 E("indIEDest", "9")))
         End If
         For n = 0 To Itens.Count - 1
-            Dim it = Itens(n)
+            Dim vItem = Itens(n)
             Dim vICMS As XElement
-            If it("CSOSN") <> "" Then
-                vICMS = E("ICMSSN" & it("CSOSN"), E("orig", it("orig")), E("CSOSN", it("CSOSN")))
+            If vItem("CSOSN") <> "" Then
+                vICMS = E("ICMSSN" & vItem("CSOSN"), E("orig", vItem("orig")), E("CSOSN", vItem("CSOSN")))
             Else
-                vICMS = E("ICMS" & it("CST"), E("orig", it("orig")), E("CST", it("CST")), E("modBC", "3"), E("vBC", it("vBC")), E("pICMS", it("pICMS")), E("vICMS", it("vICMS")))
+                vICMS = E("ICMS" & vItem("CST"), E("orig", vItem("orig")), E("CST", vItem("CST")), E("modBC", "3"), E("vBC", vItem("vBC")), E("pICMS", vItem("pICMS")), E("vICMS", vItem("vICMS")))
             End If
             Dim vImposto = E("imposto", E("ICMS", vICMS),
-                E("PIS", E("PISAliq", E("CST", it("CSTPIS")), E("vBC", it("vBCPIS")), E("pPIS", it("pPIS")), E("vPIS", it("vPIS")))),
-                E("COFINS", E("COFINSAliq", E("CST", it("CSTCOFINS")), E("vBC", it("vBCCOFINS")), E("pCOFINS", it("pCOFINS")), E("vCOFINS", it("vCOFINS")))))
-            If Num(it("vIPI")) <> 0 Then vImposto.Add(E("IPI", E("cEnq", "999"), E("IPITrib", E("CST", "99"), E("vIPI", it("vIPI")))))
-            If it.ContainsKey("CSTIBS") Then
-                vImposto.Add(E("IBSCBS", E("CST", it("CSTIBS")), E("cClassTrib", it("cClassTrib")),
-                    E("gIBSCBS", E("vBC", it("vBCIBS")), E("gIBSUF", E("pIBSUF", it("pIBSUF")), E("vIBSUF", it("vIBSUF"))),
-                        E("gIBSMun", E("pIBSMun", it("pIBSMun")), E("vIBSMun", it("vIBSMun"))), E("vIBS", it("vIBS")),
-                        E("gCBS", E("pCBS", it("pCBS")), E("vCBS", it("vCBS"))))))
+                E("PIS", E("PISAliq", E("CST", vItem("CSTPIS")), E("vBC", vItem("vBCPIS")), E("pPIS", vItem("pPIS")), E("vPIS", vItem("vPIS")))),
+                E("COFINS", E("COFINSAliq", E("CST", vItem("CSTCOFINS")), E("vBC", vItem("vBCCOFINS")), E("pCOFINS", vItem("pCOFINS")), E("vCOFINS", vItem("vCOFINS")))))
+            If Num(vItem("vIPI")) <> 0 Then vImposto.Add(E("IPI", E("cEnq", "999"), E("IPITrib", E("CST", "99"), E("vIPI", vItem("vIPI")))))
+            If vItem.ContainsKey("CSTIBS") Then
+                vImposto.Add(E("IBSCBS", E("CST", vItem("CSTIBS")), E("cClassTrib", vItem("cClassTrib")),
+                    E("gIBSCBS", E("vBC", vItem("vBCIBS")), E("gIBSUF", E("pIBSUF", vItem("pIBSUF")), E("vIBSUF", vItem("vIBSUF"))),
+                        E("gIBSMun", E("pIBSMun", vItem("pIBSMun")), E("vIBSMun", vItem("vIBSMun"))), E("vIBS", vItem("vIBS")),
+                        E("gCBS", E("pCBS", vItem("pCBS")), E("vCBS", vItem("vCBS"))))))
             End If
             vInf.Add(E("det", New XAttribute("nItem", n + 1),
-                E("prod", E("cProd", it("cProd")), E("cEAN", If(it("cEAN") = "", "SEM GTIN", it("cEAN"))), E("xProd", it("xProd")), E("NCM", it("NCM")),
-                  E("cBenef", it("cBenef")), E("CFOP", it("CFOP")), E("uCom", it("uCom")), E("qCom", it("qCom")), E("vUnCom", it("vUnCom")), E("vProd", it("vProd")),
-                  E("uTrib", it("uCom")), E("qTrib", it("qCom")), E("vUnTrib", it("vUnCom")), E("vFrete", it("vFrete")), E("vDesc", it("vDesc")), E("vOutro", it("vOutro")), E("indTot", "1")),
+                E("prod", E("cProd", vItem("cProd")), E("cEAN", If(vItem("cEAN") = "", "SEM GTIN", vItem("cEAN"))), E("xProd", vItem("xProd")), E("NCM", vItem("NCM")),
+                  E("cBenef", vItem("cBenef")), E("CFOP", vItem("CFOP")), E("uCom", vItem("uCom")), E("qCom", vItem("qCom")), E("vUnCom", vItem("vUnCom")), E("vProd", vItem("vProd")),
+                  E("uTrib", vItem("uCom")), E("qTrib", vItem("qCom")), E("vUnTrib", vItem("vUnCom")), E("vFrete", vItem("vFrete")), E("vDesc", vItem("vDesc")), E("vOutro", vItem("vOutro")), E("indTot", "1")),
                 vImposto))
         Next
         Dim vTotal = E("total", E("ICMSTot", E("vBC", Total("vBC")), E("vICMS", Total("vICMS")), E("vICMSDeson", "0.00"), E("vFCP", "0.00"), E("vBCST", Total("vBCST")),
@@ -390,8 +390,8 @@ Public Class DFeDocumento
         End If
         vInf.Add(vTotal, E("transp", E("modFrete", modFrete)))
         Dim vPag = E("pag")
-        For Each p In Pags
-            vPag.Add(E("detPag", E("tPag", p("tPag")), E("xPag", p("xPag")), E("vPag", p("vPag"))))
+        For Each vPagamento In Pags
+            vPag.Add(E("detPag", E("tPag", vPagamento("tPag")), E("xPag", vPagamento("xPag")), E("vPag", vPagamento("vPag"))))
         Next
         vPag.Add(E("vTroco", F(Num(vTroco))))
         vInf.Add(vPag, E("infAdic", E("infCpl", infCpl)))
@@ -403,54 +403,54 @@ Public Class DFeDocumento
 
     ''' <summary>ACBr INI of this invoice, in the keys NFe_VeltaTiaRT2.LeiaArqINI reads (pt-BR numbers).</summary>
     Public Function GravaINI() As String
-        Dim sb As New StringBuilder
-        Dim B = Function(s As String) Num(s).ToString("0.00", BR)
-        sb.AppendLine("[infNFe]").AppendLine("versao=4.00").AppendLine()
-        sb.AppendLine("[Identificacao]")
-        For Each k In {"cNF", "natOp", "mod", "serie", "nNF", "tpNF", "idDest", "indFinal", "indPres", "tpAmb", "finNFe", "tpEmis"}
-            sb.AppendLine(k & "=" & Ide(k))
+        Dim vINI As New StringBuilder
+        Dim vMoeda = Function(varTexto As String) Num(varTexto).ToString("0.00", BR)
+        vINI.AppendLine("[infNFe]").AppendLine("versao=4.00").AppendLine()
+        vINI.AppendLine("[Identificacao]")
+        For Each vChave In {"cNF", "natOp", "mod", "serie", "nNF", "tpNF", "idDest", "indFinal", "indPres", "tpAmb", "finNFe", "tpEmis"}
+            vINI.AppendLine(vChave & "=" & Ide(vChave))
         Next
         ' The document's own clock time (its offset kept), not this machine's.
         Dim vData As DateTimeOffset
-        If DateTimeOffset.TryParse(Ide("dhEmi"), INV, DateTimeStyles.None, vData) Then sb.AppendLine("dEmi=" & vData.DateTime.ToString("dd/MM/yyyy HH:mm", BR))
-        sb.AppendLine().AppendLine("[Emitente]").AppendLine("CNPJCPF=" & Emit("CNPJ"))
-        For Each k In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP"}
-            sb.AppendLine(k & "=" & Emit(k))
+        If DateTimeOffset.TryParse(Ide("dhEmi"), INV, DateTimeStyles.None, vData) Then vINI.AppendLine("dEmi=" & vData.DateTime.ToString("dd/MM/yyyy HH:mm", BR))
+        vINI.AppendLine().AppendLine("[Emitente]").AppendLine("CNPJCPF=" & Emit("CNPJ"))
+        For Each vChave In {"xNome", "xFant", "IE", "CRT", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF", "CEP"}
+            vINI.AppendLine(vChave & "=" & Emit(vChave))
         Next
-        sb.AppendLine()
+        vINI.AppendLine()
         If Dest IsNot Nothing Then
-            sb.AppendLine("[Destinatario]").AppendLine("CNPJCPF=" & Dest("CPFCNPJ"))
-            For Each k In {"xNome", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF"}
-                sb.AppendLine(k & "=" & Dest(k))
+            vINI.AppendLine("[Destinatario]").AppendLine("CNPJCPF=" & Dest("CPFCNPJ"))
+            For Each vChave In {"xNome", "xLgr", "nro", "xBairro", "cMun", "xMun", "UF"}
+                vINI.AppendLine(vChave & "=" & Dest(vChave))
             Next
-            sb.AppendLine()
+            vINI.AppendLine()
         End If
         For n = 0 To Itens.Count - 1
-            Dim it = Itens(n), sq = Format(n + 1, "000")
-            sb.AppendLine("[Produto" & sq & "]")
-            For Each k In {"cProd", "cEAN", "xProd", "NCM", "cBenef", "CFOP", "uCom"}
-                sb.AppendLine(k & "=" & it(k))
+            Dim vItem = Itens(n), vSeq = Format(n + 1, "000")
+            vINI.AppendLine("[Produto" & vSeq & "]")
+            For Each vChave In {"cProd", "cEAN", "xProd", "NCM", "cBenef", "CFOP", "uCom"}
+                vINI.AppendLine(vChave & "=" & vItem(vChave))
             Next
-            sb.AppendLine("qCom=" & Num(it("qCom")).ToString(BR)).AppendLine("vUnCom=" & B(it("vUnCom"))).AppendLine("vProd=" & B(it("vProd")))
-            sb.AppendLine("vDesc=" & B(it("vDesc"))).AppendLine("vFrete=" & B(it("vFrete"))).AppendLine("vOutro=" & B(it("vOutro"))).AppendLine()
-            sb.AppendLine("[ICMS" & sq & "]").AppendLine("orig=" & it("orig"))
-            If it("CSOSN") <> "" Then sb.AppendLine("CSOSN=" & it("CSOSN")) Else sb.AppendLine("CST=" & it("CST"))
-            sb.AppendLine("vBC=" & B(it("vBC"))).AppendLine("pICMS=" & B(it("pICMS"))).AppendLine("vICMS=" & B(it("vICMS"))).AppendLine()
-            sb.AppendLine("[PIS" & sq & "]").AppendLine("CST=" & it("CSTPIS")).AppendLine("vBC=" & B(it("vBCPIS"))).AppendLine("pPIS=" & B(it("pPIS"))).AppendLine("vPIS=" & B(it("vPIS"))).AppendLine()
-            sb.AppendLine("[COFINS" & sq & "]").AppendLine("CST=" & it("CSTCOFINS")).AppendLine("vBC=" & B(it("vBCCOFINS"))).AppendLine("pCOFINS=" & B(it("pCOFINS"))).AppendLine("vCOFINS=" & B(it("vCOFINS"))).AppendLine()
+            vINI.AppendLine("qCom=" & Num(vItem("qCom")).ToString(BR)).AppendLine("vUnCom=" & vMoeda(vItem("vUnCom"))).AppendLine("vProd=" & vMoeda(vItem("vProd")))
+            vINI.AppendLine("vDesc=" & vMoeda(vItem("vDesc"))).AppendLine("vFrete=" & vMoeda(vItem("vFrete"))).AppendLine("vOutro=" & vMoeda(vItem("vOutro"))).AppendLine()
+            vINI.AppendLine("[ICMS" & vSeq & "]").AppendLine("orig=" & vItem("orig"))
+            If vItem("CSOSN") <> "" Then vINI.AppendLine("CSOSN=" & vItem("CSOSN")) Else vINI.AppendLine("CST=" & vItem("CST"))
+            vINI.AppendLine("vBC=" & vMoeda(vItem("vBC"))).AppendLine("pICMS=" & vMoeda(vItem("pICMS"))).AppendLine("vICMS=" & vMoeda(vItem("vICMS"))).AppendLine()
+            vINI.AppendLine("[PIS" & vSeq & "]").AppendLine("CST=" & vItem("CSTPIS")).AppendLine("vBC=" & vMoeda(vItem("vBCPIS"))).AppendLine("pPIS=" & vMoeda(vItem("pPIS"))).AppendLine("vPIS=" & vMoeda(vItem("vPIS"))).AppendLine()
+            vINI.AppendLine("[COFINS" & vSeq & "]").AppendLine("CST=" & vItem("CSTCOFINS")).AppendLine("vBC=" & vMoeda(vItem("vBCCOFINS"))).AppendLine("pCOFINS=" & vMoeda(vItem("pCOFINS"))).AppendLine("vCOFINS=" & vMoeda(vItem("vCOFINS"))).AppendLine()
         Next
-        sb.AppendLine("[Total]")
-        For Each k In {"vBC", "vICMS", "vBCST", "vST", "vProd", "vFrete", "vDesc", "vIPI", "vPIS", "vCOFINS", "vOutro", "vNF"}
-            sb.AppendLine(k & "=" & B(Total(k)))
+        vINI.AppendLine("[Total]")
+        For Each vChave In {"vBC", "vICMS", "vBCST", "vST", "vProd", "vFrete", "vDesc", "vIPI", "vPIS", "vCOFINS", "vOutro", "vNF"}
+            vINI.AppendLine(vChave & "=" & vMoeda(Total(vChave)))
         Next
-        sb.AppendLine().AppendLine("[Transportador]").AppendLine("modFrete=" & modFrete).AppendLine()
+        vINI.AppendLine().AppendLine("[Transportador]").AppendLine("modFrete=" & modFrete).AppendLine()
         For n = 0 To Pags.Count - 1
-            sb.AppendLine("[pag" & Format(n + 1, "000") & "]").AppendLine("tPag=" & Pags(n)("tPag")).AppendLine("vPag=" & B(Pags(n)("vPag")))
-            If n = 0 AndAlso Num(vTroco) <> 0 Then sb.AppendLine("vTroco=" & B(vTroco))
-            sb.AppendLine()
+            vINI.AppendLine("[pag" & Format(n + 1, "000") & "]").AppendLine("tPag=" & Pags(n)("tPag")).AppendLine("vPag=" & vMoeda(Pags(n)("vPag")))
+            If n = 0 AndAlso Num(vTroco) <> 0 Then vINI.AppendLine("vTroco=" & vMoeda(vTroco))
+            vINI.AppendLine()
         Next
-        sb.AppendLine("[DadosAdicionais]").AppendLine("infCpl=" & infCpl)
-        Return sb.ToString
+        vINI.AppendLine("[DadosAdicionais]").AppendLine("infCpl=" & infCpl)
+        Return vINI.ToString
     End Function
 #End Region
 End Class
