@@ -27,4 +27,18 @@ Public Class cGridview
         Next
     End Sub
 
+    ''' <summary>
+    ''' Rows are typed in a real row: entering the grid's new row adds one and moves to it, in the same column
+    ''' (Mono ends the edit of the new row before the typed text reaches its cell). For the grid's CellEnter.
+    ''' </summary>
+    Public Shared Sub EntraLinhaNova(ByVal varGrid As DataGridView, ByVal e As DataGridViewCellEventArgs)
+        Dim vForm As Form = varGrid.FindForm()
+        If e.RowIndex < 0 OrElse IsNothing(vForm) OrElse Not vForm.IsHandleCreated OrElse Not varGrid.Rows(e.RowIndex).IsNewRow Then Exit Sub
+        Dim vColuna As Integer = e.ColumnIndex
+        vForm.BeginInvoke(Sub()
+                              If IsNothing(varGrid.CurrentRow) OrElse Not varGrid.CurrentRow.IsNewRow Then Exit Sub
+                              varGrid.CurrentCell = varGrid.Rows(varGrid.Rows.Add()).Cells(vColuna)
+                          End Sub)
+    End Sub
+
 End Class

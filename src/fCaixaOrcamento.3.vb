@@ -198,18 +198,14 @@ Partial Public Class fCaixaOrcamento
         If grdPrevisao.Rows.Count = 0 Then Exit Sub
         lblGravando.Text = "Gravando..."
         lblGravando.Refresh()
-        vlADOCom.OpenBD("")
         For Each vLinha As DataGridViewRow In grdPrevisao.Rows
             For c As Integer = colPJaneiro.Index To grdPrevisao.Columns.Count - 1
-                Dim vCmd As New MySqlCommand("Delete From caixa_orcamento Where PlanoContas = @pc And Mes = @mes", vlADOCom.vADOComLoc)
-                vCmd.Parameters.AddWithValue("@pc", vLinha.Cells("colPCodigo").Value.ToString)
-                vCmd.Parameters.AddWithValue("@mes", CDate(grdPrevisao.Columns(c).Tag))
-                vCmd.ExecuteNonQuery()
+                Dim vCodigo As String = vLinha.Cells("colPCodigo").Value.ToString, vMes As Date = CDate(grdPrevisao.Columns(c).Tag)
+                vlADOCom.Comando_SQL("Delete From caixa_orcamento Where PlanoContas = @pc And Mes = @mes", False, {New MySqlParameter("@pc", vCodigo), New MySqlParameter("@mes", vMes)})
                 Dim vValor As Double = Val(cFormat.MoedaMySQL(vLinha.Cells(c).FormattedValue, "0"))
                 If vValor = 0 Then Continue For
-                vCmd.CommandText = "Insert Into caixa_orcamento (PlanoContas, Mes, Valor) Values (@pc, @mes, @valor)"
-                vCmd.Parameters.AddWithValue("@valor", vValor)
-                vCmd.ExecuteNonQuery()
+                vlADOCom.Comando_SQL("Insert Into caixa_orcamento (PlanoContas, Mes, Valor) Values (@pc, @mes, @valor)", False,
+                                     {New MySqlParameter("@pc", vCodigo), New MySqlParameter("@mes", vMes), New MySqlParameter("@valor", vValor)})
             Next
         Next
         lblGravando.Text = "Gravado em " & Format(Now, "dd/MM/yyyy HH:mm")
@@ -254,11 +250,7 @@ Partial Public Class fCaixaOrcamento
             vLinha.Cells(e.ColumnIndex).Value = varValorAnteriorCell
             Exit Sub
         End If
-        vlADOCom.OpenBD("")
-        Dim vCmd As New MySqlCommand("Update contas_rp Set PlanoContas = @pc Where Id = @id", vlADOCom.vADOComLoc)
-        vCmd.Parameters.AddWithValue("@pc", vCodigo)
-        vCmd.Parameters.AddWithValue("@id", vLinha.Cells("colFId").Value)
-        vCmd.ExecuteNonQuery()
+        vlADOCom.Comando_SQL("Update contas_rp Set PlanoContas = @pc Where Id = @id", False, {New MySqlParameter("@pc", vCodigo), New MySqlParameter("@id", vLinha.Cells("colFId").Value)})
         vLinha.Cells("colFPlanContas").Value = vTabela.Rows(0)("Descricao")
     End Sub
 

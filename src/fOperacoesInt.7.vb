@@ -366,14 +366,7 @@ Partial Public Class fOperacoesInt
     End Sub
 
     Private Sub grdProdutos_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles grdProdutos.CellEnter
-        ' Products are typed in a real row: entering the grid's new row adds one and moves to it
-        ' (Mono ends the edit of the new row before the typed code reaches its cell).
-        If e.RowIndex < 0 OrElse Not grdProdutos.Rows(e.RowIndex).IsNewRow Then Exit Sub
-        Dim vColuna As Integer = e.ColumnIndex
-        BeginInvoke(Sub()
-                        If IsNothing(grdProdutos.CurrentRow) OrElse Not grdProdutos.CurrentRow.IsNewRow Then Exit Sub
-                        grdProdutos.CurrentCell = grdProdutos.Rows(grdProdutos.Rows.Add()).Cells(vColuna)
-                    End Sub)
+        cGridview.EntraLinhaNova(grdProdutos, e)
     End Sub
 
     ''' <summary>Looks a non-numeric code up as the product's reference (UReferencia).</summary>

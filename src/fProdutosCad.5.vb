@@ -515,14 +515,7 @@ Partial Public Class fProdutosCad
         Calcula_Total()
     End Sub
     Private Sub grdProdutos_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles grdProdutos.CellEnter
-        ' Componente digitado numa linha real: entrar na linha nova da grade acrescenta uma e vai para ela
-        ' (o Mono encerra a edição da linha nova antes que o código digitado chegue à célula).
-        If e.RowIndex < 0 OrElse Not IsHandleCreated OrElse Not grdProdutos.Rows(e.RowIndex).IsNewRow Then Exit Sub
-        Dim vColuna As Integer = e.ColumnIndex
-        BeginInvoke(Sub()
-                        If IsNothing(grdProdutos.CurrentRow) OrElse Not grdProdutos.CurrentRow.IsNewRow Then Exit Sub
-                        grdProdutos.CurrentCell = grdProdutos.Rows(grdProdutos.Rows.Add()).Cells(vColuna)
-                    End Sub)
+        cGridview.EntraLinhaNova(grdProdutos, e)
     End Sub
     Private Sub grdProdutos_KeyDown(sender As Object, e As KeyEventArgs) Handles grdProdutos.KeyDown
         If e.KeyCode = Keys.Delete AndAlso Not IsNothing(grdProdutos.CurrentRow) AndAlso Not grdProdutos.CurrentRow.IsNewRow Then
