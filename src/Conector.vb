@@ -38,7 +38,7 @@ Public Class Conector
     Private Function URL_Servico(varServico As String) As String
         If varDestinoWS = "" Then Set_Destino2WSDL()
         Dim vHost As String = ""
-        If varDestinoWS = "ACBr1" Then vHost = "ws4"
+        If varDestinoWS = "ACBr1" Then vHost = "ws1"
         If varDestinoWS = "ACBr2" Then vHost = "ws2"
         If varDestinoWS = "ACBr3" Then vHost = "ws3"
         If varDestinoWS = "ACBr4" Then vHost = "ws4"
