@@ -33,7 +33,7 @@ Public Class cExcel
         Try
             vgExcelApp.Save()
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -47,7 +47,7 @@ Public Class cExcel
             cFile.MKDirSub(varArquivo, False)
             vgExcelApp.SaveAs(New FileInfo(varArquivo))
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -122,7 +122,8 @@ Public Class cExcel
 
 
         If varProperties = CellProperties.CellFormat.Text Then
-            vgExcelSheet.Cells(varRow, varCol).Value = "'" & varValue
+            vgExcelSheet.Cells(varRow, varCol).Style.Numberformat.Format = "@"
+            vgExcelSheet.Cells(varRow, varCol).Value = varValue
         End If
 
         If varProperties = CellProperties.CellFormat.Numeric Then
@@ -200,7 +201,7 @@ Public Class cExcel
                     ' Converts a value already in the cell to Double in place. If the conversion
                     ' fails, the cell is left as it was.
                     Dim varValue As Double = CDbl(vgExcelSheet.Cells(varRow, varCol).Value)
-                    vgExcelSheet.Cells(varRow, varCol).Value = varValue
+                    If Not IsNothing(vgExcelSheet.Cells(varRow, varCol).Value) Then vgExcelSheet.Cells(varRow, varCol).Value = varValue
                 Catch ex As Exception
 
                 End Try
@@ -210,7 +211,7 @@ Public Class cExcel
             If varProperties.Format = CellProperties.CellFormat.Moeda Then
                 Try
                     Dim varValue As Double = CDbl(vgExcelSheet.Cells(varRow, varCol).Value)
-                    vgExcelSheet.Cells(varRow, varCol).Value = varValue
+                    If Not IsNothing(vgExcelSheet.Cells(varRow, varCol).Value) Then vgExcelSheet.Cells(varRow, varCol).Value = varValue
                     vgExcelSheet.Cells(varRow, varCol).Style.Numberformat.Format = "#,###,###.00"
                 Catch ex As Exception
                 End Try
@@ -325,6 +326,7 @@ Public Class cExcel
         End If
 
         If Not IsNothing(varProperties.BackColor) Then
+            vgExcelSheet.Cells(varRange).Style.Fill.PatternType = Style.ExcelFillStyle.Solid
             vgExcelSheet.Cells(varRange).Style.Fill.BackgroundColor.SetColor(varProperties.BackColor)
         End If
 
@@ -335,7 +337,17 @@ Public Class cExcel
 
         Dim rowOld As Integer = GetLastRow(varCol)
         Dim varRange As String = Chr(varCol + 64) & "1:" & Chr(varCol + 64) & rowOld.ToString
-        CellSetProperty(varCol.ToString, varProperties)
+        Dim varColProps As New cExcel.CellProperties
+        varColProps.Format = varProperties.Format
+        varColProps.Alignment = varProperties.Alignment
+        varColProps.Width = varProperties.Width
+        CellSetProperty(varCol.ToString, varColProps)
+        Dim varRangeProps As New cExcel.CellProperties
+        varRangeProps.FontBold = varProperties.FontBold
+        varRangeProps.FontSize = varProperties.FontSize
+        varRangeProps.ForeColor = varProperties.ForeColor
+        varRangeProps.BackColor = varProperties.BackColor
+        CellSetProperty(varRange, varRangeProps)
 
     End Sub
 
