@@ -789,7 +789,7 @@ Public Class cEstoque
     ''' <summary>
     ''' Returns False without work when vgADOComLoc is Nothing; the work itself uses a new
     ''' cBancoDados built from vgADOComLoc on a thread pool thread. An exception from the task
-    ''' propagates from Await and leaves Processando True.
+    ''' propagates from Await, with Processando set back to False.
     ''' </summary>
     Public Shared Async Function Calcula_EstoqueComprometidoASync() As Task(Of Boolean)
 
@@ -798,9 +798,11 @@ Public Class cEstoque
         Processando = True
 
         Dim vlADOCom As New cBancoDados(vgADOComLoc)
-        Await Task.Run(Sub() Calcula_EstoqueComprometido(vlADOCom))
-
-        Processando = False
+        Try
+            Await Task.Run(Sub() Calcula_EstoqueComprometido(vlADOCom))
+        Finally
+            Processando = False
+        End Try
 
         Return True
 

@@ -101,9 +101,11 @@ Partial Public Class cSPED
 
         ' The work runs on a pool thread. After Await, execution resumes on the captured
         ' synchronization context, which is the UI thread when called from a form.
-        Await eTask.Task.Run(Sub() Gera_InventarioXLSX(varArquivoDest, varArquivoMod, varIncluirZerados))
-
-        Processando = False
+        Try
+            Await eTask.Task.Run(Sub() Gera_InventarioXLSX(varArquivoDest, varArquivoMod, varIncluirZerados))
+        Finally
+            Processando = False
+        End Try
 
         ' Always returns True once the job ends. It does not report whether the job succeeded.
         Return True
@@ -116,9 +118,11 @@ Partial Public Class cSPED
 
         ' The Boolean from Le_CSV_Produtos is discarded, so the caller learns only that the job
         ' finished.
-        Await eTask.Task.Run(Function() Le_CSV_Produtos(vArquivo, varClear))
-
-        Processando = False
+        Try
+            Await eTask.Task.Run(Function() Le_CSV_Produtos(vArquivo, varClear))
+        Finally
+            Processando = False
+        End Try
 
         Return True
 
@@ -128,9 +132,11 @@ Partial Public Class cSPED
 
         Processando = True
 
-        Await eTask.Task.Run(Function() Le_CSV_ProdForn(vArquivo))
-
-        Processando = False
+        Try
+            Await eTask.Task.Run(Function() Le_CSV_ProdForn(vArquivo))
+        Finally
+            Processando = False
+        End Try
 
         Return True
 
@@ -140,9 +146,11 @@ Partial Public Class cSPED
 
         Processando = True
 
-        Await eTask.Task.Run(Sub() Procura_Xmls(vPathXMLs))
-
-        Processando = False
+        Try
+            Await eTask.Task.Run(Sub() Procura_Xmls(vPathXMLs))
+        Finally
+            Processando = False
+        End Try
 
         Return True
 
@@ -152,9 +160,11 @@ Partial Public Class cSPED
 
         Processando = True
 
-        Await eTask.Task.Run(Function() Calcula_Estoque(vgADOComLoc, vPathXMLs, varCNPJ))
-
-        Processando = False
+        Try
+            Await eTask.Task.Run(Function() Calcula_Estoque(vgADOComLoc, vPathXMLs, varCNPJ))
+        Finally
+            Processando = False
+        End Try
 
         Return True
 
