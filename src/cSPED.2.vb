@@ -26,7 +26,7 @@ Partial Public Class cSPED
 
             Dim cConector = New Conector
 
-            If cConector.Solicita_DFe_AllServers(vChaveXML, cNFe_Chave.PathACBrFullFile) Then
+            If Not cConector.Solicita_DFe_AllServers(vChaveXML, cNFe_Chave.PathACBrFullFile) Then
                 cFile.MKDirSub(cNFe_Chave.PathACBrFullFile, False)
                 cConector.Solicita_DFe_AllServers(vChaveXML, cNFe_Chave.PathACBrFullFile)
             End If
@@ -467,7 +467,7 @@ Partial Public Class cSPED
         If varCFOPs = "6404" Then vRetorno = "2403"
 
         If varCFOPs = "6910" Then vRetorno = "2910"
-        If varCFOPs = "6911" Then vRetorno = "2403"
+        If varCFOPs = "6911" Then vRetorno = "2911"
 
         If varCFOPs = "6916" Then vRetorno = "2916"
         If varCFOPs = "6949" Then vRetorno = "2949"
