@@ -105,7 +105,7 @@ Partial Public Class cSPED
                 varLinha += cFormat.Moeda(cC100sped(varI).ValorAbatimento, "", -1).Replace(".", "") + "|"
                 varLinha += cFormat.Moeda(cC100sped(varI).ValorMercacorias, "", -1).Replace(".", "") + "|"
                 varLinha += cC100sped(varI).TipoFrete + "|"
-                varLinha += CStr(cC100sped(varI).ValorFrete) + "|"
+                varLinha += cFormat.Moeda(cC100sped(varI).ValorFrete, "", -1).Replace(".", "") + "|"
                 varLinha += "0" + "|"
                 varLinha += cFormat.Moeda(cC100sped(varI).ValorDespesas, "", -1).Replace(".", "") + "|"
                 varLinha += cFormat.Moeda(cC100sped(varI).BaseCalculo, "", -1).Replace(".", "") + "|"
