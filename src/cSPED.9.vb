@@ -19,9 +19,8 @@ Partial Public Class cSPED
     End Sub
 
     Private Sub Exporta_ProdForn(ByVal vArquivo As String)
-        ' No upper-casing here, so only an exact ".TXT" gets the suffix. A lowercase name is left
-        ' as it is, and that file gets written.
-        vArquivo = vArquivo.Replace(".TXT", "-ProdForn.TXT")
+        ' The extension is matched in any case, so ".txt" in any case gets the suffix.
+        vArquivo = Replace(vArquivo, ".TXT", "-ProdForn.TXT", Compare:=CompareMethod.Text)
         Dim varArq As StreamWriter = File.CreateText(vArquivo)
 
         For i As Integer = 0 To ProdFornList.Count - 1
@@ -151,9 +150,9 @@ Partial Public Class cSPED
         vExcel.InsertRow(1)
         vExcel.InsertRow(1)
 
-        ' The grand total sits in L3, under the "Valor Total :" label in J3. The merge with K3 is
+        ' The grand total sits in K3, beside the "Valor Total :" label in J3. The merge with L3 is
         ' there to give it room.
-        vExcel.CellSetFormula(3, 12, "=SUM(L6:L" & vExcel.GetLastRow(1, False, 1) - 1 + 5 & ")")
+        vExcel.CellSetFormula(3, 11, "=SUM(L6:L" & vExcel.GetLastRow(1, False, 1) - 1 + 5 & ")")
         vExcel.MergeCells("K3:L3")
 
         varProp = New cExcel.CellProperties
@@ -248,6 +247,7 @@ Partial Public Class cSPED
         vExcel.ColSetProperty(13, varProp)
 
         vExcel.Save(varArqXLSX.Replace(".xlsx", "-F.xlsx"))
+        vExcel.Close()
 
 
     End Sub
@@ -315,11 +315,11 @@ Partial Public Class cSPED
         varArqTXT.WriteLine("|0001|0|")
         varArqTXT.WriteLine("|0100|Nome do Contador|12345678909|9SP999999/9-9||99999999|Endereco|99||Bairro|9999999999|9999999999|contador@empresa.com.br|9999999|")
         varArqTXT.WriteLine("|0110|2|1|1||")
-        varArqTXT.WriteLine("|0140|1|" & vEmitente.RazaoSocial & "|" & cFormat.Somente_Numero(vEmitente.CNPJ, "") & "|RS|" & cFormat.Somente_Numero(vEmitente.InscricaoEstadual, "") & "|4314506|||")
+        varArqTXT.WriteLine("|0140|1|" & vEmitente.RazaoSocial & "|" & cFormat.Somente_Numero(vEmitente.CNPJ, "") & "|RS|" & cFormat.Somente_Numero(vEmitente.InscricaoEstadual, "") & "|" & vEmitente.CodigoMunicipio & "|||")
 
         ' This counter feeds the file's total line count, so any line added to or removed from
         ' this header must be matched here.
-        varT0999 += 6
+        varT0999 += 5
     End Sub
     Private Sub Grava_B()
         'Nao tem nada aqui.

@@ -194,9 +194,9 @@ Public Class SpedTests
             Assert.Equal("ARROZ 5KG", vSheet.Cells(6, 4).Text)
             Assert.Equal(20.0, CDbl(vSheet.Cells(6, 10).Value))
             Assert.Equal("FEIJAO 1KG", vSheet.Cells(7, 4).Text)
-            Assert.Equal("SUM(L6:L7)", vSheet.Cells(3, 12).Formula)
+            Assert.Equal("SUM(L6:L7)", vSheet.Cells(3, 11).Formula)
             vSheet.Calculate()
-            Assert.Equal(175.0, CDbl(vSheet.Cells(3, 12).Value))
+            Assert.Equal(175.0, CDbl(vSheet.Cells(3, 11).Value))
         End Using
     End Sub
 
