@@ -17,6 +17,7 @@ Public Class fBodyVendas
         If Not vlADOCom.OpenBD("") Then
             MsgBox("Problemas ao conectar servidor de dados.", MsgBoxStyle.Information, "Aviso")
             Me.Close()
+            Exit Sub
         End If
         ' Data loads on the first activation only. Later refreshes go through btnAtualizar.
         If Not vLoad Then Active_Load()
