@@ -16,6 +16,10 @@ Partial Public Class fOperacoesInt
             ' Also sends Delete pressed while editing the code cell to the item removal.
             RemoveHandler tb.KeyDown, AddressOf grdProdutos_KeyDown
             AddHandler tb.KeyDown, AddressOf grdProdutos_KeyDown
+        Else
+            Dim tb As TextBox = e.Control
+            RemoveHandler tb.KeyPress, AddressOf txtEventosKey_Keypress
+            RemoveHandler tb.KeyDown, AddressOf grdProdutos_KeyDown
         End If
 
         If Column = "colbQuantidade" Or Column = "colbValorUnitario" Or Column = "colbDesconto" Then
@@ -107,7 +111,7 @@ Partial Public Class fOperacoesInt
 
                     Dim xBruto As Double = grdProdutos.Rows(vCellRowIndex).Cells("colbQuantidade").FormattedValue * grdProdutos.Rows(vCellRowIndex).Cells("colbValorUnitario").FormattedValue
                     Dim xSobra As Double = xBruto - (grdProdutos.Rows(vCellRowIndex).Cells("colbSubtotal").FormattedValue * 1)
-                    Dim xDesc As Double = xSobra / xBruto
+                    Dim xDesc As Double = If(xBruto = 0, 0, xSobra / xBruto)
                     Dim strD As String = "00000"
                     For i = 1 To 4
                         ' Back-calculates the discount from a typed subtotal. Qty 2 at 10,00 gives
