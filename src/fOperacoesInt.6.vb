@@ -102,6 +102,7 @@ Partial Class fOperacoesInt
         ValorOriginal(sender, e)
     End Sub
     Private Sub ValorOriginal(sender As Object, e As DataGridViewCellEventArgs)
+        If e.ColumnIndex < 0 Then Exit Sub
         Dim vIdx As Integer = e.ColumnIndex.ToString * 1
         Dim vNome As String = sender.Columns(vIdx).Name
 

@@ -170,6 +170,8 @@ Public Class OperacoesIntTests
     Public Sub QuantidadePrecoDescontoESubtotal()
         Using f = Tela()
             Lanca(f, "500001")
+            ' A double-click on the row header is no cell of the grid.
+            Chama(f, "grdProdutos_CellDoubleClick", f.grdProdutos, New DataGridViewCellEventArgs(-1, 0))
             Digita(f, 0, "colbQuantidade", "3")
             Assert.Equal("30,00", Celula(f, 0, "colbSubtotal"))
             Digita(f, 0, "colbDesconto", "10")
