@@ -75,7 +75,13 @@ Module mVendas
                 End If
                 ' Base 120,00 plus freight 50,00 at 60 gives 150,00.
                 vGridProd.Rows(varIndex).Cells("colbBaseICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 1 + vGridProd.Rows(varIndex).Cells("colbFrete").FormattedValue * varRed / 100)
-                vGridProd.Rows(varIndex).Cells("colbValorICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * vGridProd.Rows(varIndex).Cells("colbAliquotaICMS").FormattedValue / 100)
+                If vGridProd.Rows(varIndex).Cells("colbCST").FormattedValue = "051" Then
+                    vGridProd.Rows(varIndex).Cells("colbBaseICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 0.17)
+                    vGridProd.Rows(varIndex).Cells("colbValorICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 5 / 100)
+                    vGridProd.Rows(varIndex).Cells("colbValorICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMSST").FormattedValue - vGridProd.Rows(varIndex).Cells("colbValorICMSST").FormattedValue)
+                Else
+                    vGridProd.Rows(varIndex).Cells("colbValorICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * vGridProd.Rows(varIndex).Cells("colbAliquotaICMS").FormattedValue / 100)
+                End If
 
             End If
         End If

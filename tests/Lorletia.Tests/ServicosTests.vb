@@ -130,13 +130,24 @@ Public Class ImpostoItemTests
             g.AllowUserToAddRows = False
             g.Rows.Add("200,00", "020", "60", "", "18", "", "", "", "", "")
             g.Rows.Add("100,00", "051", "", "", "", "", "", "", "", "")
-            mVendas.mCalcula_ImpostoItem(g, 0, True)
-            mVendas.mCalcula_ImpostoItem(g, 1, True)
+            g.Rows.Add("100,00", "051", "", "", "", "", "", "", "", "50,00")
+            Dim vCRT = vgEmpresaDados.CRT
+            vgEmpresaDados.CRT = "3"
+            Try
+                mVendas.mCalcula_ImpostoItem(g, 0, True)
+                mVendas.mCalcula_ImpostoItem(g, 1, True)
+                mVendas.mCalcula_ImpostoItem(g, 2, True)
+            Finally
+                vgEmpresaDados.CRT = vCRT
+            End Try
             Assert.Equal("120,00", g.Rows(0).Cells("colbBaseICMS").Value)
             Assert.Equal("21,60", g.Rows(0).Cells("colbValorICMS").Value)
             Assert.Equal("17,00", g.Rows(1).Cells("colbBaseICMSST").Value)
             Assert.Equal("5,00", g.Rows(1).Cells("colbValorICMSST").Value)
             Assert.Equal("12,00", g.Rows(1).Cells("colbValorICMS").Value)
+            ' Freight of a deferred item (company CRT 3) joins the base and keeps the deferral: 150,00 gives 18,00.
+            Assert.Equal("150,00", g.Rows(2).Cells("colbBaseICMS").Value)
+            Assert.Equal("18,00", g.Rows(2).Cells("colbValorICMS").Value)
         End Using
     End Sub
 End Class
