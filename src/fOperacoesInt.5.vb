@@ -36,7 +36,7 @@ Partial Public Class fOperacoesInt
     End Sub
 
     Private Sub grdProdutos_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles grdProdutos.CellBeginEdit
-        Dim vCellColumnIndex As Integer = e.ColumnIndex.ToString * 1
+        Dim vCellColumnIndex As Integer = e.ColumnIndex
         Dim Column As String
         Dim vcol As Integer
 
@@ -77,8 +77,8 @@ Partial Public Class fOperacoesInt
     End Sub
 
     Private Sub grdProdutos_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles grdProdutos.CellEndEdit
-        Dim vCellRowIndex As Integer = e.RowIndex.ToString * 1
-        Dim vCellColumnIndex As Integer = e.ColumnIndex.ToString * 1
+        Dim vCellRowIndex As Integer = e.RowIndex
+        Dim vCellColumnIndex As Integer = e.ColumnIndex
         Dim column As String
         column = grdProdutos.Columns(vCellColumnIndex).Name
 

@@ -103,7 +103,7 @@ Partial Class fOperacoesInt
     End Sub
     Private Sub ValorOriginal(sender As Object, e As DataGridViewCellEventArgs)
         If e.ColumnIndex < 0 Then Exit Sub
-        Dim vIdx As Integer = e.ColumnIndex.ToString * 1
+        Dim vIdx As Integer = e.ColumnIndex
         Dim vNome As String = sender.Columns(vIdx).Name
 
         Dim vRow As Integer = sender.CurrentRow.Index
