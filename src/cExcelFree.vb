@@ -30,11 +30,7 @@ Public Class cExcel
     End Sub
 
     Public Sub Save()
-        Try
-            vgExcelApp.Save()
-        Catch ex As Exception
-            Throw
-        End Try
+        vgExcelApp.Save()
     End Sub
 
     ''' <summary>Saves the workbook as the given file ("" = the workbook's own file).</summary>
@@ -43,12 +39,8 @@ Public Class cExcel
             Save()
             Exit Sub
         End If
-        Try
-            cFile.MKDirSub(varArquivo, False)
-            vgExcelApp.SaveAs(New FileInfo(varArquivo))
-        Catch ex As Exception
-            Throw
-        End Try
+        cFile.MKDirSub(varArquivo, False)
+        vgExcelApp.SaveAs(New FileInfo(varArquivo))
     End Sub
 
     Public Sub Close()
