@@ -1,5 +1,5 @@
 Partial Public Class NFe_VeltaTiaRT2
-#If False Then ' NFeICMS stands twice: the copy in NFe_VeltaTiaRT2.5.vb is built
+#If False Then ' NFeICMS stands twice: the copy in NFe_VeltaTiaRT2.TiposProduto.vb is built
         Partial Public Class NFeICMS
         ''' <summary>
         ''' Codes are strings, so leading zeros keep their digits. Unset codes are Nothing, not
