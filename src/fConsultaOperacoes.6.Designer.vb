@@ -1,6 +1,0 @@
-Imports FontAwesome.Sharp
-
-Partial Class fConsultaOperacoes
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,4 +1,0 @@
-Partial Class fConsultaOperacoes
-    Inherits System.Windows.Forms.Form
-
-End Class
