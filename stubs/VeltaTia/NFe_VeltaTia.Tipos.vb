@@ -1,5 +1,5 @@
 ' Stand-in for the VeltaTia library (maker's own NF-e/NFC-e library, not available): the data types of
-' the invoice model, written from their callers (fOperacoesInt.4, mFiscal, cSPED*, NFe_VeltaTiaRT2.4).
+' the invoice model, written from their callers (fOperacoesInt.Impressao, mFiscal, cSPED*, NFe_VeltaTiaRT2.Conversao).
 ' Values are kept as text, as the callers use them.
 Namespace Global.VeltaTia
 

@@ -1,5 +1,5 @@
 ' Stand-in for the VeltaTia library: Veltatia_PDF, a small wrapper on PDFsharp 6.2.4 that opens a PDF
-' template, writes text boxes on a chosen page and saves it (used by cSPED.6). Fonts come from
+' template, writes text boxes on a chosen page and saves it (used by cSPED.Geracao). Fonts come from
 ' DejaVu (/usr/share/fonts/truetype/dejavu) through Veltatia_FontResolver.
 Imports PdfSharp.Pdf
 Imports PdfSharp.Pdf.IO
