@@ -53,12 +53,7 @@ Module mVendas
                     If Not IsNumeric(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue) Then
                         vGridProd.Rows(varIndex).Cells("colbBaseICMS").Value = vGridProd.Rows(varIndex).Cells("colbSubtotal").FormattedValue
                     End If
-                    ' With an ICMS base of 100,00 this gives ST base 17,00, ST value 5,00 and ICMS
-                    ' value 12,00.
-                    vGridProd.Rows(varIndex).Cells("colbBaseICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 0.17)
-                    vGridProd.Rows(varIndex).Cells("colbValorICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 5 / 100) 'base x av x aliq_intra - cobrado FECOP
-                    ' Reads the two cells written just above, so those lines must stay first.
-                    vGridProd.Rows(varIndex).Cells("colbValorICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMSST").FormattedValue - vGridProd.Rows(varIndex).Cells("colbValorICMSST").FormattedValue)
+                    Calcula_Diferimento051(vGridProd, varIndex)
 
                 End If
             End If
@@ -76,9 +71,7 @@ Module mVendas
                 ' Base 120,00 plus freight 50,00 at 60 gives 150,00.
                 vGridProd.Rows(varIndex).Cells("colbBaseICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 1 + vGridProd.Rows(varIndex).Cells("colbFrete").FormattedValue * varRed / 100)
                 If vGridProd.Rows(varIndex).Cells("colbCST").FormattedValue = "051" Then
-                    vGridProd.Rows(varIndex).Cells("colbBaseICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 0.17)
-                    vGridProd.Rows(varIndex).Cells("colbValorICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 5 / 100)
-                    vGridProd.Rows(varIndex).Cells("colbValorICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMSST").FormattedValue - vGridProd.Rows(varIndex).Cells("colbValorICMSST").FormattedValue)
+                    Calcula_Diferimento051(vGridProd, varIndex)
                 Else
                     vGridProd.Rows(varIndex).Cells("colbValorICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * vGridProd.Rows(varIndex).Cells("colbAliquotaICMS").FormattedValue / 100)
                 End If
@@ -93,6 +86,16 @@ Module mVendas
         vGridProd.Rows(varIndex).Cells("colbBaseICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMSST").FormattedValue)
         vGridProd.Rows(varIndex).Cells("colbAliquotaICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbAliquotaICMSST").FormattedValue, "", 1)
         vGridProd.Rows(varIndex).Cells("colbValorICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbValorICMSST").FormattedValue)
+    End Sub
+
+    ''' <summary>ICMS deferral of code 051 from the row's ICMS base: ST base and value, and the ICMS value left.</summary>
+    Private Sub Calcula_Diferimento051(vGridProd As DataGridView, varIndex As Integer)
+        ' With an ICMS base of 100,00 this gives ST base 17,00, ST value 5,00 and ICMS
+        ' value 12,00.
+        vGridProd.Rows(varIndex).Cells("colbBaseICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 0.17)
+        vGridProd.Rows(varIndex).Cells("colbValorICMSST").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMS").FormattedValue * 5 / 100) 'base x av x aliq_intra - cobrado FECOP
+        ' Reads the two cells written just above, so those lines must stay first.
+        vGridProd.Rows(varIndex).Cells("colbValorICMS").Value = cFormat.Moeda(vGridProd.Rows(varIndex).Cells("colbBaseICMSST").FormattedValue - vGridProd.Rows(varIndex).Cells("colbValorICMSST").FormattedValue)
     End Sub
 
 
