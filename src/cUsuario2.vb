@@ -83,7 +83,8 @@ Public Class cUsuario2
         Dim returBancoDestino As String = "Use `" & vcBancoDados.vADOComLoc.Database & "`; "
         Dim vRowUsu As DataRow = vcBancoDados.FindRow(returBancoDestino & "usuarios", "SenhaPUK = '" & TextoSql(vPUK) & "'")
 
-        If vcBancoDados.vRowNew = vRowRet.Existe Then
+        ' A key is good until the expiry written at login (one day).
+        If vcBancoDados.vRowNew = vRowRet.Existe AndAlso IsDate(vRowUsu("ExpiracaoPUK").ToString) AndAlso CDate(vRowUsu("ExpiracaoPUK")) > DateTime.Now Then
             Preenche_Usuario(vRowUsu)
             Return True
         Else

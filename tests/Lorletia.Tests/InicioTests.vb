@@ -81,6 +81,9 @@ Public Class InicioTests
         Assert.True(u2.Autentica(u.vcSenhaPUK))
         Assert.Equal("admin", u2.Codigo)
         Assert.False(New cUsuario2(vgADOComLoc).Autentica("token-que-nao-existe"))
+        ' A key past its expiry (one day after the login) no longer signs in.
+        fx.Exec("UPDATE usuarios SET ExpiracaoPUK = NOW() - INTERVAL 1 MINUTE WHERE SenhaPUK = '" & u.vcSenhaPUK & "'")
+        Assert.False(New cUsuario2(New cBancoDados(vgADOComLoc)).Autentica(u.vcSenhaPUK))
     End Sub
 
     <Fact>
