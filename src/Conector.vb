@@ -43,7 +43,7 @@ Public Class Conector
         If varDestinoWS = "ACBr3" Then vHost = "ws3"
         If varDestinoWS = "ACBr4" Then vHost = "ws4"
         If vHost = "" Then Return ""
-        Return URL_Gateway("http://" & vHost & ".dfe-gateway.example:81/DFe/" & varServico)
+        Return URL_Gateway("https://" & vHost & ".dfe-gateway.example:81/DFe/" & varServico)
     End Function
 
     Public Sub Envia_DFe(varLabel As Label)

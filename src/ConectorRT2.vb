@@ -10,10 +10,10 @@ Public Class ConectorRT2
             vConector.Set_Destino2WSDL()
         End If
 
-        If vConector.varDestinoWS = "ACBr1" Then vURL_WSDL = "http://ws1.dfe-gateway.example:81/DFe/Enviar"
-        If vConector.varDestinoWS = "ACBr2" Then vURL_WSDL = "http://ws2.dfe-gateway.example:81/DFe/Enviar"
-        If vConector.varDestinoWS = "ACBr3" Then vURL_WSDL = "http://ws3.dfe-gateway.example:81/DFe/Enviar"
-        If vConector.varDestinoWS = "ACBr4" Then vURL_WSDL = "http://ws4.dfe-gateway.example:81/DFe/Enviar"
+        If vConector.varDestinoWS = "ACBr1" Then vURL_WSDL = "https://ws1.dfe-gateway.example:81/DFe/Enviar"
+        If vConector.varDestinoWS = "ACBr2" Then vURL_WSDL = "https://ws2.dfe-gateway.example:81/DFe/Enviar"
+        If vConector.varDestinoWS = "ACBr3" Then vURL_WSDL = "https://ws3.dfe-gateway.example:81/DFe/Enviar"
+        If vConector.varDestinoWS = "ACBr4" Then vURL_WSDL = "https://ws4.dfe-gateway.example:81/DFe/Enviar"
 
         vWS.URLWSDL = vConector.URL_Gateway(vURL_WSDL)
 

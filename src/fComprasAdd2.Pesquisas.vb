@@ -328,7 +328,7 @@ Partial Public Class fComprasAdd2
         ' instead.
         Try
             If varKey <> "-" Then
-                System.Diagnostics.Process.Start("http://pn.meuxml.com/Login.aspx?user=" & varKey)
+                System.Diagnostics.Process.Start("https://pn.meuxml.com/Login.aspx?user=" & varKey)
             Else
                 System.Diagnostics.Process.Start("https://meuxml.com/Login")
             End If
