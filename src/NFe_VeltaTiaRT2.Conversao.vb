@@ -183,6 +183,8 @@ Partial Public Class NFe_VeltaTiaRT2
         ' The environment is forced to "2" and the issue date to now, whatever the XML had.
         nfe.Identificacao.tpAmb = "2"
         nfe.Identificacao.dEmi = Now
+        ' An empty number keeps the nNF read from the INI.
+        If varNumeroNF <> "" Then nfe.Identificacao.nNF = varNumeroNF
         For i As Integer = 0 To nfe.Produtos.Count - 1
             Dim produto As NFeProduto = nfe.Produtos(i)
             If produto.ICMS.CST = "60" Then

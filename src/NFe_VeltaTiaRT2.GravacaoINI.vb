@@ -479,7 +479,7 @@ Partial Public Class NFe_VeltaTiaRT2
                 strbConteudo.AppendLine("; ---------------------------")
                 If Not IsNothing(TotalIBS) Then
                     strbConteudo.AppendLine("[IBSCBSTot]")
-                    If TotalIBSCBS.vBC <> 0 Then fnEcreveDecIf("vBCIBSCBS", TotalIBSCBS.vBC.ToString("0.00", cultBR)) Else fnEcreveDecIf("vBCIBSCBS", "0")
+                    If Not IsNothing(TotalIBSCBS) AndAlso TotalIBSCBS.vBC <> 0 Then fnEcreveDecIf("vBCIBSCBS", TotalIBSCBS.vBC.ToString("0.00", cultBR)) Else fnEcreveDecIf("vBCIBSCBS", "0")
                     strbConteudo.AppendLine
                     strbConteudo.AppendLine("[gIBS]")
                     If TotalIBS.vIBS <> 0 Then fnEcreveDecIf("vIBS", TotalIBS.vIBS.ToString("0.00", cultBR))

@@ -593,16 +593,16 @@ Public Class cACBr
                 varNSUIni = varNSU
                 ' Every item block must contain lines with these markers, in this order:
                 ' "arquivo", then "chNFe=", then "nSeqEvento", then "vNF=". Each scan reads
-                ' forward until its marker appears.
+                ' forward until its marker appears, or to the end of a file cut short.
                 Do
                     vLinha = vArquivo.ReadLine()
-                    If InStr(vLinha, "arquivo") Then Exit Do
+                    If vLinha Is Nothing OrElse InStr(vLinha, "arquivo") Then Exit Do
                 Loop
                 Dim vArquivoItem As String = Mid(vLinha, 9, 99)
 
                 Do
                     vLinha = vArquivo.ReadLine()
-                    If Mid(vLinha, 1, 6) = "chNFe=" Then Exit Do
+                    If vLinha Is Nothing OrElse Mid(vLinha, 1, 6) = "chNFe=" Then Exit Do
                 Loop
                 Dim vChave As String = Mid(vLinha, 7, 99)
                 vLinha = vArquivo.ReadLine()
@@ -625,10 +625,10 @@ Public Class cACBr
 
                 Do
                     vLinha = vArquivo.ReadLine()
-                    If InStr(vLinha, "nSeqEvento") <> 0 Then Exit Do
+                    If vLinha Is Nothing OrElse InStr(vLinha, "nSeqEvento") <> 0 Then Exit Do
                 Loop
                 Dim varnSeqEvento As String = Mid(vLinha, 12, 99)
-                If varnSeqEvento * 1 > 0 Then vSchema = "Evt"
+                If Val(varnSeqEvento) > 0 Then vSchema = "Evt"
 
                 vLinha = vArquivo.ReadLine()
                 ' The line after nSeqEvento holds the schema name, read from the eighth character.
@@ -646,7 +646,7 @@ Public Class cACBr
                 If varTipo = "210240" Then varxEvento = "210240"
                 Do
                     vLinha = vArquivo.ReadLine()
-                    If Mid(vLinha, 1, 4) = "vNF=" Then Exit Do
+                    If vLinha Is Nothing OrElse Mid(vLinha, 1, 4) = "vNF=" Then Exit Do
                 Loop
                 Dim varValor As String = Mid(vLinha, 5, 99)
 
@@ -670,6 +670,7 @@ Public Class cACBr
                 varDataItens.Rows(varLinha).Item("CNPJCPF") = varNomeCNPJCPF
                 varDataItens.Rows(varLinha).Item("vNF") = varValor
                 varDataItens.Rows(varLinha).Item("xNome") = varXNomeFluxo
+                varDataItens.Rows(varLinha).Item("xEvento") = varxEvento
             End If
 
             ' The end test runs after the item block. Past the last line ReadLine gives Nothing,

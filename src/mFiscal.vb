@@ -37,14 +37,13 @@ Module mFiscal
                     vsqlcmd = "Select COUNT(*) as QtdCont From dfec Where EnvioTentativa > 0 and " & vWhere & " GROUP BY id"
                     rw = vlADOCom.FillTable(vsqlcmd, 30)
                     Dim vQtdContAtuReenvio As Integer = 0
-                    ' A count is overwritten only when rows exist. Otherwise vQtdContAtu keeps the
-                    ' count from before the resend, and vQtdContAtuReenvio stays 0.
-                    If vlADOCom.vRowNew = vRowRet.Existe Then
+                    ' Each count is the number of rows of its recount; with none left it is 0.
+                    If Not IsNothing(rw) Then
                         vQtdContAtuReenvio = rw.Rows.Count
                     End If
                     vsqlcmd = "Select COUNT(*) as QtdCont From dfec Where " & vWhere & " GROUP BY id"
                     rw = vlADOCom.FillTable(vsqlcmd, 30)
-                    If vlADOCom.vRowNew = vRowRet.Existe Then
+                    If Not IsNothing(rw) Then
                         vQtdContAtu = rw.Rows.Count
                     End If
                     'Ve se abre tarefa no sistema de tarefas

@@ -88,6 +88,14 @@ Public Class FiscalTests
         Dim r = Dfec(n.NFeIDE.NumeroNFe, "NFCe")
         Assert.Equal("AU", r("Situacao").ToString)
         Assert.Equal(44, r("ChaveDFe").ToString.Length)
+        ' With none pending after the resend, the contingency card is closed.
+        Dim vFiltro As New cTarefas.Cartao With {.Titulo = vgEmpresaDados.NomeFantasia & " - " & vgEmpresaDados.CNPJ, .Fase = "kanban-pronto"}
+        Dim vURL As String = Config_VeltaTia2("Tarefas.WSSalvar", "").Replace("WSSalvar", "WSPesquisar")
+        For i As Integer = 1 To 50
+            If cTarefas.Pesquisa_Tarefas(vFiltro, vURL).Rows.Count > 0 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Contains("(Auto-Close)", cTarefas.Pesquisa_Tarefas(vFiltro, vURL).Rows(0)("Descricao").ToString)
     End Sub
 
     <Fact>
@@ -115,6 +123,10 @@ Public Class FiscalTests
         Assert.Equal("000", vLido.Produtos(0).IBSCBS.CST)
         Assert.Equal(0.1D, vLido.Produtos(0).IBSCBS.gIBSUF.vIBSUF)
         Assert.Equal(0.9D, vLido.Produtos(0).IBSCBS.gCBSReg.vCBSReg)
+        ' Without the combined IBS/CBS total the file is still written, its base as 0.
+        vLido.TotalIBSCBS = Nothing
+        Assert.True(vLido.GravaArqINI(Path.Combine(Path.GetTempPath(), "lorletia-semtotal.ini")))
+        Assert.Contains("vBCIBSCBS=0", File.ReadAllText(Path.Combine(Path.GetTempPath(), "lorletia-semtotal.ini")))
 
         n.Conector.Doc_CPFCNPJINI = n.NFeEmitente.CNPJ
         n.Conector.Doc_ArquivoINI = vTexto
@@ -150,6 +162,10 @@ Public Class FiscalTests
         File.Copy(a.ProcuraXMLPath(vChave), vXML, True)
         Assert.Contains("[Emitente]", CType(a.NFe_GerarIniNFe(vXML), String()))   ' XML to INI, saved beside the XML
         Assert.Contains("CNPJCPF=04252011000110", File.ReadAllText(Path.ChangeExtension(vXML, ".ini")))
+        ' Converted for sending under the number asked for (written to its fixed path, here in the working folder).
+        Call New NFe_VeltaTiaRT2(Nothing).ConverteEnvia(vXML, "4321")
+        Assert.Contains("nNF=4321", File.ReadAllText("C:\PNXML\Enviar3-IBSCBS.ini"))
+        File.Delete("C:\PNXML\Enviar3.ini") : File.Delete("C:\PNXML\Enviar3-IBSCBS.ini")
         Assert.StartsWith("OK", a.SetCSC("000001", "CSC-TESTE"))
         Assert.StartsWith("OK", a.SetAmbiente("1"))
 
@@ -162,5 +178,16 @@ Public Class FiscalTests
         Assert.False(a.SolicitaDFe(vgEmpresaDados.CNPJ, vChave.Replace("1123456780", "1123456789")))
         Assert.Equal(-5, a.RetornoCodigo)   ' monitor: no document for the key
         Assert.Equal("erro", a.SetCertificado(vgEmpresaDados.CNPJ, "senha"))   ' no certificate file
+
+        ' A listing with an event item (its type kept in xEvento), cut short in the next item.
+        Dim vLista As String = Path.Combine(Path.GetTempPath(), "lorletia-lista.txt")
+        File.WriteAllLines(vLista, {"[Items001]", "Id=1", "CNPJCPF=04252011000110", "IE=", "tpNF=1", "cSitNFe=1", "tpAmb=1", "cStat=138", "Versao=1.01", "cSitConf=0",
+            "ItemNSU=000000000000009", "arquivo=" & vXML, "chNFe=" & vChave, "digVal=", "dhRecbto=", "nProt=", "xMotivo=", "dhEvento=2026-12-01T10:00:00",
+            "nSeqEvento=1", "schema=procEventoNFe", "verEvento=", "tpEvento=210210", "vNF=0", "serie=", "nNF=", "dhRegistro=", "cOrgao=91", "xNome=",
+            "[Items002]", "Id=2", "CNPJCPF=04252011000110", "IE="})
+        Dim l As New cACBr()
+        Dim vLeitura = Task.Run(Function() l.Trata_Arquivo(vLista))
+        Assert.True(vLeitura.Wait(10000), "Trata_Arquivo não terminou")
+        Assert.Equal("210210", l.varDataItens.Rows(0)("xEvento").ToString)
     End Sub
 End Class
