@@ -237,8 +237,8 @@ Public Class cTarefas
             'Mudou o Grupo ?Atualiza as tarefas do grupo anterior.
             If vFase <> "" And vTarefa.Fase <> vFase Then
                 Dim vTableListAfter As DataTable = vlADOCom.FillTable("tarefa_cartao", "Fase = '" & SQLTexto(vFase) & "' and Posicao >= " & vPosicaoOri - 1 & " Order by Posicao, ID Limit 999")
+                PosFor = 0
                 For X = 0 To vTableListAfter.Rows.Count - 1
-                    PosFor = 0
                     ' The first row of the old phase keeps its position. Only the rows after it
                     ' are rewritten.
                     If X = 0 Then

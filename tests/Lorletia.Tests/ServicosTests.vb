@@ -37,6 +37,15 @@ Public Class TarefasTests
         Dim t = cTarefas.Pesquisa_Tarefas(New cTarefas.Cartao With {.Id_Referencia = "T11-REF"}, fx.Db)
         Assert.Equal(1, t.Rows.Count)
         Assert.Equal("Compra T11 revisada", t.Rows(0)("Titulo").ToString)
+
+        ' A card moved to another phase: the cards left behind keep their order.
+        Dim vIds As New List(Of String)
+        For Each vLetra In {"A", "B", "C", "D", "E"}
+            Assert.True(cTarefas.Grava_Tarefa(New cTarefas.Cartao With {.Titulo = "T8 " & vLetra, .Fase = "t8-antiga"}, fx.Db))
+            vIds.Add(Valor("SELECT MAX(Id) FROM tarefa_cartao"))
+        Next
+        Assert.True(cTarefas.Grava_Tarefa(New cTarefas.Cartao With {.Id = vIds(3), .Fase = "t8-nova", .Posicao = 0}, fx.Db))
+        Assert.Equal({"T8 A", "T8 B", "T8 C", "T8 E"}, fx.Db.FillTable("SELECT Titulo FROM tarefa_cartao WHERE Fase = 't8-antiga' ORDER BY Posicao, Id").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
     End Sub
 
     <Fact>
