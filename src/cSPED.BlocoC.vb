@@ -245,7 +245,7 @@ Partial Public Class cSPED
             varLinha += "|" + cC170sped(varX).Quantidade.ToString + "|"
 
             ' Only the first 3 characters of the unit are written.
-            varLinha += Mid(cC170sped(varX).Unidade, 1, 3) + "|"
+            varLinha += Mid(cC170sped(varX).Unidade.ToUpper, 1, 3) + "|"
 
             varLinha += cC170sped(varX).ValorTotal.ToString + "|"
             varLinha += cC170sped(varX).ValorDesconto.ToString + "|"
@@ -315,7 +315,7 @@ Partial Public Class cSPED
         varLinha = "|C180|" +
             "2|" +
             cC170sped(varId).Quantidade.ToString + "|" +
-            cC170sped(varId).Unidade + "|" +
+            cC170sped(varId).Unidade.ToUpper + "|" +
             Format(varAliqICMS, "0.00") + "|" +
             "0|" +
             Format(varAliqICMS, "0.00") + "|" +
@@ -361,7 +361,7 @@ Partial Public Class cSPED
             Dim varVlrUnitProd As Double = cFormat.Moeda(cC170sped(varY).ValorTotal / cC170sped(varY).Quantidade, "", -1)
 
             varLinha += cC170sped(varY).Quantidade.ToString + "|" +
-                cC170sped(varY).Unidade + "|" + CStr(varVlrUnitProd) + "||||||||||"
+                cC170sped(varY).Unidade.ToUpper + "|" + CStr(varVlrUnitProd) + "||||||||||"
 
             varArqTXT.Write(varLinha + vbCr + vbLf)
 

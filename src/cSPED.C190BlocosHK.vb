@@ -151,7 +151,7 @@ Partial Public Class cSPED
                         varLinha += cProdutos(i).CodigoSpdID & "|"
                     End If
                     ' The unit is cut to its first three characters.
-                    varLinha += Mid(cProdutos(i).Unidade, 1, 3) & "|"
+                    varLinha += Mid(cProdutos(i).Unidade.ToUpper, 1, 3) & "|"
                     varLinha += Format(cProdutos(i).Estoque, "0.000") & "|"
                     varLinha += cFormat.Moeda(cProdutos(i).Custo, "", -1).Replace(".", "") & "|"
                     varLinha += cFormat.Moeda(vTotalEstoque, "", -1).Replace(".", "") & "|"
@@ -217,9 +217,9 @@ Partial Public Class cSPED
         varT0999 += 1
 
         For i As Integer = 0 To cProdutos.Count - 1
-            ' The H005 total covers every product with _Uso set, whatever its FinalidadeEstoque,
-            ' and it is summed without rounding each line.
-            If cProdutos(i)._Uso = True Then varValorEstoque += cProdutos(i).Estoque * cProdutos(i).Custo
+            ' The H005 total covers the products listed in H010 (FinalidadeEstoque "06" with _Uso
+            ' set), and it is summed without rounding each line.
+            If cProdutos(i)._Uso = True And cProdutos(i).FinalidadeEstoque = "06" Then varValorEstoque += cProdutos(i).Estoque * cProdutos(i).Custo
         Next
 
         varLinha = "|H005|" & varDataEstoque & "|" & cFormat.Moeda(varValorEstoque, "", -1).Replace(".", "") & "|06|"
@@ -241,7 +241,7 @@ Partial Public Class cSPED
                     Else
                         varLinha += cProdutos(i).CodigoSpdID & "|"
                     End If
-                    varLinha += cProdutos(i).Unidade & "|"
+                    varLinha += cProdutos(i).Unidade.ToUpper & "|"
                     varLinha += Format(cProdutos(i).Estoque, "0.000") & "|"
                     varLinha += cFormat.Moeda(cProdutos(i).Custo, "", -1).Replace(".", "") & "|"
                     varLinha += cFormat.Moeda(vTotalEstoque, "", -1).Replace(".", "") & "|"

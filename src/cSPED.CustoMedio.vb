@@ -328,7 +328,7 @@ Partial Public Class cSPED
 		varCNPJ = cFormat.Format_CPFCNPJ(varCNPJ, False)
 		Dim varData_Ultimo_Inventario As Date = Date.Now
 		Dim vRowInventarioBase As DataRow = vcADOCom.FindRow("SELECT MAX(DataInventario) as 'DataMax' FROM spd_inventarios Where EmpresaCNPJ = '" & varCNPJ & "' ")
-		If Not vcADOCom.vIDNew Then
+		If Not vcADOCom.vIDNew AndAlso Not IsDBNull(vRowInventarioBase("DataMax")) Then
 			varData_Ultimo_Inventario = CDate(vRowInventarioBase("DataMax"))
 		End If
 		' When no inventory exists the start is now, and the next date lies beyond the current

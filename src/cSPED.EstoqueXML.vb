@@ -217,6 +217,8 @@ Partial Public Class cSPED
                         Beep()
                     End If
                 End If
+                ' An unlinked supplier item moves the product found or added for it.
+                If varCodigoProdutoEstoque = "" Then varCodigoProdutoEstoque = cProdutos(varIndex).CodigoInterno
                 ' Average cost is recalculated only for supplier entries with a purchase CFOP.
                 ' Stock quantity is changed separately below, for every CFOP in varCFOPReal.
                 If varTipoEF = "F" And varOperacao = "E" Then

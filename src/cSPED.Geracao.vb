@@ -479,7 +479,7 @@ principal:
 
                 varLinha &= Trim(cFormat.ASCII_Puro(cProdutos(i).Descricao.Replace("|", "/"))) & "|"                'DESCR_ITEM
                 varLinha &= "||"                'COD_ANT_ITEM
-                varLinha &= Mid(cProdutos(i).Unidade, 1, 3)                'UNID_INV
+                varLinha &= Mid(cProdutos(i).Unidade.ToUpper, 1, 3)                'UNID_INV
                 varLinha &= "|" & cProdutos(i).TipoItem & "|"                'TIPO_ITEM
                 varLinha &= cFormat.Somente_Numero(cProdutos(i).NCM, "")                'COD_NCM
                 Dim vPC As String

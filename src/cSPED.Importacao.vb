@@ -132,9 +132,8 @@ Partial Public Class cSPED
 
         Dim vRet As Boolean = True
 
-        ' ReadAllLines without an encoding decodes as UTF-8 unless a byte order mark says
-        ' otherwise, and it holds the whole file in memory.
-        Dim vLines = System.IO.File.ReadAllLines(vArquivo)
+        ' SPED files are in ISO-8859-1 (Latin-1); the whole file is held in memory.
+        Dim vLines = System.IO.File.ReadAllLines(vArquivo, System.Text.Encoding.GetEncoding("ISO-8859-1"))
 
         Dim vProxID As Integer = 1
         For Each line As String In vLines

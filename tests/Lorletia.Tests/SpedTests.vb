@@ -89,7 +89,7 @@ Public Class SpedTests
         s.vGerarBlocoH = True
         File.WriteAllLines(Path.Combine(vPasta, "produtos.csv"), {
             "001;7891000000011;ARROZ 5KG;UN;10063021;00;000;17;20;5;10;01;",
-            "002;7891000000028;REFRIGERANTE 2L;UN;22021000;00;060;0;10;8;12;01;",
+            "002;7891000000028;REFRIGERANTE 2L;un;22021000;00;060;0;10;8;12;01;",
             "003;7891000000035;FEIJAO 1KG;UN;07133399;00;000;17;30;2,5;9;01;"})
         File.WriteAllLines(Path.Combine(vPasta, "prodforn.csv"), {"001;;" & cFornA & ";A1;1", "002;;" & cFornA & ";A2;1", "003;;" & cFornB & ";B1;12"})
         Assert.True(s.Le_CSV_Produtos(Path.Combine(vPasta, "produtos.csv"), True))
@@ -157,6 +157,11 @@ Public Class SpedTests
         Assert.Equal(4, File.ReadAllLines(Path.Combine(vPasta, "sped-(c100).TXT")).Length)
         Assert.True(File.Exists(Path.Combine(vPasta, "sped-LOG.TXT")))
         Assert.Equal(vLinhas.Length, File.ReadAllLines(s.varArquivoSPED).Length)
+
+        ' A product kept for another purpose (06) gets its own H005, totalling only its H010 lines.
+        s.cProdutos.Add(New cSPED.cProduto With {.CodigoInterno = "009", .Descricao = "CAIXA PAPELAO", .Unidade = "UN", .FinalidadeEstoque = "06"})
+        Assert.True(s.GeraSPED_PVA(Path.Combine(vPasta, "sped06.txt")))
+        Assert.Contains("|H005|31102026|0,00|06|", File.ReadAllLines(Path.Combine(vPasta, "sped06.txt")))
     End Sub
 
     <Fact>
@@ -312,14 +317,15 @@ Public Class SpedTests
     Public Sub Le_SPED_PVA_LeProdutosEEstoqueDeUmArquivoAnterior()
         Dim vArquivo As String = Path.Combine(Pasta("anterior"), "anterior.txt")
         File.WriteAllLines(vArquivo, {"|0000|019|0|01122025|31122025|EMPRESA|" & cEmpresa & "||RS|1|4314902|||A|1|", "|0190|UN|UN|",
-            "|0200|001|ARROZ 5KG|7891000000011||UN|00|10063021||10||17||", "|H005|31122025|100,00|01|",
-            "|H010|001|UN|20,000|5,00|100,00|0|||99||", "|H010|999|UN|1,000|1,00|1,00|0|||99||"})
+            "|0200|001|AÇÚCAR 5KG|7891000000011||UN|00|10063021||10||17||", "|H005|31122025|100,00|01|",
+            "|H010|001|UN|20,000|5,00|100,00|0|||99||", "|H010|999|UN|1,000|1,00|1,00|0|||99||"}, Text.Encoding.GetEncoding("ISO-8859-1"))
         Dim s As New cSPED(cSPED.TipoSPED.PVA)
         Assert.True(s.Le_SPED_PVA(vArquivo))
         Assert.Equal("11.222.333/0001-81", s.vEmitente.CNPJ)
         Assert.Equal(#12/31/2025#, s.vDataReferencia)
         Assert.Equal(20.0, s.cProdutos.Single.Estoque)
         Assert.Equal(5.0, s.cProdutos.Single.Custo)
+        Assert.Equal("AÇÚCAR 5KG", s.cProdutos.Single.Descricao)
         Assert.Contains(s.cAvisosErros, Function(a) a.StartsWith("Erro : Registro H010 sem 0200") AndAlso a.EndsWith("999"))
     End Sub
 
@@ -345,6 +351,7 @@ Public Class SpedTests
         Dim p3 As cSPED.cProduto = s.cProdutos.First(Function(p) p.CodigoInterno = "003")
         Assert.Equal({20.0, 5.33, 50.0, 2.5}, {p1.Estoque, p1.Custo, p3.Estoque, p3.Custo})
         Assert.Equal(7L, CLng(fx.Db.FillTable("Select count(*) From spd_movxml Where ChaveDFe In ('" & String.Join("','", vNotas.Select(Function(n) n(0))) & "')").Rows(0)(0)))
+        Assert.Equal(0L, CLng(fx.Db.FillTable("Select count(*) From spd_movxml Where CodigoProduto = '' And ChaveDFe In ('" & String.Join("','", vNotas.Select(Function(n) n(0))) & "')").Rows(0)(0)))
         ' Each warning is stored once, with the key that raised it.
         Assert.Contains(s.cAvisosErros, Function(a) a.StartsWith("Erro : prod forn nao encontrado : " & cFornA & "(#)A2"))
         Assert.Equal(CLng(s.cAvisosErros.Count), CLng(fx.Db.FillTable("Select count(*) From spd_avisos Where EmpresaCNPJ = '" & cEmpresa & "'").Rows(0)(0)))
@@ -379,6 +386,8 @@ Public Class SpedTests
         Dim vCaixas As DataRow = fx.Db.FillTable("Select Quantidade, CustoFiscal From spd_movxml Where CodigoProduto = '003' And TipoOperacao = 'Compra'").Rows(0)
         Assert.Equal({24D, 2.5D}, {CDec(vCaixas("Quantidade")), CDec(vCaixas("CustoFiscal"))})
 
+        ' A company with no inventory yet starts from now: nothing to close.
+        Assert.False(s.SPD_GeraInventariosParciais("99888777000166", fx.Db))
         ' The next month after the last inventory (30/09) is closed on 31/10 from the balances of that day.
         Assert.True(s.SPD_GeraInventariosParciais(cEmpresa, fx.Db))
         Dim vInv As DataTable = fx.Db.FillTable("Select CodigoProduto, Estoque, CustoMedio From spd_inventarios Where DataInventario = '2026-10-31' Order by CodigoProduto")
