@@ -127,11 +127,10 @@ ProcuraCB:
         If lblOpOrig.Text <> "DFe" Then
             If IsNumeric(varrow("PrecoPromocao").ToString()) Then
                 ' A promotion applies once its start date has passed and, if an end date exists,
-                ' only while that end date is at least one day after the current moment. With no
-                ' end date it stays in effect.
+                ' up to and including that end date. With no end date it stays in effect.
                 If IsDate(varrow("DataEntradaPromocao").ToString()) AndAlso Date.Compare(varrow("DataEntradaPromocao").ToString(), Date.Now) <= 0 Then
                     If IsDate(varrow("DataFimPromocao").ToString()) Then
-                        If Date.Compare(varrow("DataFimPromocao").ToString(), Date.Now.AddDays(1)) >= 0 Then
+                        If Date.Compare(varrow("DataFimPromocao").ToString(), Date.Today) >= 0 Then
                             grdProdutos.Rows.Item(varItemAtual).Cells("colbValorUnitario").Value = Moeda(varrow("PrecoPromocao").ToString)
                             ' The "(P) - " prefix marks the row as promotional.
                             ' Calcula_SubTotalItem skips the wholesale price for it, and

@@ -140,7 +140,8 @@ Public Class OperacoesIntTests
             ' A kit typed over a middle line pushes the lines below down instead of overwriting them.
             Digita(f, 1, "colbCodigoProduto", "500003")
             Assert.Equal({"Caneta azul", "Caneta azul", "Caderno", "Queijo kg"}, Enumerable.Range(0, 4).Select(Function(i) Celula(f, i, "colbDescricao")).ToArray)
-            ' A promotion row's larger bold font fits in its row (Mono draws no text that does not fit).
+            ' A promotion ending today still applies; its row's larger bold font fits in its row (Mono draws no text that does not fit).
+            fx.Exec("Update produtos set DataFimPromocao = CURDATE() Where CodigoProduto = '500005'")
             Lanca(f, "500005")
             Dim vLinha As Integer = f.grdProdutos.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colbCodigoProduto").FormattedValue = "500005").Index
             Assert.Equal("(P) - Borracha", Celula(f, vLinha, "colbDescricao"))
