@@ -350,8 +350,9 @@ Public Class SpedTests
         Dim p1 As cSPED.cProduto = s.cProdutos.First(Function(p) p.CodigoInterno = "001")
         Dim p3 As cSPED.cProduto = s.cProdutos.First(Function(p) p.CodigoInterno = "003")
         Assert.Equal({20.0, 5.33, 50.0, 2.5}, {p1.Estoque, p1.Custo, p3.Estoque, p3.Custo})
-        Assert.Equal(7L, CLng(fx.Db.FillTable("Select count(*) From spd_movxml Where ChaveDFe In ('" & String.Join("','", vNotas.Select(Function(n) n(0))) & "')").Rows(0)(0)))
-        Assert.Equal(0L, CLng(fx.Db.FillTable("Select count(*) From spd_movxml Where CodigoProduto = '' And ChaveDFe In ('" & String.Join("','", vNotas.Select(Function(n) n(0))) & "')").Rows(0)(0)))
+        Dim vDasNotas As String = "ChaveDFe In ('" & String.Join("','", vNotas.Select(Function(n) n(0))) & "')"
+        Assert.Equal(7L, CLng(fx.Db.FillTable("Select count(*) From spd_movxml Where " & vDasNotas).Rows(0)(0)))
+        Assert.Equal(0L, CLng(fx.Db.FillTable("Select count(*) From spd_movxml Where CodigoProduto = '' And " & vDasNotas).Rows(0)(0)))
         ' Each warning is stored once, with the key that raised it.
         Assert.Contains(s.cAvisosErros, Function(a) a.StartsWith("Erro : prod forn nao encontrado : " & cFornA & "(#)A2"))
         Assert.Equal(CLng(s.cAvisosErros.Count), CLng(fx.Db.FillTable("Select count(*) From spd_avisos Where EmpresaCNPJ = '" & cEmpresa & "'").Rows(0)(0)))
