@@ -372,9 +372,8 @@ Partial Public Class cSPED
         Dim vProxID As Integer = 1
         For Each line As String In vLines
             Dim vCampos() As String = line.Split(";")
-            ' vCampos(2) is read before the field count is checked, so a line with fewer than
-            ' three fields throws instead of being reported.
-            ProcStatus = "Importando produtos... " & vCampos(2)
+            ' A line with fewer than three fields shows no description here and is reported below.
+            ProcStatus = "Importando produtos... " & If(vCampos.Length > 2, vCampos(2), "")
             ' The percentage is taken before the counter moves, so it reports lines already
             ' finished.
             ProcPercentual = cFormat.Percentual(vLinesImported, vQtdLines)
@@ -461,8 +460,8 @@ Partial Public Class cSPED
             cProdutos.Clear()
         End If
 
-        ' Data starts on row 7. Columns 3 to 12 hold code, barcode, description, unit, NCM, item
-        ' type, CST, ICMS rate, stock and cost.
+        ' Data starts on row 7. Columns 3 to 13 hold code, barcode, description, unit, NCM, item
+        ' type, CST, ICMS rate, stock, cost and sale price.
         Dim vLines = 7
         Dim vExcel As New cExcel(vArquivo)
 
@@ -527,7 +526,7 @@ Partial Public Class cSPED
                 Exit Do
             End If
 
-            If Not IsNumeric(vProduto.TipoItem) Or Not vProduto.TipoItem.ToString.Length = 2 Then
+            If Not IsNumeric(vProduto.TipoItem) OrElse Not vProduto.TipoItem.ToString.Length = 2 Then
                 cAvisosErros.Add("Aviso : Tipo Item desconhecido - " & vArquivo & " " & vProduto.CodigoInterno & " - " & vProduto.Descricao)
                 cAvisosErros.Add("              -> Tipo Item suportados numéricos (00, 01, 02, 04, 05, 06, 07)" & vArquivo & " " & vProduto.CodigoInterno & " - " & vProduto.Descricao)
                 vProduto.TipoItem = "00"
@@ -548,10 +547,11 @@ Partial Public Class cSPED
                 vProxID = vProxID + 1
             End If
 
-            ' Coloca o preço no Produto do SPED, se já existe
+            ' Coloca o preço da planilha no Produto do SPED, se já existe; sem preço, fica o que tinha
+            vValue = vExcel.CellGetValue(vLines, 13)
             Dim vProd As Integer = GetProdutoIndex(vProduto.CodigoInterno, "", "", "")
-            If vProd > 0 Then
-                cProdutos(vProd).PrecoVenda = vProduto.PrecoVenda
+            If vProd >= 0 And IsNumeric(vValue) Then
+                cProdutos(vProd).PrecoVenda = vValue
             End If
 
             vLines = vLines + 1

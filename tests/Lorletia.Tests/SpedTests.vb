@@ -227,11 +227,22 @@ Public Class SpedTests
     Public Sub Le_CSV_Produtos_e_ProdForn_ReportamLinhasRuins()
         Dim vPasta As String = Pasta("csv")
         Dim s As New cSPED(cSPED.TipoSPED.PVA)
-        File.WriteAllLines(Path.Combine(vPasta, "p.csv"), {"001;;ARROZ;UN;10063021;00;000;17;20;5;10;01;", "002;;SEM CAMPOS;UN", "003;;FEIJAO;UN;07133399;00;9;17;1;1;1;01;"})
+        File.WriteAllLines(Path.Combine(vPasta, "p.csv"), {"001;;ARROZ;UN;10063021;00;000;17;20;5;10;01;", "002;;SEM CAMPOS;UN", "", "004;X", "003;;FEIJAO;UN;07133399;00;9;17;1;1;1;01;"})
         Assert.False(s.Le_CSV_Produtos(Path.Combine(vPasta, "p.csv"), True))
         Assert.Equal(2, s.cProdutos.Count)
-        Assert.Contains(s.cAvisosErros, Function(a) a.StartsWith("Erro : Produto não importado corretamente"))
+        Assert.Equal(3, s.cAvisosErros.Where(Function(a) a.StartsWith("Erro : Produto não importado corretamente")).Count)
         Assert.Contains(s.cAvisosErros, Function(a) a.StartsWith("Erro : CST desconhecida"))
+        ' The spreadsheet on top: a price given replaces the first product's, none keeps 003's, a blank type becomes 00.
+        Using vPacote As New ExcelPackage(New FileInfo(Path.Combine(vPasta, "p.xlsx")))
+            Dim vSheet As ExcelWorksheet = vPacote.Workbook.Worksheets.Add("Planilha1")
+            vSheet.Cells(7, 3).Value = "001" : vSheet.Cells(7, 5).Value = "ARROZ" : vSheet.Cells(7, 8).Value = "00" : vSheet.Cells(7, 13).Value = 15
+            vSheet.Cells(8, 3).Value = "003" : vSheet.Cells(8, 5).Value = "FEIJAO" : vSheet.Cells(8, 8).Value = "00"
+            vSheet.Cells(9, 3).Value = "005" : vSheet.Cells(9, 5).Value = "SAL" : vSheet.Cells(9, 13).Value = 7
+            vPacote.Save()
+        End Using
+        Assert.True(s.Le_XLS_Produtos(Path.Combine(vPasta, "p.xlsx"), False))
+        Assert.Equal({15.0, 1.0, 7.0}, s.cProdutos.Select(Function(p) p.PrecoVenda).ToArray)
+        Assert.Equal("00", s.cProdutos(2).TipoItem)
         File.WriteAllLines(Path.Combine(vPasta, "f.csv"), {"001;;" & cFornA & ";A1;1", "002;;11111111111111;X;1"})
         Assert.True(s.Le_CSV_ProdForn(Path.Combine(vPasta, "f.csv")))
         Assert.Single(s.ProdFornList)
